@@ -1,0 +1,54 @@
+Partial Class RelayCharacteristic
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CheckBox_ViewPointsDFT As System.Windows.Forms.CheckBox
+    Friend WithEvents Label115 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_PlotBothUIDFT As System.Windows.Forms.CheckBox
+    Friend WithEvents Label116 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_PlotVoltageCurrentSamplesDFTTime As System.Windows.Forms.CheckBox
+    Friend WithEvents ListView_VoltageCurrentSamplesDFTTime As System.Windows.Forms.ListView
+    Friend WithEvents NumericUpDown_Harmonics As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label_NumericUpDown_Harmonics As System.Windows.Forms.Label
+    Friend WithEvents Label105 As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDown_SampleCurrentFactor As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label104 As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDown_SampleVoltageFactor As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label95 As System.Windows.Forms.Label
+    Friend WithEvents ListView_OperationStatusRMS As System.Windows.Forms.ListView
+    Friend WithEvents Label86 As System.Windows.Forms.Label
+    Friend WithEvents ListView_OperationStatusDFT As System.Windows.Forms.ListView
+    Friend WithEvents CheckBox_CheckOperationDFT As System.Windows.Forms.CheckBox
+    Friend WithEvents Label106 As System.Windows.Forms.Label
+    Friend WithEvents Label110 As System.Windows.Forms.Label
+    Friend WithEvents Label112 As System.Windows.Forms.Label
+    Friend WithEvents Label114 As System.Windows.Forms.Label
+    Friend WithEvents Label_FaultImpedanceLoopDFT As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_CheckOperationRMS As System.Windows.Forms.CheckBox
+    Friend WithEvents Label_NumericUpDown_Samples_N As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDown_Samples_N As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label_NumericUpDown_Samples_M As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDown_Samples_M As System.Windows.Forms.NumericUpDown
+    Friend WithEvents SamplesTool25StripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SamplesTool30StripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SamplesTool35StripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SamplesTool40StripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SamplesTool45StripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SamplesTool50StripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SamplesTool55StripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SamplesTool60StripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label121 As System.Windows.Forms.Label
+    Friend WithEvents ListView_CalculatedFaultLocationDFT As System.Windows.Forms.ListView
+    Friend WithEvents CheckBox_CalculateFaultLocationDFT As System.Windows.Forms.CheckBox
+    Friend WithEvents Label122 As System.Windows.Forms.Label
+    Friend WithEvents Label123 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_PlotCalculatedFaultLocationDFT As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_CalculateFaultLocationRMS As System.Windows.Forms.CheckBox
+    Friend WithEvents Label124 As System.Windows.Forms.Label
+    Friend WithEvents Label_ViewSample As System.Windows.Forms.Label
+    Friend WithEvents Label_OperationStatusRMS As System.Windows.Forms.Label
+    Friend WithEvents GroupBox22 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label_OperationSample As Label
+    Friend WithEvents Label_OperationStatusDFT As System.Windows.Forms.Label
+    Friend WithEvents ListView_ImpedanceDFT_UI As ListView
+    Friend WithEvents ListView_ImpedanceDFT_UIKNIN As ListView
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class RelayCharacteristic
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,56 @@
+Partial Class RelayCharacteristic
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_LFStep As System.Windows.Forms.ComboBox
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_LFMax As System.Windows.Forms.ComboBox
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PowerSystemCalculationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextBox_Z1L_X As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_Z1L_R As System.Windows.Forms.TextBox
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents Button_Calculation As System.Windows.Forms.Button
+    Friend WithEvents ContextMenuStrip_AnalyzedDisturbanceFile As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents CalculateFaultLocationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListView_TripSignals As System.Windows.Forms.ListView
+    Friend WithEvents Label_FaultImpedanceLoopRMS As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Label87 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_RelayObjectList As System.Windows.Forms.ComboBox
+    Friend WithEvents SavePowerSystemDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label89 As System.Windows.Forms.Label
+    Friend WithEvents TabPage_TimeSamples As System.Windows.Forms.TabPage
+    Friend WithEvents ListView_VoltageCurrentSamplesTime As System.Windows.Forms.ListView
+    Friend WithEvents Label91 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_PlotVoltageCurrentSamplesTime As System.Windows.Forms.CheckBox
+    Friend WithEvents Label97 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_PlotBothUI As System.Windows.Forms.CheckBox
+    Friend WithEvents Label93 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_ViewPoints As System.Windows.Forms.CheckBox
+    Friend WithEvents ContextMenuStrip_PlotSamples As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents PlotSamplesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PlotSelectedSampleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabPage_DFT As System.Windows.Forms.TabPage
+    Friend WithEvents Label107 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_PlotImpedanceSamplesDFT As System.Windows.Forms.CheckBox
+    Friend WithEvents Label108 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_PlotVoltageCurrentSamplesDFT As System.Windows.Forms.CheckBox
+    Friend WithEvents ListView_ImpedanceDFT As System.Windows.Forms.ListView
+    Friend WithEvents ListView_VoltageCurrentDFT As System.Windows.Forms.ListView
+    Friend WithEvents Samples5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Samples10ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Samples15ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SamplesTool20StripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents ListView_DisturbanceList As System.Windows.Forms.ListView
+    Friend WithEvents Label113 As System.Windows.Forms.Label
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents ComboBox_FaultLoop As System.Windows.Forms.ComboBox
+    Friend WithEvents Label85 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_FaultType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents Label111 As System.Windows.Forms.Label
+End Class

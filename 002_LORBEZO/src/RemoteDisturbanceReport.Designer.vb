@@ -1,0 +1,62 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class RemoteDisturbanceReport
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.ListView_RemoteDisturbanceList = New System.Windows.Forms.ListView
+        Me.GroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.ListView_RemoteDisturbanceList)
+        Me.GroupBox1.Location = New System.Drawing.Point(12, 28)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(785, 311)
+        Me.GroupBox1.TabIndex = 0
+        Me.GroupBox1.TabStop = False
+        '
+        'ListView_RemoteDisturbanceList
+        '
+        Me.ListView_RemoteDisturbanceList.FullRowSelect = True
+        Me.ListView_RemoteDisturbanceList.Location = New System.Drawing.Point(58, 103)
+        Me.ListView_RemoteDisturbanceList.Name = "ListView_RemoteDisturbanceList"
+        Me.ListView_RemoteDisturbanceList.Size = New System.Drawing.Size(691, 113)
+        Me.ListView_RemoteDisturbanceList.TabIndex = 27
+        Me.ListView_RemoteDisturbanceList.UseCompatibleStateImageBehavior = False
+        '
+        'RemoteDisturbanceReport
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(831, 359)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Name = "RemoteDisturbanceReport"
+        Me.Text = "RemoteDisturbanceReport"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents ListView_RemoteDisturbanceList As System.Windows.Forms.ListView
+End Class
