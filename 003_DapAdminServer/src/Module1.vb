@@ -12,7 +12,9 @@ Imports System.Threading
 
 Module Module1
     Public InstalledDir As String
-    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
+    Public Sub Sleep(ByVal dwMilliseconds As Integer)
+        Thread.Sleep(dwMilliseconds)
+    End Sub
     Public Listener As System.Net.Sockets.TcpListener = Nothing
     Public ErrorLogFile As String = ""
     Public StatusLogFile As String = ""
