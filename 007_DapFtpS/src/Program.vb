@@ -8,7 +8,7 @@ Module Program
     Sub Main()
         Dim Fields() As String = Split(Command().Trim().Trim(""""c), ",")
         Dim Url As String = Fields(0)
-        Dim Tdata As TerminalData
+        Dim Tdata As TerminalData = Nothing
         Dim Response As String = ""
         Dim RetVar As Object
 
