@@ -29,6 +29,15 @@ namespace AxPOLARZIPLib{
 		private System.Windows.Forms.AxHost.ConnectionPointCookie cookie;
 
 		/// <summary>
+		/// Where AxHost can't create the ActiveX control (Mono has no ActiveX hosting), this
+		/// managed engine class stands in for it. Its events reach the multicaster through the
+		/// engine's own connection point and this cookie.
+		/// </summary>
+		private const string EngineTypeName = "PolarZipEngine.PolarZIP, PolarZipEngine";
+		private System.Runtime.InteropServices.ComTypes.IConnectionPoint engineEvents;
+		private int engineCookie;
+
+		/// <summary>
 		/// The CLSID string has to match the ClsidAttribute on the class. AxHost creates the COM
 		/// object from this value.
 		/// </summary>
@@ -1168,6 +1177,15 @@ namespace AxPOLARZIPLib{
 				// internal RaiseOn... methods below. It must exist before the cookie is created,
 				// because the connection point starts delivering to it as soon as it is connected.
 				eventMulticaster = new AxPolarZIPEventMulticaster(this);
+				// A managed engine is no COM object: AxHost's ConnectionPointCookie can't advise
+				// it (and on Mono throws even from its finalizer), so the multicaster is advised
+				// on the engine's connection point directly.
+				if (!Marshal.IsComObject(this.ocx)) {
+					Guid iid = typeof(POLARZIPLib._IPolarZIPEvents).GUID;
+					((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)this.ocx).FindConnectionPoint(ref iid, out engineEvents);
+					engineEvents.Advise(eventMulticaster, out engineCookie);
+					return;
+				}
 				// This connects the multicaster to the control's _IPolarZIPEvents connection
 				// point. If the connection fails, the exception is swallowed and no event on this
 				// class ever fires, while property and method calls still work.
@@ -1187,12 +1205,34 @@ namespace AxPOLARZIPLib{
 				// The cookie is null when CreateSink did not complete. The catch absorbs that case
 				// as well as a failed disconnect, so tearing down the control never throws from
 				// here.
+				if (engineEvents != null) {
+					engineEvents.Unadvise(engineCookie);
+					return;
+				}
 				cookie.Disconnect();
 			}
 			catch (Exception ) {}
 
 		}
 		
+		/// <summary>
+		/// AxHost creates the ActiveX control here. Where it can't (on Mono it throws
+		/// NotSupportedException), the managed engine is created instead and hooked up as AxHost
+		/// hooks the control; this host then has no window of its own, which the control's
+		/// invisible zip work doesn't need.
+		/// </summary>
+		protected override void CreateHandle() {
+			try {
+				base.CreateHandle();
+			}
+			catch (NotSupportedException) {
+				if (this.ocx == null) {
+					this.ocx = (POLARZIPLib.IPolarZIP)Activator.CreateInstance(Type.GetType(EngineTypeName, true));
+					this.CreateSink();
+				}
+			}
+		}
+
 		/// <summary>
 		/// AxHost calls this once the underlying control has been created. Before that, ocx is
 		/// null.

@@ -71,8 +71,8 @@ Public Class Form1
     ''' <summary>
     ''' Returns "OK" or an error text. SearchItem is changed only when a matching line is found.
     ''' </summary>
-    Function ReadFile(ByVal FileName As String, ByVal Character, ByVal identifier, _
-                      ByRef SearchItem, ByVal Mode As String)
+    Function ReadFile(ByVal FileName As String, ByVal Character As Object, ByVal identifier As Object, _
+                      ByRef SearchItem As Object, ByVal Mode As String)
 
         Dim f As Short
         Dim SearchKeyFound As Boolean = False
@@ -136,7 +136,7 @@ Public Class Form1
         Return rtn
     End Function
 
-    Private Function WriteToLogFile(ByVal FileName As String, ByVal PrintMsg, ByVal AddTime As Boolean)
+    Private Function WriteToLogFile(ByVal FileName As String, ByVal PrintMsg As Object, ByVal AddTime As Boolean)
         Dim statusCode As Short
         Dim rtn As Object = "OK"
 

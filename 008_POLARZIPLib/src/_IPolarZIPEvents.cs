@@ -155,8 +155,7 @@ namespace POLARZIPLib {
     
     /// <summary>
     /// These delegates are kept from COM so that only the typed interface is seen by native
-    /// clients. The interface has more events than there are delegates here, so some events have no
-    /// delegate type.
+    /// clients. There is one delegate type per event of the interface, with the event's shape.
     /// </summary>
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _IPolarZIPEvents_ProcessStartedEventHandler();
@@ -193,4 +192,25 @@ namespace POLARZIPLib {
     
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _IPolarZIPEvents_GlobalInfoEventHandler([System.Runtime.InteropServices.InAttribute()] int lTotalSize, [System.Runtime.InteropServices.InAttribute()] int lTotalFiles);
+    
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public delegate void _IPolarZIPEvents_OnErrorEventHandler([System.Runtime.InteropServices.InAttribute()] int nError, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string sErrorDescription);
+    
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public delegate void _IPolarZIPEvents_OnMultiDiskMessageEventHandler([System.Runtime.InteropServices.InAttribute()] int nError, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string strMessage);
+    
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public delegate void _IPolarZIPEvents_FileCompressedEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string strFileName, [System.Runtime.InteropServices.InAttribute()] int nOriginalFileSize, [System.Runtime.InteropServices.InAttribute()] int nCompressedFileSize, [System.Runtime.InteropServices.InAttribute()] int lCrc);
+    
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public delegate void _IPolarZIPEvents_FileDecompressedEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string strFileName, [System.Runtime.InteropServices.InAttribute()] int nOriginalFileSize, [System.Runtime.InteropServices.InAttribute()] int nCompressedFileSize, [System.Runtime.InteropServices.InAttribute()] int lCrc);
+    
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public delegate void _IPolarZIPEvents_FileStartedCompressingEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OutAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] ref string sFilename, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OutAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] ref string sComment, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string sSourceFilename, [System.Runtime.InteropServices.InAttribute()] int lSize, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OutAttribute()] ref pfaFileAttributes pAttributes, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OutAttribute()] ref System.DateTime dtLastModified, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OutAttribute()] ref pcmCompressionMethod pMethod, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OutAttribute()] ref bool bEncrypted);
+    
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public delegate void _IPolarZIPEvents_FileStartedDecompressingEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string sFilename, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string sComment, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OutAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] ref string sDestFilename, [System.Runtime.InteropServices.InAttribute()] int lSize, [System.Runtime.InteropServices.InAttribute()] int lCompressedSize, [System.Runtime.InteropServices.InAttribute()] int lCompressionRatio, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OutAttribute()] ref pfaFileAttributes pAttributes, [System.Runtime.InteropServices.InAttribute()] int lCrc, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OutAttribute()] ref System.DateTime dtLastModified, [System.Runtime.InteropServices.InAttribute()] pcmCompressionMethod pMethod, [System.Runtime.InteropServices.InAttribute()] bool bEncrypted);
+    
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public delegate void _IPolarZIPEvents_SkippingFileEventHandler([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string sFilename, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string sComment, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.BStr)] string sFilenameOnDisk, [System.Runtime.InteropServices.InAttribute()] int lSize, [System.Runtime.InteropServices.InAttribute()] int lCompressedSize, [System.Runtime.InteropServices.InAttribute()] int lCompressionRatio, [System.Runtime.InteropServices.InAttribute()] pfaFileAttributes pAttributes, [System.Runtime.InteropServices.InAttribute()] int lCrc, [System.Runtime.InteropServices.InAttribute()] System.DateTime dtLastModified, [System.Runtime.InteropServices.InAttribute()] pcmCompressionMethod pMethod, [System.Runtime.InteropServices.InAttribute()] bool bEncrypted);
 }
