@@ -30,10 +30,11 @@ Public Class DapZipTests
     Public Sub ZipModeZeroZipsTheSourceTreeWithRelativePaths()
         Using inst As New Installation()
             Dim work = Directory.CreateDirectory(Path.Combine(inst.Folder, "work")).FullName
-            Dim source = MakeTree(Path.Combine(work, "source"))
+            Dim source = MakeTree(Path.Combine(work, "data", "source"))
             Directory.CreateDirectory(Path.Combine(work, "temp"))
             Dim zip = Path.Combine(work, "out.zip")
-            RunDapZip(inst, work, "ZipMode=0", "SourceDir=" & source, "TempDir=" & Path.Combine(work, "temp"),
+            ' SourceDir as the program's users write it: a Windows path, relative to the working folder
+            RunDapZip(inst, work, "ZipMode=0", "SourceDir=data\source", "TempDir=" & Path.Combine(work, "temp"),
                       "ZipFileName=" & zip, "ExtractDir=" & Path.Combine(work, "unused"))
 
             Dim unzipped = Path.Combine(work, "check")

@@ -46,16 +46,17 @@ namespace PolarZipEngine
             string temp = null;
             try
             {
-                if (!Directory.Exists(SourceDirectory)) return Fail(pzePolarZipErrorConstants.pzeErrorSourceDir, "Source directory not found: " + SourceDirectory);
-                string source = Path.GetFullPath(SourceDirectory);
-                string tempDir = TemporaryPath != "" ? TemporaryPath : Path.GetDirectoryName(Path.GetFullPath(ZipFileName));
+                string zipFile = Local(ZipFileName), source = Local(SourceDirectory);
+                if (!Directory.Exists(source)) return Fail(pzePolarZipErrorConstants.pzeErrorSourceDir, "Source directory not found: " + SourceDirectory);
+                source = Path.GetFullPath(source);
+                string tempDir = TemporaryPath != "" ? Local(TemporaryPath) : Path.GetDirectoryName(Path.GetFullPath(zipFile));
                 if (!Directory.Exists(tempDir)) return Fail(pzePolarZipErrorConstants.pzeErrorTempPath, "Temporary path not found: " + tempDir);
                 string spec = FilesToProcess.Replace('\\', '/').TrimStart('/');
                 string folder = Path.Combine(source, Path.GetDirectoryName(spec) ?? "");
                 string[] files = Directory.Exists(folder) ? Directory.GetFiles(folder, AllFiles(Path.GetFileName(spec)), RecurseSubDirectories ? SearchOption.AllDirectories : SearchOption.TopDirectoryOnly) : new string[0];
                 if (files.Length == 0) return Fail(pzePolarZipErrorConstants.pzeErrorNothingToDo, "Nothing to do: no file matches " + FilesToProcess);
                 temp = Path.Combine(tempDir, Path.GetRandomFileName());
-                if (File.Exists(ZipFileName)) File.Copy(ZipFileName, temp);
+                if (File.Exists(zipFile)) File.Copy(zipFile, temp);
                 var added = new Dictionary<string, int>();
                 using (var zip = new ZipArchive(File.Open(temp, FileMode.OpenOrCreate), ZipArchiveMode.Update))
                 {
@@ -79,7 +80,7 @@ namespace PolarZipEngine
                 using (var zip = ZipFile.OpenRead(temp))
                     foreach (var entry in zip.Entries.Where(e => added.ContainsKey(e.FullName)))
                         foreach (var sink in Sinks) sink.FileCompressed(entry.FullName, (int)entry.Length, (int)entry.CompressedLength, added[entry.FullName]);
-                File.Copy(temp, ZipFileName, true);
+                File.Copy(temp, zipFile, true);
                 return 0;
             }
             catch (Exception e)
@@ -103,10 +104,11 @@ namespace PolarZipEngine
             Started();
             try
             {
-                if (!File.Exists(ZipFileName)) return Fail(pzePolarZipErrorConstants.pzeErrorUnzipNoZip, "Cannot find zip file: " + ZipFileName);
-                string root = Path.GetFullPath(Directory.CreateDirectory(ExtractDirectory).FullName).TrimEnd(Path.DirectorySeparatorChar) + Path.DirectorySeparatorChar;
+                string zipFile = Local(ZipFileName);
+                if (!File.Exists(zipFile)) return Fail(pzePolarZipErrorConstants.pzeErrorUnzipNoZip, "Cannot find zip file: " + ZipFileName);
+                string root = Path.GetFullPath(Directory.CreateDirectory(Local(ExtractDirectory)).FullName).TrimEnd(Path.DirectorySeparatorChar) + Path.DirectorySeparatorChar;
                 var pattern = new Regex("^" + Regex.Escape(AllFiles(FilesToProcess)).Replace(@"\*", ".*").Replace(@"\?", ".") + "$", RegexOptions.IgnoreCase);
-                using (var zip = ZipFile.OpenRead(ZipFileName))
+                using (var zip = ZipFile.OpenRead(zipFile))
                 {
                     foreach (var entry in zip.Entries.Where(e => e.Name != "" && pattern.IsMatch(e.FullName)))
                     {
@@ -160,6 +162,9 @@ namespace PolarZipEngine
             foreach (var sink in Sinks) sink.OnError((int)code, text);
             return (int)code;
         }
+
+        /// <summary>The callers' paths are Windows paths: "\" separates folders here too.</summary>
+        private static string Local(string path) => path.Replace('\\', Path.DirectorySeparatorChar);
 
         /// <summary>"*.*" means every file, as on Windows (also names without a dot).</summary>
         private static string AllFiles(string pattern) => pattern == "" || pattern == "*.*" ? "*" : pattern;
