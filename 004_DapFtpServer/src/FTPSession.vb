@@ -53,8 +53,9 @@ Public Class FTPSession
                 Dim remoteEndPoint As IPEndPoint = clientSocket.RemoteEndPoint
                 CreateListViewMessage("Client: " & remoteEndPoint.Address.ToString & ":" & remoteEndPoint.Port.ToString())
                 ClientIPAdress = remoteEndPoint.Address.ToString
-                ' Create client processing thread
-                Dim thdCreateClient As New Thread(AddressOf ReceiveMessage)
+                ' Create client processing thread, with a session of its own
+                Dim session As New FTPSession(MessageTcpListener) With {.clientSocket = clientSocket}
+                Dim thdCreateClient As New Thread(AddressOf session.ReceiveMessage)
                 ' Start a thread
                 thdCreateClient.Start()
             Catch ex As Exception
@@ -81,6 +82,8 @@ Public Class FTPSession
         Do While Not strMessage.ToLower.StartsWith("quit")
             Try
                 nRet = clientSocket.Receive(ByteArray)
+                ' Nothing received: the client has closed the connection.
+                If nRet = 0 Then Exit Do
                 strMessage = Encoding.UTF8.GetString(ByteArray, 0, nRet)
                 If strMessage.ToLower.StartsWith("pass") Then
                     Dim split1() As String = strMessage.Split()
@@ -201,7 +204,7 @@ Public Class FTPSession
                     As_str = InstalledDir.Split(":")
                 End If
 
-                rootPath = As_str(1)
+                rootPath = As_str(As_str.Length - 1).TrimEnd("\"c) & "\"
                 CreateListViewMessage("Authorisation: " & PermissionLevel.ToString)
                 CreateListViewMessage("Root Path: " & rootPath)
                 resetDefault()
@@ -304,7 +307,7 @@ Public Class FTPSession
                 Else
                     param = wholeCmd(1).Trim
                 End If
-                Download(param)
+                Download(currentPath & param)
 
             ElseIf command.Equals("nlst") Then
                 If wholeCmd.Length = 1 Then
@@ -379,6 +382,7 @@ Public Class FTPSession
                 Else
                     param = wholeCmd(1).Trim
                 End If
+                param = currentPath & param
                 ' Check permission to rename
                 GetFileAttributes(param, IsDirectory)
                 If IsDirectory = True Then
@@ -411,7 +415,7 @@ Public Class FTPSession
                 Else
                     param = wholeCmd(1).Trim
                 End If
-                RenameFileFolder(RNFRFileFolder, param)
+                RenameFileFolder(RNFRFileFolder, Path.GetFileName(param))
 
             ElseIf command.Equals("dele") Then
                 ' Allow delete file for supervisor only
@@ -798,11 +802,11 @@ Public Class FTPSession
                         Dim fiLen As Long
                         fiLen = fi.Length
                         Dim sFileNameLen As String = fiLen.ToString
-                        Dim fileName = strFile.Substring(strFile.LastIndexOf("\") + 1)
+                        Dim fileName = Path.GetFileName(strFile)
                         Dim strSpace As New String(" "c, 20 - sFileNameLen.Length)
                         fileList = fileList & fileDate & strSpace & sFileNameLen + " " + fileName + vbCrLf
                     Else
-                        Dim fileName = strFile.Substring(strFile.LastIndexOf("\") + 1)
+                        Dim fileName = Path.GetFileName(strFile)
                         fileList = fileList & fileName & vbCrLf
                     End If
 
@@ -816,10 +820,10 @@ Public Class FTPSession
                     If showDetail Then
                         Dim di As New DirectoryInfo(strDir)
                         Dim dirDate As String = Format(di.LastWriteTime, "MM-dd-yy  HH:mm")
-                        Dim dirName = strDir.Substring(strDir.LastIndexOf("\") + 1)
+                        Dim dirName = Path.GetFileName(strDir)
                         fileList = fileList & dirDate & "       <DIR>         " & dirName + vbCrLf
                     Else
-                        Dim dirName = strDir.Substring(strDir.LastIndexOf("\") + 1)
+                        Dim dirName = Path.GetFileName(strDir)
                         fileList = fileList & dirName & vbCrLf
                     End If
                 Next
@@ -1006,8 +1010,8 @@ Public Class FTPSession
             Return True
         End If
         Try
-            Dim basePath As String = Path.GetFullPath(rootPath).TrimEnd("\"c) & "\"
-            Dim fullPath As String = Path.GetFullPath(candidate).TrimEnd("\"c) & "\"
+            Dim basePath As String = Path.GetFullPath(rootPath).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
+            Dim fullPath As String = Path.GetFullPath(candidate).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
             Return fullPath.StartsWith(basePath, StringComparison.OrdinalIgnoreCase)
         Catch ex As Exception
             Return False

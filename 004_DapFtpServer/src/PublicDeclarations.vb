@@ -62,6 +62,9 @@ Module PublicDeclarations
         Dim Answer As Object
         Answer = "OK"
 
+        ' Session threads call this; the list is written on the window's thread only.
+        If LV.InvokeRequired Then Return LV.Invoke(New Func(Of Object, Object)(AddressOf CreateListViewMessage), PrintMsg)
+
         Try
 
             If MessageCounter > NumUpDown.Value Then
