@@ -6,9 +6,11 @@ Imports System.Net.Sockets
 Imports System.Threading
 Public Class FTPServer
 
+    ' Kept here so that Restart Server can free the port before the new instance binds it.
+    Public Shared Listener As TcpListener
+
     Public Shared Sub Main()
 
-        Dim Listener As TcpListener
         Dim session As FTPSession
         Dim handlerThread As Thread
         Dim ReturnStatus As Object = ""

@@ -90,8 +90,9 @@ Public Class Form1
     End Sub
 
     Private Sub RestartServerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RestartServerToolStripMenuItem.Click
-        ' The new instance is launched before End, because End terminates this process at once and
-        ' frees its port.
+        ' The new instance is launched before End; the port is freed first, because under Mono
+        ' End takes about a second and the new instance would find the port still taken.
+        If FTPServer.Listener IsNot Nothing Then FTPServer.Listener.Stop()
         Shell(InstalledDir & "\DapFtpServer.exe start", AppWinStyle.NormalFocus)
         End
     End Sub
