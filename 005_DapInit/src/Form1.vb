@@ -137,6 +137,7 @@ Public Class Form1
         ReceiveBytes = New Byte(1024) {}
 
         TcpConnect = "OK"
+        ReceivedMessage = ""
         ' Disable cross thread call checks
         CheckForIllegalCrossThreadCalls = False
 
@@ -154,21 +155,12 @@ Public Class Form1
             Return e.Message
         Catch e As SocketException
             ' A non-blocking Connect reports WouldBlock while the connection is still pending, so
-            ' the send and receive happen here, after Poll shows the socket writable.
+            ' the send and receive below wait until Poll shows the socket writable.
             If e.ErrorCode = System.Net.Sockets.SocketError.WouldBlock Then
                 ' Poll takes microseconds, so a Timeout of "5" waits up to 5,000,000. The product
                 ' is an Integer, so a Timeout above 2147 overflows and the exception leaves this
                 ' function.
-                If SocketObj.Poll(CInt(Tdata.Timeout) * 1000000, SelectMode.SelectWrite) Then
-                    SocketObj.Send(SendBytes)
-                    ' If no reply arrives within the timeout, ReceivedMessage is left as it was
-                    ' and the result is still "OK".
-                    If SocketObj.Poll(CInt(Tdata.Timeout) * 1000000, SelectMode.SelectRead) Then
-                        Dim BytesReceived As Integer = SocketObj.Receive(ReceiveBytes, ReceiveBytes.Length, SocketFlags.None)
-                        ReceivedMessage = Encoding.UTF8.GetString(ReceiveBytes, 0, BytesReceived)
-                    End If
-                    SocketObj.Close()
-                Else
+                If Not SocketObj.Poll(CInt(Tdata.Timeout) * 1000000, SelectMode.SelectWrite) Then
                     WriteToLogFile(ErrorLogFile, e.Message, True, True)
                     SocketObj.Close()
                     Return e.Message
@@ -179,6 +171,21 @@ Public Class Form1
                 Return e.Message
             End If
         End Try
+        ' Connected at once or after the wait. A refused connection also shows as writable and
+        ' then makes Send throw, which fails this PC only.
+        Try
+            SocketObj.Send(SendBytes)
+            ' If no reply arrives within the timeout, ReceivedMessage stays empty and the result
+            ' is still "OK".
+            If SocketObj.Poll(CInt(Tdata.Timeout) * 1000000, SelectMode.SelectRead) Then
+                Dim BytesReceived As Integer = SocketObj.Receive(ReceiveBytes, ReceiveBytes.Length, SocketFlags.None)
+                ReceivedMessage = Encoding.UTF8.GetString(ReceiveBytes, 0, BytesReceived)
+            End If
+        Catch e As SocketException
+            WriteToLogFile(ErrorLogFile, e.Message, True, True)
+            TcpConnect = e.Message
+        End Try
+        SocketObj.Close()
         Return TcpConnect
     End Function
 
