@@ -59,6 +59,14 @@ Public Class DapInitTests
     End Sub
 
     <Fact>
+    Public Sub WithoutAnIniTheTextGoesToLocalPc()
+        Using inst As New Installation()
+            Dim local = New Pc("127.0.0.1", inst.DapInitPort, True)
+            Assert.Contains("Local PC: Received Message = Got Event", RunWithArguments(inst, "Event"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub APcThatAnswersNothingIsNotLoggedWithThePreviousPcsReply()
         Using inst As New Installation()
             Dim answering = New Pc("127.0.0.1", inst.DapInitPort, True)
@@ -80,16 +88,18 @@ Public Class DapInitTests
     End Sub
 
     <Fact>
-    Public Sub SettingsWindowEditsAddsAndSavesWhatTheNextStartReads()
+    Public Sub SettingsWindowEditsTheShownPcAddsAndSavesWhatTheNextStartReads()
         Using inst As New Installation()
             Dim newPort = Installation.FreePort()
             Dim pc = New Pc("127.0.0.1", newPort, True)
             Dim ini = Path.Combine(inst.InstalledDir, "DapInit.ini")
+            File.WriteAllLines(ini, {"Zulu;127.0.0.2;False", "Alpha;127.0.0.1;True"})
             Dim window = inst.Start("DapInit.exe")
             Assert.True(Installation.WaitForWindow(Title))
             Threading.Thread.Sleep(2000)
-            ' No ini yet: the list holds "Local PC" 127.0.0.1, checked and focused. Rename it, set port and timeout.
-            OnWindow("windowfocus %1 key Tab type ""Relay PC""")
+            File.Delete(ini)
+            ' The list sorts by name and the boxes show its first PC: append " 2" to that name, set port and timeout.
+            OnWindow("windowfocus %1 key Tab End type "" 2""")
             OnWindow("windowfocus %1 key Tab Tab type " & newPort)
             OnWindow("windowfocus %1 key Tab type 3")
             ' Edit > Add PC (Right from the File menu opens Edit on its first item), then File > Save.
@@ -103,12 +113,12 @@ Public Class DapInitTests
             OnWindow("mousemove --window %1 20 12 click 1 sleep 1 key Down Down sleep 1 key Return")
             Assert.True(window.WaitForExit(30000), "File > Exit did not end DapInit")
 
-            Assert.Equal({"New PC Name;New IP address;False", "Relay PC;127.0.0.1;True"}, File.ReadAllLines(ini).OrderBy(Function(l) l))
+            Assert.Equal({"Alpha 2;127.0.0.1;True", "New PC Name;New IP address;False", "Zulu;127.0.0.2;False"}, File.ReadAllLines(ini).OrderBy(Function(l) l))
             Dim registry = File.ReadAllText(Path.Combine(inst.Folder, "registry", "LocalMachine", "software", "dravevio", "panorama", "sms", "lorbezo", "dapinit", "values.xml"))
             Assert.Contains(">" & newPort & "<", registry)
             Assert.Contains(">3<", registry)
             ' A new start sends to the saved PC on the saved port.
-            Assert.Contains("Relay PC: Received Message = Got Saved", RunWithArguments(inst, "Saved"))
+            Assert.Contains("Alpha 2: Received Message = Got Saved", RunWithArguments(inst, "Saved"))
         End Using
     End Sub
 End Class

@@ -74,14 +74,15 @@ Public Class Form1
             ' If no command line argument is given for the message, we just fill the form with the PC names and IP addresses with the first item in the list box
             ' This is the case when we start the Event Control Settings GUI
             If My.Application.CommandLineArgs.Count = 0 Then
+                ' Set the sort order to ascending
+                ListView1.Sorting = SortOrder.Ascending
+
                 ' Fill the PcNameTextBox and IpAddressTextBox with the information from the first item in the list
                 If ListView1.Items.Count <> 0 Then
                     PcNameTextBox.Text = ListView1.Items(0).Text
                     IpAddressTextBox.Text = ListView1.Items(0).SubItems(1).Text
+                    ListView1.Items(0).Focused = True ' the item the boxes show is the one they edit
                 End If
-
-                ' Set the sort order to ascending
-                ListView1.Sorting = SortOrder.Ascending
             Else
                 ' there is a name of a file as command line string to be created
                 Tdata.PortNumber = PortNumberTextBox.Text
