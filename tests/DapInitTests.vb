@@ -3,6 +3,8 @@ Imports System.Net.Sockets
 Imports System.Text
 
 ''' <summary>DapInit: sending the event text to the checked PCs of DapInit.ini, and its settings window.</summary>
+''' <remarks>Alone: the settings-window test types and clicks on the shared display.</remarks>
+<Collection("Alone on the display")>
 Public Class DapInitTests
     Private Const Title As String = "Event Control Settings"
 
@@ -121,4 +123,8 @@ Public Class DapInitTests
             Assert.Contains("Alpha 2: Received Message = Got Saved", RunWithArguments(inst, "Saved"))
         End Using
     End Sub
+End Class
+
+<CollectionDefinition("Alone on the display", DisableParallelization:=True)>
+Public Class AloneOnTheDisplay
 End Class
