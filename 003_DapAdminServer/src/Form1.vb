@@ -53,7 +53,7 @@ Public Class Form1
     Private Sub RestartServerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RestartServerToolStripMenuItem.Click
         Dim iErr As Integer
         ' The new instance starts before End stops this one, so both run briefly.
-        iErr = Shell(InstalledDir & "\DapAdminServer.exe start", AppWinStyle.NormalFocus)
+        iErr = Shell(IO.Path.Combine(InstalledDir, "DapAdminServer.exe") & " start", AppWinStyle.NormalFocus)
         End   'Stops Timers, Shuts down all running forms.
     End Sub
 

@@ -201,6 +201,9 @@ Module Module1
         CreateListViewMessage = "OK"
 
         Try
+            If LV.InvokeRequired Then
+                Return LV.Invoke(New Func(Of Object, Object)(AddressOf CreateListViewMessage), PrintMsg)
+            End If
             SkipCharacter("", PrintMsg, True)
             If InStr(PrintMsg, "Client:") <> 0 Then
                 NewItem = LV.Items.Add("  ")
@@ -276,6 +279,7 @@ Module Module1
                 bytesRead = NetworkStream.Read(ByteRecven, 0, ByteRecven.Length)
                 While (bytesRead <> 0)
                     Filename = System.Text.Encoding.UTF8.GetString(ByteRecven)
+                    Array.Clear(ByteRecven, 0, bytesRead)
                     Filename = Filename.Substring(0, Filename.IndexOf(ControlChars.NullChar))
                     If InStr(Filename, "/RemoteLoginAdmin=") = 0 Then
                         CreateListViewMessage("Receive: " & Filename)
@@ -308,7 +312,7 @@ Module Module1
                         For index As Integer = 0 To numberOfInstances - 1 Step 1
                             newClient(index).Kill()
                         Next
-                        result = Shell(InstalledDir & "\" & "LORBEZO.exe /T", AppWinStyle.MinimizedFocus)
+                        result = Shell(IO.Path.Combine(InstalledDir, "LORBEZO.exe") & " /T", AppWinStyle.MinimizedFocus)
                         If result <> 0 Then
                             Message = "OK"
                         Else
@@ -330,7 +334,7 @@ Module Module1
                         End If
 
                     ElseIf InStr(Filename, "/RemoteStartFtpServer=") <> 0 Then
-                        FtpResult = Shell(InstalledDir & "\" & "DapFtpServer.exe", AppWinStyle.MinimizedFocus)
+                        FtpResult = Shell(IO.Path.Combine(InstalledDir, "DapFtpServer.exe"), AppWinStyle.MinimizedFocus)
                         If FtpResult <> 0 Then
                             Message = "OK"
                         Else
