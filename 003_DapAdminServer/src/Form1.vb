@@ -52,7 +52,9 @@ Public Class Form1
 
     Private Sub RestartServerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RestartServerToolStripMenuItem.Click
         Dim iErr As Integer
-        ' The new instance starts before End stops this one, so both run briefly.
+        ' The new instance starts before End stops this one, so both run briefly: the port is
+        ' freed first, as End can take a second to release it.
+        Listener.Stop()
         iErr = Shell(IO.Path.Combine(InstalledDir, "DapAdminServer.exe") & " start", AppWinStyle.NormalFocus)
         End   'Stops Timers, Shuts down all running forms.
     End Sub

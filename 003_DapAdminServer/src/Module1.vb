@@ -168,7 +168,6 @@ Module Module1
     Public Function StartTcpListener()
         Dim Index As Integer
         Dim Client As TcpClient = Nothing
-        Dim Listener As TcpListener
         Dim PortNumber As String
         Dim Path As String = "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO\FtpStationServer"
         PortNumber = My.Computer.Registry.GetValue(Path, "TcpPortNumberAdmin", Nothing)
