@@ -55,7 +55,7 @@ Public Class Form1
         ' The new instance starts before End stops this one, so both run briefly: the port is
         ' freed first, as End can take a second to release it.
         Listener.Stop()
-        iErr = Shell(IO.Path.Combine(InstalledDir, "DapAdminServer.exe") & " start", AppWinStyle.NormalFocus)
+        iErr = Shell(InstalledDir & "\DapAdminServer.exe start", AppWinStyle.NormalFocus)
         End   'Stops Timers, Shuts down all running forms.
     End Sub
 

@@ -311,7 +311,7 @@ Module Module1
                         For index As Integer = 0 To numberOfInstances - 1 Step 1
                             newClient(index).Kill()
                         Next
-                        result = Shell(IO.Path.Combine(InstalledDir, "LORBEZO.exe") & " /T", AppWinStyle.MinimizedFocus)
+                        result = Shell(InstalledDir & "\" & "LORBEZO.exe /T", AppWinStyle.MinimizedFocus)
                         If result <> 0 Then
                             Message = "OK"
                         Else
@@ -333,7 +333,7 @@ Module Module1
                         End If
 
                     ElseIf InStr(Filename, "/RemoteStartFtpServer=") <> 0 Then
-                        FtpResult = Shell(IO.Path.Combine(InstalledDir, "DapFtpServer.exe"), AppWinStyle.MinimizedFocus)
+                        FtpResult = Shell(InstalledDir & "\" & "DapFtpServer.exe", AppWinStyle.MinimizedFocus)
                         If FtpResult <> 0 Then
                             Message = "OK"
                         Else
