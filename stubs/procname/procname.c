@@ -5,7 +5,7 @@
  * started itself, by the runtime it started it with).
  * Preloaded (LD_PRELOAD, set in DIR/env by stubs/install.d/30-procname.sh) into the programs' processes:
  * when a Mono runtime is started on a program X.exe, it forks, and the new process runs the same
- * command line with a hard link of the runtime named X in $PROCNAME_DIR, so it is named X and is not
+ * command line with a hard link named X of the runtime in $PROCNAME_DIR, so it is named X and is not
  * the starter's own child. The first process waits for it as "procname-wait" and ends with it
  * (and if the waiter is killed, X is killed too). Arguments, working folder and environment stay the
  * same, so X.exe and its X.exe.config load as before. Any other process is left alone. */
@@ -29,11 +29,13 @@ static const char *base(const char *p)
     return b;
 }
 
-/* a hard link of the running runtime named `name` in `dir` */
-static int runtime_named(const char *exe, const char *dir, const char *name, char *target)
+/* a hard link named `name` in `dir` of the runtime the installer put there as mono-runtime */
+static int runtime_named(const char *dir, const char *name, char *target)
 {
+    char runtime[PATH_MAX];
+    snprintf(runtime, PATH_MAX, "%s/mono-runtime", dir);
     snprintf(target, PATH_MAX, "%s/%s", dir, name);
-    return access(target, X_OK) == 0 || link(exe, target) == 0 || access(target, X_OK) == 0;
+    return access(target, X_OK) == 0 || link(runtime, target) == 0 || access(target, X_OK) == 0;
 }
 
 __attribute__((constructor)) static void name_process(int argc, char **argv)
@@ -61,7 +63,7 @@ __attribute__((constructor)) static void name_process(int argc, char **argv)
         memcpy(name, b, strlen(b) - 4);
         name[strlen(b) - 4] = 0;
         if (strcmp(base(exe), name) == 0) return;                   /* already named: run X */
-        if (!runtime_named(exe, dir, name, target) || !runtime_named(exe, dir, "procname-wait", waiter)) return;
+        if (!runtime_named(dir, name, target) || !runtime_named(dir, "procname-wait", waiter)) return;
         pid_t starter = getpid(), child = fork();
         if (child < 0) return;
         if (child == 0) {
