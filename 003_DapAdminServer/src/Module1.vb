@@ -168,7 +168,6 @@ Module Module1
     Public Function StartTcpListener()
         Dim Index As Integer
         Dim Client As TcpClient = Nothing
-        Dim Listener As TcpListener
         Dim PortNumber As String
         Dim Path As String = "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO\FtpStationServer"
         PortNumber = My.Computer.Registry.GetValue(Path, "TcpPortNumberAdmin", Nothing)
@@ -201,6 +200,9 @@ Module Module1
         CreateListViewMessage = "OK"
 
         Try
+            If LV.InvokeRequired Then
+                Return LV.Invoke(New Func(Of Object, Object)(AddressOf CreateListViewMessage), PrintMsg)
+            End If
             SkipCharacter("", PrintMsg, True)
             If InStr(PrintMsg, "Client:") <> 0 Then
                 NewItem = LV.Items.Add("  ")
@@ -276,6 +278,7 @@ Module Module1
                 bytesRead = NetworkStream.Read(ByteRecven, 0, ByteRecven.Length)
                 While (bytesRead <> 0)
                     Filename = System.Text.Encoding.UTF8.GetString(ByteRecven)
+                    Array.Clear(ByteRecven, 0, bytesRead)
                     Filename = Filename.Substring(0, Filename.IndexOf(ControlChars.NullChar))
                     If InStr(Filename, "/RemoteLoginAdmin=") = 0 Then
                         CreateListViewMessage("Receive: " & Filename)
