@@ -512,7 +512,7 @@ Partial Public Class CommunicationSettings
                 ' Appended lines are written as ASCII, so characters outside ASCII are stored
                 ' as "?".
                 Dim myfileAs As Text.Encoding
-                myfileAs = Text.Encoding.ASCII
+                myfileAs = System.Text.Encoding.ASCII
 
                 ' An empty value from ReadFile is taken to mean the key is not in the file, so
                 ' a new "DialUpConnection=1" line is appended instead of replacing one.

@@ -4,7 +4,9 @@ Partial Module PublicDeclarations
     ''' This blocks the calling thread for the given number of milliseconds, and the helper wait
     ''' loops below rely on it.
     ''' </summary>
-    Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
+    Sub Sleep(ByVal dwMilliseconds As Integer)
+        System.Threading.Thread.Sleep(dwMilliseconds)
+    End Sub
 
     ''' <summary>
     ''' Returns "OK" or an error message, and on success puts the listing text in ServerResponse.

@@ -88,7 +88,6 @@ Partial Friend Module PublicDeclarations
     Private count As Int32 = bReader.ReadInt32()
 
 
-    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
     Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
     Public Declare Function GetWindowRect Lib "user32" (ByVal HWND As Integer, ByRef lpRect As RECT) As Integer
 
