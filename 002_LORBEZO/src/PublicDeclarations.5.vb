@@ -361,7 +361,9 @@ Partial Module PublicDeclarations
                 Return "File not found: " & FileName
             End If
             Dim Values As Dictionary(Of String, String) = ReadKeyValues(FileName)
-            Dim Boxed As Object = Tdata
+            ' Typed ValueType, not Object: VB copies a boxed structure passed as Object, and
+            ' SetValue would fill the copy.
+            Dim Boxed As ValueType = Tdata
             For Each Field As System.Reflection.FieldInfo In GetType(TerminalData).GetFields()
                 Dim Key As String = Field.Name
                 If Key = "Name" Then Key = "TerminalName"

@@ -176,7 +176,7 @@ Public Class frmMain
             Exit Sub
         End If
         SetCurrentProject(ListView_ProjectList.FocusedItem.Text)
-        AddProjectData.ShowDialog(Me)
+        ShowDialogBox(AddProjectData)
         Dim Result As Object = SetMainHeaderText()
     End Sub
 
@@ -192,7 +192,8 @@ Public Class frmMain
         End If
         SetCurrentProject(ListView_ProjectList.FocusedItem.Text)
         AddFlag = True
-        AddTerminalData.ShowDialog(Me)
+        ShowDialogBox(AddTerminalData)
+        Dim Result As Object = FillTmlList()
     End Sub
 
     Private Sub EditObjectToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EditObjectToolStripMenuItem.Click, ListView_TmlList.DoubleClick
@@ -201,7 +202,8 @@ Public Class frmMain
             Exit Sub
         End If
         AddFlag = False
-        AddTerminalData.ShowDialog(Me)
+        ShowDialogBox(AddTerminalData)
+        Dim Result As Object = FillTmlList()
     End Sub
 
 #End Region
@@ -274,7 +276,7 @@ Public Class frmMain
             Exit Sub
         End If
         CreateNode = Node
-        CreateDirectory.ShowDialog(Me)
+        ShowDialogBox(CreateDirectory)
     End Sub
 
     Private Sub AddDialUpStationToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddDialUpStationToolStripMenuItem.Click
@@ -293,16 +295,25 @@ Public Class frmMain
 
 #Region "Settings and tools"
 
+    ''' <summary>
+    ''' Shows a dialog modally. The dialogs close themselves with Dispose; under Mono that leaves
+    ''' the main window disabled, so it is enabled again here.
+    ''' </summary>
+    Private Sub ShowDialogBox(ByVal Dialog As Form)
+        Dialog.ShowDialog(Me)
+        Me.Enabled = True
+    End Sub
+
     Private Sub CommunicationSettingsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CommunicationSettingsToolStripMenuItem.Click
-        CommunicationSettings.ShowDialog(Me)
+        ShowDialogBox(CommunicationSettings)
     End Sub
 
     Private Sub GeneralSettingsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GeneralSettingsToolStripMenuItem.Click
-        GeneralSettings.ShowDialog(Me)
+        ShowDialogBox(GeneralSettings)
     End Sub
 
     Private Sub UsersToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles UsersToolStripMenuItem.Click
-        Users.ShowDialog(Me)
+        ShowDialogBox(Users)
     End Sub
 
     Private Sub CalendarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CalendarToolStripMenuItem.Click
@@ -310,7 +321,7 @@ Public Class frmMain
     End Sub
 
     Private Sub EditStationListToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EditStationListToolStripMenuItem.Click
-        EditStationList.ShowDialog(Me)
+        ShowDialogBox(EditStationList)
     End Sub
 
     Private Sub CheckForUpdatesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckForUpdatesToolStripMenuItem.Click
