@@ -85,9 +85,9 @@ Public Class AddProjectData
 
         Dim i As Integer
         Dim PathArray() As String
-        ' Each line names a terminal folder. With a trailing line feed, "A\nB\n" splits into three
-        ' parts, the last empty, which is why the loop stops at Length - 2.
-        PathArray = Split(PrjList, vbLf)
+        ' Each line names a terminal folder. The lines end with CR LF (PrintLine), so "A\r\nB\r\n"
+        ' splits into three parts, the last empty, which is why the loop stops at Length - 2.
+        PathArray = Split(PrjList, vbCrLf)
         Result = PublicDeclarations.SkipCharacter("", PrjList, True)
         ' Any result other than "OK" closes the dialog without a message.
         If Result <> "OK" Then
