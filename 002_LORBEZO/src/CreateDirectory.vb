@@ -190,8 +190,9 @@ Public Class CreateDirectory
 
                 ElseIf CreateNode = "ProjectRS232" Then
 
-                    If Not My.Computer.FileSystem.DirectoryExists(InstalledDir & "\" & StationClientFolder & "\" & MyTreeView.SelectedNode.Text & "\" & TextBox_CreateDir.Text) Then
-                        My.Computer.FileSystem.CreateDirectory(InstalledDir & "\" & StationClientFolder & "\" & MyTreeView.SelectedNode.Text & "\" & TextBox_CreateDir.Text)
+                    ' The selected node is the project; the relay folder goes under its station.
+                    If Not My.Computer.FileSystem.DirectoryExists(InstalledDir & "\" & StationClientFolder & "\" & MyTreeView.SelectedNode.Parent.Text & "\" & MyTreeView.SelectedNode.Text & "\" & TextBox_CreateDir.Text) Then
+                        My.Computer.FileSystem.CreateDirectory(InstalledDir & "\" & StationClientFolder & "\" & MyTreeView.SelectedNode.Parent.Text & "\" & MyTreeView.SelectedNode.Text & "\" & TextBox_CreateDir.Text)
                     End If
 
                 End If
