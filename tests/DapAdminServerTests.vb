@@ -82,9 +82,6 @@ Public Class DapAdminServerTests
     <Fact>
     Public Sub StartCheckStopLORBEZO()
         Using inst As New Installation()
-            ' LORBEZO.exe can't be built yet: a copy of another program of the product stands in for it.
-            Dim lorbezo = Path.Combine(inst.InstalledDir, "LORBEZO.exe")
-            If Not File.Exists(lorbezo) Then File.Copy(Path.Combine(inst.InstalledDir, "DapFtpServer.exe"), lorbezo)
             inst.Start("DapAdminServer.exe")
             Assert.Equal("OK", Installation.Ask(inst.AdminPort, "/RemoteStartLORBEZO="))
             Assert.Equal("DAP 640 is running in Server PC", WaitFor(inst.AdminPort, "/RemoteCheckLORBEZO=", "running"))
