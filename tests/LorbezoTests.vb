@@ -194,7 +194,7 @@ Public Class LorbezoTests
                 Dim general As New LORBEZO.GeneralSettings()
                 CallForm(general, "GeneralSettings_Load", general, EventArgs.Empty)
                 Ctl(Of TextBox)(general, "TextBox_StationName").Text = "North"
-                Ctl(Of TextBox)(general, "TextBox_LanIpAddress").Text = "10.0.0.5"
+                Ctl(Of TextBox)(general, "TextBox_LanIpAddress").Text = "127.0.0.5"
                 Ctl(Of RadioButton)(general, "RadioButton_StationServerMode").Checked = True
                 Assert.Equal("OK", CallForm(general, "SaveGeneralSettingsData"))
 
@@ -209,7 +209,7 @@ Public Class LorbezoTests
                 Dim station = New Object() {Nothing}
                 Assert.Equal("OK", CallModule("GetRegistryStationData", station))
                 Assert.Equal("North", Field(station(0), "StationNameLocal"))
-                Assert.Equal("10.0.0.5", Field(station(0), "LanIp"))
+                Assert.Equal("127.0.0.5", Field(station(0), "LanIp"))
                 Assert.Equal("4", Field(station(0), "RunningMode"))
             End Sub)
     End Sub
