@@ -8,15 +8,6 @@ Imports System.Text
 ''' <summary>DapAdminServer's admin protocol, through its listener as the program starts it.</summary>
 Public Class DapAdminServerTests
 
-    Private Shared Sub AddUser(ByVal inst As Installation, ByVal user As String, ByVal password As String, ByVal level As Integer, ByVal folder As String)
-        Dim info = New ProcessStartInfo("sqlite3", """" & Path.Combine(inst.InstalledDir, "Up.dll") & """ ""INSERT INTO UserInfo VALUES ('" &
-                                        user & "', '" & password & "', " & level & ", '" & folder & "')""") With {.UseShellExecute = False}
-        Using p = Process.Start(info)
-            p.WaitForExit()
-            Assert.Equal(0, p.ExitCode)
-        End Using
-    End Sub
-
     ''' <summary>Sends each message on one connection, each after the reply to the one before.</summary>
     Private Shared Function Converse(ByVal port As Integer, ByVal ParamArray messages() As String) As List(Of String)
         Installation.Ask(port, "/RemoteCheckLORBEZO=")   ' waits until the server listens
@@ -48,7 +39,7 @@ Public Class DapAdminServerTests
     <Fact>
     Public Sub LoginAnswersStationLevelAndFolderOrTheError()
         Using inst As New Installation()
-            AddUser(inst, "Op", "pw1", 2, "/data/op")
+            inst.AddUsers("('Op', 'pw1', 2, '/data/op')")
             inst.Start("DapAdminServer.exe")
             Assert.Equal("Station1|2|/data/op", Installation.Ask(inst.AdminPort, "/RemoteLoginAdmin=Op,pw1"))
             Assert.Equal("PasswordError", Installation.Ask(inst.AdminPort, "/RemoteLoginAdmin=Op,pw2"))
@@ -59,8 +50,8 @@ Public Class DapAdminServerTests
     <Fact>
     Public Sub ASecondLoginWithAShorterNameOnTheSameConnectionWorks()
         Using inst As New Installation()
-            AddUser(inst, "LongerName", "secret", 1, "/data/long")
-            AddUser(inst, "Op", "pw1", 2, "/data/op")
+            inst.AddUsers("('LongerName', 'secret', 1, '/data/long')")
+            inst.AddUsers("('Op', 'pw1', 2, '/data/op')")
             inst.Start("DapAdminServer.exe")
             Assert.Equal({"Station1|1|/data/long", "Station1|2|/data/op"},
                          Converse(inst.AdminPort, "/RemoteLoginAdmin=LongerName,secret", "/RemoteLoginAdmin=Op,pw1"))

@@ -4,18 +4,6 @@ Imports System.Net.Sockets
 ''' <summary>DapFtpServer, started as the program starts, serves real FTP clients on its FTP port.</summary>
 Public Class DapFtpServerTests
 
-    ''' <summary>Adds users (rows of UserInfo: name, password, level, folder) to the installation's Up.dll.</summary>
-    Private Shared Sub AddUsers(ByVal inst As Installation, ByVal values As String)
-        Dim info = New ProcessStartInfo("sqlite3", """" & Path.Combine(inst.InstalledDir, "Up.dll") & """") With {
-            .UseShellExecute = False, .RedirectStandardInput = True}
-        Using p = Process.Start(info)
-            p.StandardInput.WriteLine("INSERT INTO UserInfo VALUES " & values & ";")
-            p.StandardInput.Close()
-            p.WaitForExit()
-            Assert.Equal(0, p.ExitCode)
-        End Using
-    End Sub
-
     Private Shared Function StartServer(ByVal inst As Installation) As Process
         Dim server = inst.Start("DapFtpServer.exe")
         Assert.StartsWith("220", Installation.Ask(inst.FtpPort, Nothing))
@@ -53,7 +41,7 @@ Public Class DapFtpServerTests
         Using inst As New Installation()
             Dim folder = Path.Combine(inst.InstalledDir, "Station")
             Directory.CreateDirectory(folder)
-            AddUsers(inst, "('station', 'st3', 3, '" & folder & "')")
+            inst.AddUsers("('station', 'st3', 3, '" & folder & "')")
             StartServer(inst)
             Dim url = "ftp://127.0.0.1:" & inst.FtpPort & "/"
             Dim data = Enumerable.Range(0, 5000).Select(Function(i) CByte(i Mod 251)).ToArray()
@@ -81,7 +69,7 @@ Public Class DapFtpServerTests
     <Fact>
     Public Sub WrongPasswordAndTooLowLevelAreRefused()
         Using inst As New Installation()
-            AddUsers(inst, "('viewer', 'v1', 1, '')")
+            inst.AddUsers("('viewer', 'v1', 1, '')")
             StartServer(inst)
             Dim url = "ftp://127.0.0.1:" & inst.FtpPort & "/"
             Assert.StartsWith("530", Ftp(url, WebRequestMethods.Ftp.PrintWorkingDirectory, "viewer", "wrong").Item1)
@@ -93,7 +81,7 @@ Public Class DapFtpServerTests
     <Fact>
     Public Sub ClientsAtOnceEachGetTheirOwnReplies()
         Using inst As New Installation()
-            AddUsers(inst, "('alpha', 'a2', 2, ''), ('beta', 'b2', 2, '" & Path.Combine(inst.InstalledDir, "Beta") & "')")
+            inst.AddUsers("('alpha', 'a2', 2, ''), ('beta', 'b2', 2, '" & Path.Combine(inst.InstalledDir, "Beta") & "')")
             Directory.CreateDirectory(Path.Combine(inst.InstalledDir, "Beta"))
             Dim server = StartServer(inst)
 

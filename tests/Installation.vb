@@ -45,6 +45,18 @@ Public NotInheritable Class Installation
         Next
     End Sub
 
+    ''' <summary>Adds users (rows of UserInfo: name, password, level, folder) to the installation's Up.dll.</summary>
+    Public Sub AddUsers(ByVal values As String)
+        Dim info = New ProcessStartInfo("sqlite3", """" & Path.Combine(InstalledDir, "Up.dll") & """") With {
+            .UseShellExecute = False, .RedirectStandardInput = True}
+        Using p = Process.Start(info)
+            p.StandardInput.WriteLine("INSERT INTO UserInfo VALUES " & values & ";")
+            p.StandardInput.Close()
+            p.WaitForExit()
+            If p.ExitCode <> 0 Then Throw New Exception("sqlite3 could not add " & values)
+        End Using
+    End Sub
+
     Public Shared Function FreePort() As Integer
         Dim l = New TcpListener(Net.IPAddress.Loopback, 0)
         l.Start()
