@@ -44,6 +44,7 @@ Public Class DapAdminServerTests
             Assert.Equal("Station1|2|/data/op", Installation.Ask(inst.AdminPort, "/RemoteLoginAdmin=Op,pw1"))
             Assert.Equal("PasswordError", Installation.Ask(inst.AdminPort, "/RemoteLoginAdmin=Op,pw2"))
             Assert.Equal("UserError", Installation.Ask(inst.AdminPort, "/RemoteLoginAdmin=Nobody,pw1"))
+            Assert.Equal("ClientData Empty", Installation.Ask(inst.AdminPort, "/RemoteLoginAdmin="))
         End Using
     End Sub
 

@@ -117,6 +117,13 @@ Public NotInheritable Class Installation
         Loop
     End Function
 
+    Private Shared Function RunProcess(ByVal program As String, ByVal args As String) As Integer
+        Using p = Process.Start(New ProcessStartInfo(program, args) With {.UseShellExecute = False})
+            p.WaitForExit()
+            Return p.ExitCode
+        End Using
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each p In Started
             Try
@@ -125,6 +132,12 @@ Public NotInheritable Class Installation
             Catch
             End Try
         Next
+        ' Programs run as children named after them (stubs/procname), and programs started by programs (Shell)
+        ' are not in Started: end every process whose command line names this installation, and wait for them.
+        Dim until = DateTime.Now.AddSeconds(15)
+        While RunProcess("pkill", "-KILL -f """ & Folder & "/""") = 0 AndAlso DateTime.Now < until
+            Threading.Thread.Sleep(200)
+        End While
         Try
             Directory.Delete(Folder, True)
         Catch

@@ -294,7 +294,7 @@ Module Module1
                                 WriteToLogFile(StatusLogFile, str, True)
                             End If
                         Else
-                            Message = "ClientData Empty"
+                            Login = "ClientData Empty"
                         End If
                         If UserLoginData.UserPath = "" Then
                             UserLoginData.UserPath = InstalledDir
