@@ -442,7 +442,8 @@ Partial Module PublicDeclarations
     End Function
 
     ''' <summary>
-    ''' "Local": this station's own FTP server (FtpStationServer ports on 127.0.0.1). "Remote": the
+    ''' "Local": this station's own FTP server (FtpStationServer ports on 127.0.0.1), with the
+    ''' download folder of the relay focused in the main window's relay list. "Remote": the
     ''' station server of the station client settings (FtpStationClient). "ServerRelay": the relay
     ''' selected in the station list (its Tml.txt under InstalledDir).
     ''' </summary>
@@ -475,6 +476,9 @@ Partial Module PublicDeclarations
                 Tdata.DisablePing = "1"
                 Tdata.FtpType = "0"
                 Tdata.RootURL = FtpRootUrl(Tdata.IpAddress, Tdata.FtpPortNumber, "", "")
+                ' The disturbance record dialogs read their files from the focused relay's folder.
+                Dim Relay As TerminalData = Nothing
+                If LV_TmlList.FocusedItem IsNot Nothing AndAlso GetTmlData(LV_TmlList.FocusedItem.Text, Relay) = "OK" Then Tdata.DownloadPath = Relay.DownloadPath
             ElseIf Mode = "Remote" Then
                 If C.CentralSiteActive_Stn <> "1" Then
                     Return "Station Server Login Data not setup in Communication Settings"

@@ -65,6 +65,10 @@ Partial Class frmMain
         Me.TabPage_DirList = New System.Windows.Forms.TabPage()
         Me.ListView_FileList = New System.Windows.Forms.ListView()
         Me.ListView_DistList = New System.Windows.Forms.ListView()
+        Me.DisturbanceToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.GeneralInfoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ChannelInfoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SignalNamesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ListView_EventListMain = New System.Windows.Forms.ListView()
         Me.TreeView_DirList = New System.Windows.Forms.TreeView()
         Me.FolderBrowserDialog1 = New System.Windows.Forms.FolderBrowserDialog()
@@ -183,6 +187,12 @@ Partial Class frmMain
         Me.ListView_DistList.Columns.Add("Fault Type", 80)
         Me.ListView_DistList.Columns.Add("Fault Location", 90)
         Me.ListView_DistList.Columns.Add("File", 180)
+        Me.DisturbanceToolStripMenuItem.Text = "Disturbance"
+        Me.GeneralInfoToolStripMenuItem.Text = "General Info ..."
+        Me.ChannelInfoToolStripMenuItem.Text = "Channel Info ..."
+        Me.SignalNamesToolStripMenuItem.Text = "Signal Names ..."
+        Me.DisturbanceToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GeneralInfoToolStripMenuItem, Me.ChannelInfoToolStripMenuItem, Me.SignalNamesToolStripMenuItem})
+        Me.MenuStrip1.Items.Add(Me.DisturbanceToolStripMenuItem)
         '
         'ListView_EventListMain
         '
@@ -304,6 +314,10 @@ Partial Class frmMain
     Friend WithEvents TabPage_DirList As System.Windows.Forms.TabPage
     Friend WithEvents ListView_FileList As System.Windows.Forms.ListView
     Friend WithEvents ListView_DistList As System.Windows.Forms.ListView
+    Friend WithEvents DisturbanceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GeneralInfoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChannelInfoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SignalNamesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ListView_EventListMain As System.Windows.Forms.ListView
     Friend WithEvents TreeView_DirList As System.Windows.Forms.TreeView
     Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
