@@ -2,7 +2,7 @@ Partial Friend Module PublicDeclarations
 
     ''' <summary>
     ''' Tells the kind of a disturbance record header by its content: "Hdr500" for an REH-style
-    ''' header ("+General!" section, "Key=Value!" lines), "Hdr600" for an XML header ("&lt;generals&gt;").
+    ''' header ("+General!" section, "Key=Value!" lines), "Hdr600" for an XML header ("&lt;?xml", "&lt;generals&gt;").
     ''' A .cff holds its header inside, so it is told apart the same way. HdrType stays "" when the
     ''' content is neither. Returns "OK", "File not found: ..." or an error text.
     ''' </summary>
@@ -18,7 +18,7 @@ Partial Friend Module PublicDeclarations
                     HdrType = "Hdr600"
                     Exit For
                 End If
-                If InStr(Line, "+General!") <> 0 Or InStr(Line, "RecorderId=") <> 0 Then
+                If InStr(Line, "+General!") <> 0 Then
                     HdrType = "Hdr500"
                     Exit For
                 End If

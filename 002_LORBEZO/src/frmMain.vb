@@ -81,6 +81,7 @@ Public Class frmMain
         Try
             ListView_TmlList.Items.Clear()
             ListView_FileList.Items.Clear()
+            ListView_DistList.Items.Clear()
             Dim PrjFile As String = My.Computer.Registry.GetValue(RegKey, "ProjectFilePath", Nothing)
             If PrjFile = "" OrElse Not My.Computer.FileSystem.FileExists(PrjFile) Then
                 Return "File not found: " & PrjFile
