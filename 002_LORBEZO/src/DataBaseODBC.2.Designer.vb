@@ -35,4 +35,28 @@ Partial Class DataBaseODBC
     Friend WithEvents DistanceZone1_5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DistanceZone2_5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DistanceZone3_5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenRemoteRex6xxODBCDatabaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UsersToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DistanceZone5_1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DistanceZone6_1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DistanceZone5_2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DistanceZone4_5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DistanceZone5_5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DistanceZone6_5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PhaseSelection_5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DirectionalImpedance_5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AutomaticSOTF_5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PoleSlip_5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PowerSwingDetection_5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DistanceZone1_6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DistanceZone2_6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DistanceZone3_6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DistanceZone4_6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DistanceZone5_6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DistanceZone6_6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PhaseSelection_6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DirectionalImpedance_6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AutomaticSOTF_6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PoleSlip_6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PowerSwingDetection_6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class

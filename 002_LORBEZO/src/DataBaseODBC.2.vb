@@ -7,12 +7,12 @@ Partial Public Class DataBaseODBC
     ''' <summary>
     ''' Only slots 0, 1 and 10 are read here; each must exist, or the code that reads it throws.
     ''' </summary>
-    Private DataBaseArray() As DataBase_ODBC
+    Private DataBaseArray(10) As DataBase_ODBC
     ''' <summary>
     ''' One adapter is shared by ViewTables and SaveTableData, so Save writes back whatever table
     ''' was viewed last.
     ''' </summary>
-    Private DataAdapter As OdbcDataAdapter
+    Private DataAdapter As New OdbcDataAdapter
     ''' <summary>
     ''' Replaced on every ViewTables call; HasChanges in SaveTableData refers only to the latest
     ''' fill.
@@ -62,9 +62,9 @@ Partial Public Class DataBaseODBC
 
                 Progress.Text = "Getting Table Names ..."
 
-                ' The "Tables" schema collection has one row per table, with its name in the
-                ' TABLE_NAME column.
-                selTable = ODBCConnection.GetSchema("Tables")
+                ' The "Tables" catalog has one row per table, with its name in the TABLE_NAME
+                ' column.
+                selTable = GetTables(ODBCConnection)
 
                 'Save it to an XML file
                 selTable.WriteXml(InstalledDir + "\tbs.xml")

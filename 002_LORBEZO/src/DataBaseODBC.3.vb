@@ -16,7 +16,7 @@ Partial Public Class DataBaseODBC
     ''' number and "ONE". Only the query text says which group to load. A result of "OK" means the
     ''' load worked, and any other result is shown to the user as a warning.
     ''' </summary>
-    Private Sub DistanceZone5_1ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DistanceZone5_1ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DistanceZone5_1ToolStripMenuItem.Click
         Dim Sel_StrSQL As String
         Dim AnsBox As Object
         ' The ObjOid and the group are literals, so this query text never changes at run time. All
@@ -40,7 +40,7 @@ Partial Public Class DataBaseODBC
     ''' <summary>
     ''' Zone 6 pairs the suffix .6 with function number 6, following the same rule as zone 5.
     ''' </summary>
-    Private Sub DistanceZone6_1ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DistanceZone6_1ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DistanceZone6_1ToolStripMenuItem.Click
         Dim Sel_StrSQL As String
         Dim AnsBox As Object
         Sel_StrSQL = "SELECT ObjOid, LineId, SettingGroup, SetValue " _
@@ -220,7 +220,7 @@ Partial Public Class DataBaseODBC
     ''' This group 2 zone 5 handler follows the same pattern as the others, pairing suffix .5 with
     ''' number 5.
     ''' </summary>
-    Private Sub DistanceZone5_2ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DistanceZone5_2ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DistanceZone5_2ToolStripMenuItem.Click
         Dim Sel_StrSQL As String
         Dim AnsBox As Object
         Sel_StrSQL = "SELECT ObjOid, LineId, SettingGroup, SetValue " _

@@ -130,7 +130,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub DistanceZone4_5ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DistanceZone4_5ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DistanceZone4_5ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 4
@@ -144,7 +144,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub DistanceZone5_5ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DistanceZone5_5ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DistanceZone5_5ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 5
@@ -158,7 +158,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub DistanceZone6_5ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DistanceZone6_5ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DistanceZone6_5ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 6
@@ -172,7 +172,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub PhaseSelection_5ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PhaseSelection_5ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PhaseSelection_5ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         ' Integer and Int32 are the same type in VB, so this matches the Int32 indexes of the
@@ -188,7 +188,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub DirectionalImpedance_5ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DirectionalImpedance_5ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DirectionalImpedance_5ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 7
@@ -202,7 +202,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub AutomaticSOTF_5ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub AutomaticSOTF_5ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AutomaticSOTF_5ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 8
@@ -216,7 +216,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub PoleSlip_5ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PoleSlip_5ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PoleSlip_5ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 10
@@ -230,7 +230,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub PowerSwingDetection_5ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PowerSwingDetection_5ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PowerSwingDetection_5ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 0
@@ -244,7 +244,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub DistanceZone1_6ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DistanceZone1_6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DistanceZone1_6ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 1
@@ -258,7 +258,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub DistanceZone2_6ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DistanceZone2_6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DistanceZone2_6ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 2
@@ -272,7 +272,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub DistanceZone3_6ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DistanceZone3_6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DistanceZone3_6ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 3
@@ -286,7 +286,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub DistanceZone4_6ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DistanceZone4_6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DistanceZone4_6ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 4
@@ -300,7 +300,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub DistanceZone5_6ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DistanceZone5_6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DistanceZone5_6ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 5
@@ -314,7 +314,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub DistanceZone6_6ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DistanceZone6_6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DistanceZone6_6ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 6
@@ -328,7 +328,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub PhaseSelection_6ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PhaseSelection_6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PhaseSelection_6ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Integer = 9
@@ -342,7 +342,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub DirectionalImpedance_6ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DirectionalImpedance_6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DirectionalImpedance_6ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 7
@@ -356,7 +356,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub AutomaticSOTF_6ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub AutomaticSOTF_6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AutomaticSOTF_6ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 8
@@ -370,7 +370,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub PoleSlip_6ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PoleSlip_6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PoleSlip_6ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 10
@@ -384,7 +384,7 @@ Partial Public Class DataBaseODBC
             Exit Sub
         End If
     End Sub
-    Private Sub PowerSwingDetection_6ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PowerSwingDetection_6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PowerSwingDetection_6ToolStripMenuItem.Click
         Dim qu As String
         Dim OP As Object
         Dim index As Int32 = 0
@@ -402,7 +402,7 @@ Partial Public Class DataBaseODBC
     ''' Lists the UserInfo table of the local user database through the generic ViewTables path.
     ''' Whatever the search controls showed before is emptied first.
     ''' </summary>
-    Private Sub UsersToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub UsersToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UsersToolStripMenuItem.Click
 
         Dim SelectedTable As String
         Dim conStr As String

@@ -70,14 +70,11 @@ Partial Module PublicDeclarations
         End Try
     End Function
 
-    ''' <summary>The data source's DBQ entry: the relay database that its version list names.</summary>
+    ''' <summary>The data source's DBQ entry: the database DSN at the relay's address.</summary>
     Public Function CreateRegistryDBQ(ByVal DSN As String, ByVal Tdata As TerminalData) As Object
         CreateRegistryDBQ = "OK"
         Try
-            Dim VersionList As RelayVersionList = Nothing
-            Dim Result As Object = ReadRelayVersionListFile(Tdata, VersionList)
-            If Result <> "OK" Then Return Result
-            Return WriteDsnEntry(DSN, "DBQ", VersionList.Database)
+            Return WriteDsnEntry(DSN, "DBQ", "\\" & Tdata.IpAddress & "\" & DSN)
         Catch ex As Exception
             WriteToLogFile(ErrorLogFile, "PublicDeclarations.CreateRegistryDBQ: " & ex.Message, True)
             CreateRegistryDBQ = ex.Message

@@ -42,6 +42,7 @@ Partial Class frmMain
         Me.CalendarToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.EditStationListToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CheckForUpdatesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DataBaseManagerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ViewToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ErrorLogToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.StatusLogToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -98,7 +99,8 @@ Partial Class frmMain
         Me.CalendarToolStripMenuItem.Text = "Calendar ..."
         Me.EditStationListToolStripMenuItem.Text = "Edit Central Station List ..."
         Me.CheckForUpdatesToolStripMenuItem.Text = "Check for Updates ..."
-        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CalendarToolStripMenuItem, Me.EditStationListToolStripMenuItem, Me.CheckForUpdatesToolStripMenuItem})
+        Me.DataBaseManagerToolStripMenuItem.Text = "Database Manager ..."
+        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CalendarToolStripMenuItem, Me.EditStationListToolStripMenuItem, Me.CheckForUpdatesToolStripMenuItem, Me.DataBaseManagerToolStripMenuItem})
         Me.ViewToolStripMenuItem.Text = "View"
         Me.ErrorLogToolStripMenuItem.Text = "Error Log"
         Me.StatusLogToolStripMenuItem.Text = "Status Log"
@@ -281,6 +283,7 @@ Partial Class frmMain
     Friend WithEvents CalendarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EditStationListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CheckForUpdatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DataBaseManagerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ErrorLogToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StatusLogToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
