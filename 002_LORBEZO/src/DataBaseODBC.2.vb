@@ -721,6 +721,8 @@ Partial Public Class DataBaseODBC
                 ' Row i gets parameter i of the chosen function. A grid with more than 501 rows
                 ' throws IndexOutOfRange, which is caught below.
                 For i = 0 To DataGridView1.RowCount - 1
+                    ' The grid's last row is the empty row for new entries: it holds no record.
+                    If DataGridView1.Rows(i).IsNewRow Then Exit For
                     DataGridView1.Rows(i).Cells(0).Value = DistanceProtectionObject(DistanceFunction, i).RealParameterName
                 Next
 
