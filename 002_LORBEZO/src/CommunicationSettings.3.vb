@@ -19,7 +19,7 @@ Partial Public Class CommunicationSettings
                 Exit Sub
             End If
             If InStr(RemoteData, "|") = 0 Then
-                MsgBox(WAnswer, vbExclamation, "Remote Login")
+                MsgBox(RemoteData, vbExclamation, "Remote Login")
                 Exit Sub
             End If
 

@@ -30,6 +30,7 @@ Partial Class frmMain
         Me.AddObjectToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.EditObjectToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.StationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AddStationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AddDialUpStationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AddDialUpProjectToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AddDialUpRelayToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -84,11 +85,12 @@ Partial Class frmMain
         Me.EditObjectToolStripMenuItem.Text = "Edit Object ..."
         Me.ObjectToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AddObjectToolStripMenuItem, Me.EditObjectToolStripMenuItem})
         Me.StationToolStripMenuItem.Text = "Station"
+        Me.AddStationToolStripMenuItem.Text = "Add Station ..."
         Me.AddDialUpStationToolStripMenuItem.Text = "Add Dial-up Station ..."
         Me.AddDialUpProjectToolStripMenuItem.Text = "Add Dial-up Project ..."
         Me.AddDialUpRelayToolStripMenuItem.Text = "Add Dial-up Relay ..."
         Me.RefreshTreeViewCentralToolStripMenuItem.Text = "Refresh Station List"
-        Me.StationToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AddDialUpStationToolStripMenuItem, Me.AddDialUpProjectToolStripMenuItem, Me.AddDialUpRelayToolStripMenuItem, Me.RefreshTreeViewCentralToolStripMenuItem})
+        Me.StationToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AddStationToolStripMenuItem, Me.AddDialUpStationToolStripMenuItem, Me.AddDialUpProjectToolStripMenuItem, Me.AddDialUpRelayToolStripMenuItem, Me.RefreshTreeViewCentralToolStripMenuItem})
         Me.SettingsToolStripMenuItem.Text = "Settings"
         Me.CommunicationSettingsToolStripMenuItem.Text = "Communication Settings ..."
         Me.GeneralSettingsToolStripMenuItem.Text = "General Settings ..."
@@ -269,6 +271,7 @@ Partial Class frmMain
     Friend WithEvents AddObjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EditObjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AddStationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AddDialUpStationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AddDialUpProjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AddDialUpRelayToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

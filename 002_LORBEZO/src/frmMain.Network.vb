@@ -9,8 +9,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Sends "/Func=Data" to the station server of the station client settings (IpAddress and
-    ''' TcpPortNumber under FtpStationClient) and returns its answer in Reply. Returns "OK" or an
-    ''' error text.
+    ''' TcpPortNumber under FtpStationClient) and returns its answer in Reply. A RemoteLogin without
+    ''' Data sends the station client's user and password. Returns "OK" or an error text.
     ''' </summary>
     Public Function RemoteFunctionsClient(ByVal Func As String, ByVal Data As String, ByRef Reply As String) As Object
         RemoteFunctionsClient = "OK"
@@ -23,6 +23,7 @@ Partial Public Class frmMain
             If Central.IpAddress_Stn = "" Or Central.TcpPortNumber_Stn = "" Then
                 Return "Station Server Login Data not setup in Communication Settings"
             End If
+            If Func = "RemoteLogin" And Data = "" Then Data = Central.UserName_Stn & "," & Central.Password_Stn
             Using Client As New TcpClient(Central.IpAddress_Stn, CInt(Central.TcpPortNumber_Stn))
                 Dim Timeout As Integer = 10
                 If IsNumeric(Central.ConnectionTimeout_Stn) Then Timeout = CInt(Central.ConnectionTimeout_Stn)

@@ -186,18 +186,24 @@ Public Class frmMain
     End Sub
 
     Private Sub AddObjectToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddObjectToolStripMenuItem.Click
-        If ListView_ProjectList.FocusedItem Is Nothing Then
+        If StationClientMode() Then
+            If Not StationNodeSelected(2, "Add Object") Then Exit Sub
+        ElseIf ListView_ProjectList.FocusedItem Is Nothing Then
             MsgBox("Select a project first", MsgBoxStyle.Exclamation, "Add Object")
             Exit Sub
+        Else
+            SetCurrentProject(ListView_ProjectList.FocusedItem.Text)
         End If
-        SetCurrentProject(ListView_ProjectList.FocusedItem.Text)
         AddFlag = True
         ShowDialogBox(AddTerminalData)
         Dim Result As Object = FillTmlList()
+        If StationClientMode() Then Result = CentralServerBrowser()
     End Sub
 
     Private Sub EditObjectToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EditObjectToolStripMenuItem.Click, ListView_TmlList.DoubleClick
-        If ListView_TmlList.FocusedItem Is Nothing Then
+        If StationClientMode() Then
+            If Not StationNodeSelected(3, "Edit Object") Then Exit Sub
+        ElseIf ListView_TmlList.FocusedItem Is Nothing Then
             MsgBox("Select an object first", MsgBoxStyle.Exclamation, "Edit Object")
             Exit Sub
         End If
