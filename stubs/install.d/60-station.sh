@@ -5,4 +5,4 @@
 STATION_PORT=${STATION_PORT:-$DAPINIT_PORT}
 regset "$APPKEY\\FtpStationServer" TcpPortNumber "$STATION_PORT"
 regset "$APPKEY\\DapInit" PortNumber "$STATION_PORT"
-echo "station server port: $STATION_PORT"
+DAPINIT_PORT=$STATION_PORT
