@@ -22,7 +22,7 @@ Public Class LorbezoTests
     End Function
 
     ''' <summary>Runs code on an STA thread (forms are made there) and rethrows its failure.</summary>
-    Private Shared Sub Sta(ByVal work As Action)
+    Friend Shared Sub Sta(ByVal work As Action)
         Dim failure As Exception = Nothing
         Dim t = New Thread(Sub()
                                Try
@@ -41,12 +41,12 @@ Public Class LorbezoTests
         Return CType(form.GetType().GetProperty(name, Flags).GetValue(form), T)
     End Function
 
-    Private Shared Function CallForm(ByVal form As Object, ByVal name As String, ParamArray args() As Object) As Object
+    Friend Shared Function CallForm(ByVal form As Object, ByVal name As String, ParamArray args() As Object) As Object
         Return form.GetType().GetMethod(name, Flags).Invoke(form, args)
     End Function
 
     ''' <summary>Calls a PublicDeclarations function; ByRef arguments come back in args.</summary>
-    Private Shared Function CallModule(ByVal name As String, ByVal args() As Object) As Object
+    Friend Shared Function CallModule(ByVal name As String, ByVal args() As Object) As Object
         Return Decl.GetMethod(name, Flags).Invoke(Nothing, args)
     End Function
 
@@ -54,10 +54,10 @@ Public Class LorbezoTests
         Return CStr(record.GetType().GetField(name).GetValue(record))
     End Function
 
-    Private Shared Sub RegSet(ByVal inst As Installation, ByVal name As String, ByVal value As String)
+    Friend Shared Sub RegSet(ByVal inst As Installation, ByVal name As String, ByVal value As String, Optional ByVal subKey As String = "")
         Dim info = New ProcessStartInfo("python3", String.Format("""{0}"" ""{1}"" ""{2}"" ""{3}"" ""{4}""",
             Path.Combine(Installation.Root, "stubs", "regset.py"), inst.Environment("MONO_REGISTRY_PATH"),
-            "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO", name, value)) With {.UseShellExecute = False}
+            "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO" & If(subKey = "", "", "\" & subKey), name, value)) With {.UseShellExecute = False}
         Using p = Process.Start(info)
             p.WaitForExit()
         End Using
