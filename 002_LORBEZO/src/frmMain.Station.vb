@@ -57,4 +57,26 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Users in Station Client Mode edits the station server's Up.dll: a copy in InstalledDir\Tmp,
+    ''' fetched from the station's FTP server before the window opens and sent back after a save.
+    ''' </summary>
+    Private Sub ShowRemoteUsers()
+        Dim Tdata As TerminalData = Nothing
+        Dim Result As Object = GetTmlDataInit("Remote", Tdata)
+        If Result = "OK" Then
+            Tdata.DownloadPath = InstalledDir & "\Tmp"
+            My.Computer.FileSystem.CreateDirectory(Tdata.DownloadPath)
+            Result = Download(Tdata.RootURL & "Up.dll", Tdata)
+        End If
+        If Result <> "OK" Then
+            MsgBox(Result, MsgBoxStyle.Exclamation, "Users")
+            Exit Sub
+        End If
+        Dim Answer As DialogResult = Users.ShowDialog(Me)
+        Me.Enabled = True
+        If Answer = DialogResult.OK Then Result = Upload(Tdata.RootURL & "Up.dll", Tdata.DownloadPath & "\Up.dll", Tdata)
+        If Result <> "OK" Then MsgBox(Result, MsgBoxStyle.Exclamation, "Users")
+    End Sub
+
 End Class

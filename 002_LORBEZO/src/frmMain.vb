@@ -319,7 +319,11 @@ Public Class frmMain
     End Sub
 
     Private Sub UsersToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles UsersToolStripMenuItem.Click
-        ShowDialogBox(Users)
+        If StationClientMode() Then
+            ShowRemoteUsers()
+        Else
+            ShowDialogBox(Users)
+        End If
     End Sub
 
     Private Sub CalendarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CalendarToolStripMenuItem.Click
