@@ -63,6 +63,8 @@ Public Class EditStationList
             TerminalData.ServerModeActive = CentralFtpServer.ServerModeActive
             TerminalData.TransferASCIIDataFormat = CentralFtpServer.TransferASCIIDataFormat
             TerminalData.TmpPath = InstalledDir & "\Tmp"
+            TerminalData.DownloadPath = TerminalData.TmpPath
+            TerminalData.FtpType = CentralFtpServer.FtpType
             TerminalData.RootURL = CentralFtpServer.RootURL
             ' RootURL is joined without adding a separator, so it must end in "/". For example,
             ' RootURL "R/" with UserDirectory "U" gives "R/U/index.htm".
@@ -140,6 +142,7 @@ Public Class EditStationList
             TerminalData.ServerModeActive = CentralFtpServer.ServerModeActive
             TerminalData.TransferASCIIDataFormat = CentralFtpServer.TransferASCIIDataFormat
             TerminalData.TmpPath = InstalledDir & "\Tmp"
+            TerminalData.FtpType = CentralFtpServer.FtpType
             TerminalData.RootURL = CentralFtpServer.RootURL
             If CentralFtpServer.UserDirectory = "" Then
                 UserURL = CentralFtpServer.RootURL

@@ -28,7 +28,7 @@ Public Class SplashScreen1
         UploadDialogInitialDirectory = InstalledDir
         DapVersion = My.Application.Info.Version.ToString
         Version.Text = "Version " & DapVersion
-        For Each Folder As String In New String() {"Project", "ProjectFiles", "Sms", "Remote", StationClientFolder}
+        For Each Folder As String In New String() {"Project", "ProjectFiles", "Sms", "Remote", "Tmp", StationClientFolder}
             My.Computer.FileSystem.CreateDirectory(InstalledDir & "\" & Folder)
         Next
         Timer1.Interval = 100

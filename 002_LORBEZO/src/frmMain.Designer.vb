@@ -34,6 +34,10 @@ Partial Class frmMain
         Me.AddDialUpProjectToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AddDialUpRelayToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RefreshTreeViewCentralToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RefreshDirListToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CreateDirListToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DeleteDirListToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CreateCentralDirectoriesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SettingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CommunicationSettingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GeneralSettingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -88,7 +92,11 @@ Partial Class frmMain
         Me.AddDialUpProjectToolStripMenuItem.Text = "Add Dial-up Project ..."
         Me.AddDialUpRelayToolStripMenuItem.Text = "Add Dial-up Relay ..."
         Me.RefreshTreeViewCentralToolStripMenuItem.Text = "Refresh Station List"
-        Me.StationToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AddDialUpStationToolStripMenuItem, Me.AddDialUpProjectToolStripMenuItem, Me.AddDialUpRelayToolStripMenuItem, Me.RefreshTreeViewCentralToolStripMenuItem})
+        Me.RefreshDirListToolStripMenuItem.Text = "Refresh Server Directories"
+        Me.CreateDirListToolStripMenuItem.Text = "Create Server Directory ..."
+        Me.DeleteDirListToolStripMenuItem.Text = "Delete Server Directory"
+        Me.CreateCentralDirectoriesToolStripMenuItem.Text = "Create Central Directories"
+        Me.StationToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AddDialUpStationToolStripMenuItem, Me.AddDialUpProjectToolStripMenuItem, Me.AddDialUpRelayToolStripMenuItem, Me.RefreshTreeViewCentralToolStripMenuItem, Me.RefreshDirListToolStripMenuItem, Me.CreateDirListToolStripMenuItem, Me.DeleteDirListToolStripMenuItem, Me.CreateCentralDirectoriesToolStripMenuItem})
         Me.SettingsToolStripMenuItem.Text = "Settings"
         Me.CommunicationSettingsToolStripMenuItem.Text = "Communication Settings ..."
         Me.GeneralSettingsToolStripMenuItem.Text = "General Settings ..."
@@ -197,6 +205,7 @@ Partial Class frmMain
         'TreeView_DirList
         '
         Me.TreeView_DirList.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TreeView_DirList.HideSelection = False
         Me.TreeView_DirList.Name = "TreeView_DirList"
         '
         'TabControl1
@@ -273,6 +282,10 @@ Partial Class frmMain
     Friend WithEvents AddDialUpProjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AddDialUpRelayToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RefreshTreeViewCentralToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RefreshDirListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreateDirListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteDirListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreateCentralDirectoriesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CommunicationSettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GeneralSettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -599,7 +599,7 @@ Public Class FTPSession
                         tmpPath = currentPath.Substring(0, currentPath.LastIndexOf("\") + 1)
                     End If
                 End If
-            ElseIf ftpPath.Contains("\") Then
+            ElseIf ftpPath.StartsWith("\") Then   ' a path from the root; "a\b" is below the current folder
                 tmpPath = ftpPath
             Else
                 tmpPath = currentPath & ftpPath
