@@ -54,16 +54,16 @@ Public Class LorbezoTests
         Return CStr(record.GetType().GetField(name).GetValue(record))
     End Function
 
-    Private Shared Sub RegSet(ByVal inst As Installation, ByVal name As String, ByVal value As String)
+    Friend Shared Sub RegSet(ByVal inst As Installation, ByVal name As String, ByVal value As String, Optional ByVal subKey As String = "")
         Dim info = New ProcessStartInfo("python3", String.Format("""{0}"" ""{1}"" ""{2}"" ""{3}"" ""{4}""",
             Path.Combine(Installation.Root, "stubs", "regset.py"), inst.Environment("MONO_REGISTRY_PATH"),
-            "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO", name, value)) With {.UseShellExecute = False}
+            "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO" & subKey, name, value)) With {.UseShellExecute = False}
         Using p = Process.Start(info)
             p.WaitForExit()
         End Using
     End Sub
 
-    Private Shared Sub XDo(ByVal args As String)
+    Friend Shared Sub XDo(ByVal args As String)
         Using p = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
             p.StandardOutput.ReadToEnd()
             p.WaitForExit()
@@ -76,7 +76,7 @@ Public Class LorbezoTests
         XDo(String.Format("search --limit 1 --name ""^{0}"" mousemove --window %1 {1} {2} click 1", title, x, y))
     End Sub
 
-    Private Shared Function WaitFor(ByVal check As Func(Of Boolean)) As Boolean
+    Friend Shared Function WaitFor(ByVal check As Func(Of Boolean)) As Boolean
         Dim until = DateTime.Now.AddSeconds(30)
         While Not check()
             If DateTime.Now > until Then Return False
