@@ -57,7 +57,7 @@ Public Class LorbezoTests
     Friend Shared Sub RegSet(ByVal inst As Installation, ByVal name As String, ByVal value As String, Optional ByVal subKey As String = "")
         Dim info = New ProcessStartInfo("python3", String.Format("""{0}"" ""{1}"" ""{2}"" ""{3}"" ""{4}""",
             Path.Combine(Installation.Root, "stubs", "regset.py"), inst.Environment("MONO_REGISTRY_PATH"),
-            "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO" & If(subKey = "", "", "\" & subKey), name, value)) With {.UseShellExecute = False}
+            "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO" & subKey, name, value)) With {.UseShellExecute = False}
         Using p = Process.Start(info)
             p.WaitForExit()
         End Using

@@ -10,7 +10,7 @@ Public Class StationTests
     Private Shared Function StartServer() As Installation
         Dim inst As New Installation()
         inst.AddUsers("('Operator', 'op pass', 10, '')")
-        LorbezoTests.RegSet(inst, "RunningMode", "4", "FtpStationServer")
+        LorbezoTests.RegSet(inst, "RunningMode", "4", "\FtpStationServer")
         Directory.CreateDirectory(Path.Combine(inst.InstalledDir, "Project", "Alpha"))
         File.WriteAllText(Path.Combine(inst.InstalledDir, "ProjectFiles", "ProjectList.txt"), "Alpha" & vbCrLf)
         File.WriteAllText(Path.Combine(inst.InstalledDir, "ProjectFiles", "Alpha.dap"), "")
