@@ -22,7 +22,7 @@ Public Class LorbezoTests
     End Function
 
     ''' <summary>Runs code on an STA thread (forms are made there) and rethrows its failure.</summary>
-    Private Shared Sub Sta(ByVal work As Action)
+    Friend Shared Sub Sta(ByVal work As Action)
         Dim failure As Exception = Nothing
         Dim t = New Thread(Sub()
                                Try
@@ -37,11 +37,11 @@ Public Class LorbezoTests
         If failure IsNot Nothing Then Throw New Exception(failure.ToString())
     End Sub
 
-    Private Shared Function Ctl(Of T)(ByVal form As Object, ByVal name As String) As T
+    Friend Shared Function Ctl(Of T)(ByVal form As Object, ByVal name As String) As T
         Return CType(form.GetType().GetProperty(name, Flags).GetValue(form), T)
     End Function
 
-    Private Shared Function CallForm(ByVal form As Object, ByVal name As String, ParamArray args() As Object) As Object
+    Friend Shared Function CallForm(ByVal form As Object, ByVal name As String, ParamArray args() As Object) As Object
         Return form.GetType().GetMethod(name, Flags).Invoke(form, args)
     End Function
 

@@ -99,6 +99,9 @@ Partial Class frmMain
         Me.EditStationListToolStripMenuItem.Text = "Edit Central Station List ..."
         Me.CheckForUpdatesToolStripMenuItem.Text = "Check for Updates ..."
         Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CalendarToolStripMenuItem, Me.EditStationListToolStripMenuItem, Me.CheckForUpdatesToolStripMenuItem})
+        Me.RelayCharacteristicToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RelayCharacteristicToolStripMenuItem.Text = "Distance Protection Characteristic ..."
+        Me.ToolsToolStripMenuItem.DropDownItems.Add(Me.RelayCharacteristicToolStripMenuItem)
         Me.ViewToolStripMenuItem.Text = "View"
         Me.ErrorLogToolStripMenuItem.Text = "Error Log"
         Me.StatusLogToolStripMenuItem.Text = "Status Log"
@@ -308,4 +311,5 @@ Partial Class frmMain
     Friend WithEvents TreeView_DirList As System.Windows.Forms.TreeView
     Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents RelayCharacteristicToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class

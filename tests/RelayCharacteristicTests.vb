@@ -1,0 +1,168 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' LORBEZO's distance-protection window (RelayCharacteristic) in-process: complex arithmetic, a
+''' relay's settings file read into the window and drawn, redrawing on edits, pan/zoom/home, the
+''' channel configuration. The window is the program's own default instance, opened in running
+''' mode 4 with an installed folder of the test's own.
+''' </summary>
+Public Class RelayCharacteristicTests
+    Private Shared ReadOnly App As Assembly = GetType(LORBEZO.frmMain).Assembly
+    Private Shared ReadOnly Decl As Type = App.GetType("LORBEZO.PublicDeclarations")
+    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+    Private Shared ReadOnly Data As String = Path.Combine(Installation.Root, "tests", "data", "relaychar")
+
+    ''' <summary>A default instance of the program (My.Forms), made on the calling thread.</summary>
+    Private Shared Function DefaultForm(ByVal name As String) As Form
+        Dim forms = App.GetType("LORBEZO.My.MyProject").GetProperty("Forms", Flags).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty(name, Flags).GetValue(forms), Form)
+    End Function
+
+    ''' <summary>
+    ''' An installed folder with project Alpha and relay R1 (REL670) downloading into its folder;
+    ''' returns the relay folder. Paths are joined with "\" as the program joins them (without
+    ''' MONO_IOMAP those are plain names of this process's file system).
+    ''' </summary>
+    Private Shared Function Install() As String
+        Dim dir = Path.Combine(Path.GetTempPath(), "relaychar-" & Guid.NewGuid().ToString("N"))
+        Dim relay = Path.Combine(dir & "\Project\Alpha", "R1")
+        Directory.CreateDirectory(relay)
+        For Each tml In {relay & "\Tml.txt", dir & "\Project\Alpha\R1\Tml.txt"}
+            File.WriteAllText(tml, "TerminalName=R1" & vbCrLf & "TerminalType=REL670" & vbCrLf & "DownloadPath=" & relay & vbCrLf)
+        Next
+        Decl.GetField("InstalledDir", Flags).SetValue(Nothing, dir)
+        My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO\FtpStationServer", "RunningMode", "4")
+        My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO\FtpStationServer", "StationNameLocal", "Station1")
+        Return relay
+    End Function
+
+    ''' <summary>The window, opened, with Line1.dpc read and the static zones drawn.</summary>
+    Private Shared Function OpenWithSettings() As Form
+        Install()
+        Dim form = DefaultForm("RelayCharacteristic")
+        form.Show()
+        Assert.Equal("OK", LorbezoTests.CallForm(form, "ReadDapCalcInputData", Path.Combine(Data, "Line1.dpc"), ""))
+        LorbezoTests.Ctl(Of CheckBox)(form, "CheckBox_PlotStaticCharacteristic").Enabled = True
+        LorbezoTests.Ctl(Of CheckBox)(form, "CheckBox_PlotStaticCharacteristic").Checked = True
+        Return form
+    End Function
+
+    ''' <summary>The box around the characteristic's (purple) pixels of the plot.</summary>
+    Private Shared Function Characteristic(ByVal form As Form) As Rectangle
+        Dim image = CType(form.GetType().GetField("PlotImage", Flags).GetValue(form), Bitmap)
+        Dim left = Integer.MaxValue, top = Integer.MaxValue, right = -1, bottom = -1
+        For y = 0 To image.Height - 1
+            For x = 0 To image.Width - 1
+                Dim c = image.GetPixel(x, y)
+                If c.R > c.G + 60 AndAlso c.B > c.G + 60 Then
+                    left = Math.Min(left, x) : right = Math.Max(right, x)
+                    top = Math.Min(top, y) : bottom = Math.Max(bottom, y)
+                End If
+            Next
+        Next
+        If right < 0 Then Return Rectangle.Empty
+        Return Rectangle.FromLTRB(left, top, right, bottom)
+    End Function
+
+    ''' <summary>Runs a scenario on an STA thread and closes every window it left open.</summary>
+    Private Shared Sub Scenario(ByVal work As Action)
+        LorbezoTests.Sta(Sub()
+                             Try
+                                 work()
+                             Finally
+                                 For Each open In Application.OpenForms.Cast(Of Form)().ToArray()
+                                     open.Dispose()
+                                 Next
+                             End Try
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ComplexNumbersAddSubtractMultiplyAndDivide()
+        Dim complex = Decl.GetNestedType("ComplexNumber")
+        Dim a = Activator.CreateInstance(complex, 3.0, 4.0)
+        Dim b = Activator.CreateInstance(complex, 5.0, -2.0)
+        Dim Result = Function(op As String) complex.GetMethod(op).Invoke(Nothing, {a, b})
+        Assert.Equal("8+2i", Result("op_Addition").ToString())
+        Assert.Equal("-2+6i", Result("op_Subtraction").ToString())
+        Assert.Equal("23+14i", Result("op_Multiply").ToString())
+        Dim quotient = Result("op_Division")
+        Assert.Equal(7 / 29, CDbl(complex.GetField("Real").GetValue(quotient)), 12)
+        Assert.Equal(26 / 29, CDbl(complex.GetField("Imaginary").GetValue(quotient)), 12)
+    End Sub
+
+    <Fact>
+    Public Sub ASettingsFileFillsTheZonesAndTheirCharacteristicIsDrawn()
+        Scenario(Sub()
+                             Dim form = OpenWithSettings()
+                             Assert.Equal("16.", LorbezoTests.Ctl(Of TextBox)(form, "TextBox_DistanceZone1X1").Text)
+                             Assert.Equal("60.", LorbezoTests.Ctl(Of TextBox)(form, "TextBox_DistanceZone5X1").Text)
+                             Assert.Equal("80.0", LorbezoTests.Ctl(Of TextBox)(form, "TextBox_Z1perCentZone1").Text)
+                             Assert.Equal("OK", LorbezoTests.CallForm(form, "Plot", ""))
+                             Dim zone = Characteristic(form)
+                             Assert.False(zone.IsEmpty)
+                             ' X1 16 ohm of |Z1L| 20.4 ohm is 0.78 of the half width per unit above the R axis.
+                             Dim width = LorbezoTests.Ctl(Of GroupBox)(form, "GroupBox_Plot").Width
+                             Dim height = LorbezoTests.Ctl(Of GroupBox)(form, "GroupBox_Plot").Height
+                             Assert.InRange(height * 0.65 - zone.Top, width / 2 * 0.78 - 4, width / 2 * 0.78 + 4)
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChangingAZoneReachRedrawsIt()
+        Scenario(Sub()
+                             Dim form = OpenWithSettings()
+                             Dim before = Characteristic(form)
+                             LorbezoTests.Ctl(Of TextBox)(form, "TextBox_DistanceZone1X1").Text = "8."
+                             Assert.Equal("40.0", LorbezoTests.Ctl(Of TextBox)(form, "TextBox_Z1perCentZone1").Text)
+                             Dim after = Characteristic(form)
+                             Assert.InRange(after.Top - before.Top, before.Height / 3, before.Height)
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ZoomInEnlargesThePlotAndHomeRestoresIt()
+        Scenario(Sub()
+                             Dim form = OpenWithSettings()
+                             Dim home = Characteristic(form)
+                             LorbezoTests.Ctl(Of Button)(form, "Button_ZoomIn").PerformClick()
+                             Dim zoomed = Characteristic(form)
+                             Assert.True(zoomed.Width > home.Width * 1.3 And zoomed.Height >= home.Height - 5, home.ToString() & " zoomed " & zoomed.ToString())
+                             LorbezoTests.Ctl(Of Button)(form, "Button_Home").PerformClick()
+                             Assert.Equal(home, Characteristic(form))
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AMissingSettingsFileIsReported()
+        Scenario(Sub()
+                             Install()
+                             Dim form = DefaultForm("RelayCharacteristic")
+                             form.Show()
+                             Dim missing = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".dpc")
+                             Assert.Equal("File not found: " & missing, LorbezoTests.CallForm(form, "ReadDapCalcInputData", missing, ""))
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheChannelConfigurationIsSavedInTheRelaysFolder()
+        Scenario(Sub()
+                             Dim relay = Install()
+                             Dim form = DefaultForm("RelayCharacteristic")
+                             form.Show()
+                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_ProjectList").Items.Add("Alpha")
+                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_ProjectList").SelectedIndex = 0
+                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_RelayObjectList").SelectedItem = "R1"
+                             Dim dialog = DefaultForm("ChannelConfiguration")
+                             dialog.Show()
+                             LorbezoTests.Ctl(Of TextBox)(dialog, "TextBox_AnalogueChannelPhaseConfig").Text = "5, 6, 7, 1, 2, 3, 4"
+                             LorbezoTests.Ctl(Of CheckBox)(dialog, "CheckBox_ActivateImpedanceChannelLimit").Checked = True
+                             LorbezoTests.Ctl(Of TextBox)(dialog, "TextBox_BinaryChannelTripSignals").Text = "3,5"
+                             LorbezoTests.Ctl(Of Button)(dialog, "Button_OK").PerformClick()
+                             Assert.Equal({"AnalogueChannelPhaseConfig=5,6,7,1,2,3,4", "ActivateImpedanceChannelLimit=1", "BinaryChannelTripSignals=3,5"},
+                                          File.ReadAllLines(relay & "\ChannelConfig.txt"))
+                         End Sub)
+    End Sub
+End Class
