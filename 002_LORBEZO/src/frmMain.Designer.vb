@@ -48,6 +48,7 @@ Partial Class frmMain
         Me.EditStationListToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CheckForUpdatesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DataBaseManagerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RelayCharacteristicToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ViewToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ErrorLogToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.StatusLogToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -114,7 +115,8 @@ Partial Class frmMain
         Me.EditStationListToolStripMenuItem.Text = "Edit Central Station List ..."
         Me.CheckForUpdatesToolStripMenuItem.Text = "Check for Updates ..."
         Me.DataBaseManagerToolStripMenuItem.Text = "Database Manager ..."
-        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CalendarToolStripMenuItem, Me.EditStationListToolStripMenuItem, Me.CheckForUpdatesToolStripMenuItem, Me.DataBaseManagerToolStripMenuItem})
+        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CalendarToolStripMenuItem, Me.EditStationListToolStripMenuItem, Me.CheckForUpdatesToolStripMenuItem, Me.DataBaseManagerToolStripMenuItem, Me.RelayCharacteristicToolStripMenuItem})
+        Me.RelayCharacteristicToolStripMenuItem.Text = "Distance Protection Characteristic ..."
         Me.ViewToolStripMenuItem.Text = "View"
         Me.ErrorLogToolStripMenuItem.Text = "Error Log"
         Me.StatusLogToolStripMenuItem.Text = "Status Log"
@@ -341,4 +343,5 @@ Partial Class frmMain
     Friend WithEvents TreeView_DirList As System.Windows.Forms.TreeView
     Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents RelayCharacteristicToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class
