@@ -6,9 +6,8 @@ Public Class AddProjectData
 
         ' Needs a focused item in the main list, or FocusedItem is Nothing and this line throws.
         ProjectName = frmMain.ListView_ProjectList.FocusedItem.Text
-        ' In a ListView, SubItems(0) is the item's own text, so both boxes start with the project
-        ' name.
-        Text = frmMain.ListView_ProjectList.FocusedItem.SubItems(0).Text
+        ' The project list's second column, SubItems(1), holds the project's additional text.
+        Text = frmMain.ListView_ProjectList.FocusedItem.SubItems(1).Text
 
         TextBox_PrjName.Text = ProjectName
         TextBox_AdditionalText.Text = Text

@@ -15,6 +15,8 @@ Public Class Users
         End If
 
         DataGridView1.Sort(DataGridView1.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
+        ' Mono's DataGridView raises no RowsAdded for the rows of its data source.
+        ResizeDataGridView()
 
     End Sub
     Private WithEvents AddUserPath As New ToolStripMenuItem
@@ -74,6 +76,14 @@ Public Class Users
 
     End Sub
 
+    Private Sub DataGridView1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDown
+
+        ' A click into the grid's new row adds the row through the BindingSource, as the
+        ' BindingNavigator does: Mono's DataGridView adds it several times over.
+        If DataGridView1.HitTest(e.X, e.Y).RowIndex = DataGridView1.NewRowIndex Then BindingSource1.AddNew()
+
+    End Sub
+
     Private Sub DataGridView1_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles DataGridView1.RowsAdded
 
         ResizeDataGridView()
@@ -116,6 +126,13 @@ Public Class Users
             End If
 
             Me.Validate()
+            ' Mono's ContainerControl.Validate does nothing: the grid's edit is committed here, and the
+            ' grid's rows are made anew, as Mono's grid shows a committed new row twice.
+            DataGridView1.EndEdit()
+            BindingSource1.EndEdit()
+            BindingSource1.MoveFirst()
+            BindingSource1.ResetBindings(False)
+            ResizeDataGridView()
 
             'TABLE STRUCTURE AND DATA
             If DataGridView1.RowCount = 0 Then
