@@ -63,7 +63,7 @@ Public Class LorbezoTests
         End Using
     End Sub
 
-    Private Shared Sub XDo(ByVal args As String)
+    Friend Shared Sub XDo(ByVal args As String)
         Using p = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
             p.StandardOutput.ReadToEnd()
             p.WaitForExit()
@@ -72,11 +72,11 @@ Public Class LorbezoTests
     End Sub
 
     ''' <summary>Clicks at a point of the top-level window whose title starts with title.</summary>
-    Private Shared Sub ClickIn(ByVal title As String, ByVal x As Integer, ByVal y As Integer)
+    Friend Shared Sub ClickIn(ByVal title As String, ByVal x As Integer, ByVal y As Integer)
         XDo(String.Format("search --limit 1 --name ""^{0}"" mousemove --window %1 {1} {2} click 1", title, x, y))
     End Sub
 
-    Private Shared Function WaitFor(ByVal check As Func(Of Boolean)) As Boolean
+    Friend Shared Function WaitFor(ByVal check As Func(Of Boolean)) As Boolean
         Dim until = DateTime.Now.AddSeconds(30)
         While Not check()
             If DateTime.Now > until Then Return False
@@ -100,7 +100,7 @@ Public Class LorbezoTests
             Directory.CreateDirectory(Path.Combine(dir, "Project", "Alpha", "R1"))
             File.WriteAllText(Path.Combine(dir, "ProjectFiles", "ProjectList.txt"), "Alpha" & vbCrLf)
             File.WriteAllText(Path.Combine(dir, "ProjectFiles", "Alpha.dap"), "R1" & vbCrLf)
-            File.WriteAllText(Path.Combine(dir, "Project", "Alpha", "Prj.txt"), "ProjectName=Alpha" & vbCrLf & "AdditionalText=" & vbCrLf & "CheckedItem=0" & vbCrLf)
+            File.WriteAllText(Path.Combine(dir, "Project", "Alpha", "Prj.txt"), "ProjectName=Alpha" & vbCrLf & "AdditionalText=Feeder bay" & vbCrLf & "CheckedItem=0" & vbCrLf)
             File.WriteAllText(Path.Combine(dir, "Project", "Alpha", "R1", "Tml.txt"),
                 "TerminalName=R1" & vbCrLf & "TerminalType=REL670" & vbCrLf & "DownloadPath=" & dir & "\Project\Alpha\R1" & vbCrLf)
             RegSet(inst, "ProjectName", "Alpha")
@@ -123,6 +123,7 @@ Public Class LorbezoTests
             Assert.True(File.Exists(Path.Combine(dir, "ProjectFiles", "Beta.dap")))
             Assert.Equal("Beta", File.ReadAllText(Path.Combine(dir, "ProjectFiles", "ProjectList.txt")).Trim())
             Assert.Contains("ProjectName=Beta", File.ReadAllText(Path.Combine(dir, "Project", "Beta", "Prj.txt")))
+            Assert.Contains("AdditionalText=Feeder bay" & vbLf, File.ReadAllText(Path.Combine(dir, "Project", "Beta", "Prj.txt")))
             Assert.Contains("DownloadPath=" & dir & "\Project\Beta\R1", File.ReadAllText(Path.Combine(dir, "Project", "Beta", "R1", "Tml.txt")))
         End Using
     End Sub
