@@ -79,8 +79,20 @@ Public Class Users
     Private Sub DataGridView1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDown
 
         ' A click into the grid's new row adds the row through the BindingSource, as the
-        ' BindingNavigator does: Mono's DataGridView adds it several times over.
-        If DataGridView1.HitTest(e.X, e.Y).RowIndex = DataGridView1.NewRowIndex Then BindingSource1.AddNew()
+        ' BindingNavigator does: Mono's DataGridView adds it several times over, and raises no RowsAdded.
+        If DataGridView1.HitTest(e.X, e.Y).RowIndex = DataGridView1.NewRowIndex Then
+            BindingSource1.AddNew()
+            ResizeDataGridView()
+        End If
+
+    End Sub
+
+    Private Sub BindingSource1_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs) Handles BindingSource1.ListChanged
+
+        ' Mono's DataGridView shows a committed new row a second time, as a blank row past the list's end.
+        If e.ListChangedType = System.ComponentModel.ListChangedType.ItemAdded AndAlso DataGridView1.Rows.Count > BindingSource1.Count + 1 Then
+            DataGridView1.Rows.RemoveAt(BindingSource1.Count)
+        End If
 
     End Sub
 
@@ -126,13 +138,9 @@ Public Class Users
             End If
 
             Me.Validate()
-            ' Mono's ContainerControl.Validate does nothing: the grid's edit is committed here, and the
-            ' grid's rows are made anew, as Mono's grid shows a committed new row twice.
+            ' Mono's ContainerControl.Validate does nothing: the grid's edit is committed here.
             DataGridView1.EndEdit()
             BindingSource1.EndEdit()
-            BindingSource1.MoveFirst()
-            BindingSource1.ResetBindings(False)
-            ResizeDataGridView()
 
             'TABLE STRUCTURE AND DATA
             If DataGridView1.RowCount = 0 Then
