@@ -100,7 +100,7 @@ Public Class LorbezoTests
             Directory.CreateDirectory(Path.Combine(dir, "Project", "Alpha", "R1"))
             File.WriteAllText(Path.Combine(dir, "ProjectFiles", "ProjectList.txt"), "Alpha" & vbCrLf)
             File.WriteAllText(Path.Combine(dir, "ProjectFiles", "Alpha.dap"), "R1" & vbCrLf)
-            File.WriteAllText(Path.Combine(dir, "Project", "Alpha", "Prj.txt"), "ProjectName=Alpha" & vbCrLf & "AdditionalText=" & vbCrLf & "CheckedItem=0" & vbCrLf)
+            File.WriteAllText(Path.Combine(dir, "Project", "Alpha", "Prj.txt"), "ProjectName=Alpha" & vbCrLf & "AdditionalText=Feeder bay" & vbCrLf & "CheckedItem=0" & vbCrLf)
             File.WriteAllText(Path.Combine(dir, "Project", "Alpha", "R1", "Tml.txt"),
                 "TerminalName=R1" & vbCrLf & "TerminalType=REL670" & vbCrLf & "DownloadPath=" & dir & "\Project\Alpha\R1" & vbCrLf)
             RegSet(inst, "ProjectName", "Alpha")
@@ -123,6 +123,7 @@ Public Class LorbezoTests
             Assert.True(File.Exists(Path.Combine(dir, "ProjectFiles", "Beta.dap")))
             Assert.Equal("Beta", File.ReadAllText(Path.Combine(dir, "ProjectFiles", "ProjectList.txt")).Trim())
             Assert.Contains("ProjectName=Beta", File.ReadAllText(Path.Combine(dir, "Project", "Beta", "Prj.txt")))
+            Assert.Contains("AdditionalText=Feeder bay" & vbLf, File.ReadAllText(Path.Combine(dir, "Project", "Beta", "Prj.txt")))
             Assert.Contains("DownloadPath=" & dir & "\Project\Beta\R1", File.ReadAllText(Path.Combine(dir, "Project", "Beta", "R1", "Tml.txt")))
         End Using
     End Sub

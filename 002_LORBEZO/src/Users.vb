@@ -15,6 +15,8 @@ Public Class Users
         End If
 
         DataGridView1.Sort(DataGridView1.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
+        ' Mono's DataGridView raises no RowsAdded for the rows of its data source.
+        ResizeDataGridView()
 
     End Sub
     Private WithEvents AddUserPath As New ToolStripMenuItem
@@ -74,6 +76,26 @@ Public Class Users
 
     End Sub
 
+    Private Sub DataGridView1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDown
+
+        ' A click into the grid's new row adds the row through the BindingSource, as the
+        ' BindingNavigator does: Mono's DataGridView adds it several times over, and raises no RowsAdded.
+        If DataGridView1.HitTest(e.X, e.Y).RowIndex = DataGridView1.NewRowIndex Then
+            BindingSource1.AddNew()
+            ResizeDataGridView()
+        End If
+
+    End Sub
+
+    Private Sub BindingSource1_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs) Handles BindingSource1.ListChanged
+
+        ' Mono's DataGridView shows a committed new row a second time, as a blank row past the list's end.
+        If e.ListChangedType = System.ComponentModel.ListChangedType.ItemAdded AndAlso DataGridView1.Rows.Count > BindingSource1.Count + 1 Then
+            DataGridView1.Rows.RemoveAt(BindingSource1.Count)
+        End If
+
+    End Sub
+
     Private Sub DataGridView1_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles DataGridView1.RowsAdded
 
         ResizeDataGridView()
@@ -116,6 +138,9 @@ Public Class Users
             End If
 
             Me.Validate()
+            ' Mono's ContainerControl.Validate does nothing: the grid's edit is committed here.
+            DataGridView1.EndEdit()
+            BindingSource1.EndEdit()
 
             'TABLE STRUCTURE AND DATA
             If DataGridView1.RowCount = 0 Then
