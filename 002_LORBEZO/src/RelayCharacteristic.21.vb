@@ -315,11 +315,10 @@ Partial Public Class RelayCharacteristic
                     TempArray(Index) = Temp(I)
                 End If
             Next
-            ' SelectedItem only changes when the value equals an item already in the list. So
-            ' "10.0" does not select an item "10", and an unmatched value keeps the previous
-            ' selection without raising an error.
-            Me.ComboBox_RFMax.SelectedItem = Trim(TempArray(0))
-            Me.ComboBox_RFStep.SelectedItem = Trim(TempArray(1))
+            ' The writer puts a point after each value ("100."), which is dropped so the value
+            ' equals the list item ("100").
+            Me.ComboBox_RFMax.SelectedItem = Trim(TempArray(0)).TrimEnd("."c)
+            Me.ComboBox_RFStep.SelectedItem = Trim(TempArray(1)).TrimEnd("."c)
 
             Result = ReadFile(FileName, "=", "LF", KeyString, "Txt")
             If Result <> "OK" Then
@@ -334,9 +333,9 @@ Partial Public Class RelayCharacteristic
                 End If
             Next
             ' LF is ordered max, min, step, while RF above has only max then step.
-            Me.ComboBox_LFMax.SelectedItem = Trim(TempArray(0))
-            Me.ComboBox_LFMin.SelectedItem = Trim(TempArray(1))
-            Me.ComboBox_LFStep.SelectedItem = Trim(TempArray(2))
+            Me.ComboBox_LFMax.SelectedItem = Trim(TempArray(0)).TrimEnd("."c)
+            Me.ComboBox_LFMin.SelectedItem = Trim(TempArray(1)).TrimEnd("."c)
+            Me.ComboBox_LFStep.SelectedItem = Trim(TempArray(2)).TrimEnd("."c)
 
             ' From here on the keys are passed with their trailing "=", unlike the keys from SA to
             ' LF above. Keep the exact text when adding keys in this group.

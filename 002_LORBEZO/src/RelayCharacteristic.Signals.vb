@@ -258,48 +258,31 @@ Partial Public Class RelayCharacteristic
     End Function
 
     ''' <summary>
-    ''' Fills a list from the calculator's Data.out (DapCalc folder), whose sections start with a
-    ''' line "Impedance n", "VoltageCurrent n" or "Load n" and hold n comma-separated lines:
-    ''' Impedance: relay (A/B), LF %, RF ohm, R and X of U/(I+KN·IN), R and X of U/I (p.u. of Z1L);
-    ''' VoltageCurrent: relay, LF, RF, then magnitude and angle of UL1..UL3 (kV), IL1..IL3 and IN
-    ''' (kA); Load: EA, EB (kV), angle (deg), UA and UB magnitude and angle (kV), S, P, Q, IL
-    ''' magnitude and angle (kA), ZLA and ZLB R and X (p.u.). "RMSfaultImpedance" sets the power
-    ''' system's EA, EB and S from the record of HdrFile (its RMS voltage and current before the fault).
+    ''' Fills a list from the calculator's Data.out (DapCalc folder): its sections "[Impedance]",
+    ''' "[VoltageCurrent]" and "[Load]" hold tab-separated rows whose cells go into the columns of
+    ''' ListView_Impedance, ListView_VoltageCurrent and ListView_Load in order. "RMSfaultImpedance"
+    ''' sets the power system's EA, EB and S from the record of HdrFile (its first cycle).
     ''' </summary>
     Private Function ReadCalculatedData(ByVal DataType As String, ByVal HdrFile As String) As Object
         Try
             If DataType = "RMSfaultImpedance" Then Return PrefaultPower(HdrFile)
             Dim FileName As String = InstalledDir & "\DapCalc\Data.out"
             If Not File.Exists(FileName) Then Return "File not found: " & FileName
-            Dim Lines() As String = File.ReadAllLines(FileName)
             Dim List As ListView = ListView_Impedance
             If DataType = "VoltageCurrent" Then List = ListView_VoltageCurrent
             If DataType = "Load" Then List = ListView_Load
             List.Items.Clear()
-            For i As Integer = 0 To Lines.Length - 1
-                Dim Head() As String = Split(Trim(Lines(i)), " ")
-                If Head(0) <> DataType Or Head.Length < 2 Then Continue For
-                For r As Integer = 1 To CInt(Head(Head.Length - 1))
-                    Dim V() As String = Split(Lines(i + r), ",")
-                    For f As Integer = 0 To V.Length - 1
-                        V(f) = Trim(V(f))
+            Dim InSection As Boolean = False
+            For Each Line As String In File.ReadAllLines(FileName)
+                If Line.StartsWith("[") Then
+                    InSection = (Line.Trim = "[" & DataType & "]")
+                ElseIf InSection And Line.Trim <> "" Then
+                    Dim Cells() As String = Split(Line, vbTab)
+                    Dim Item As ListViewItem = List.Items.Add(Cells(0))
+                    For c As Integer = 1 To Cells.Length - 1
+                        Item.SubItems.Add(Cells(c))
                     Next
-                    Dim Item As ListViewItem
-                    If DataType = "Load" Then
-                        Item = List.Items.Add(V(0))
-                        For Each Cell As String In New String() {V(1), V(2), V(3) & ", " & V(4), V(5) & ", " & V(6), V(7), V(8), V(9), V(10) & ", " & V(11), V(12) & ", " & V(13), V(14) & ", " & V(15)}
-                            Item.SubItems.Add(Cell)
-                        Next
-                    Else
-                        Item = List.Items.Add(V(0))
-                        Item.SubItems.Add(V(1))
-                        Item.SubItems.Add(V(2))
-                        For f As Integer = 3 To V.Length - 2 Step 2
-                            Item.SubItems.Add(V(f) & ", " & V(f + 1))
-                        Next
-                    End If
-                Next
-                Exit For
+                End If
             Next
             If List.Items.Count = 0 Then Return "No " & DataType & " data in " & FileName
         Catch ex As Exception
