@@ -165,4 +165,61 @@ Public Class RelayCharacteristicTests
                                           File.ReadAllLines(relay & "\ChannelConfig.txt"))
                          End Sub)
     End Sub
+
+    ''' <summary>A copy of a made-up record (and its channel configuration) in a folder of its own.</summary>
+    Private Shared Function Record(ByVal name As String, ByVal channels As String) As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "relaychar-record-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        For Each ext In {".cfg", ".dat", ".hdr"}
+            File.Copy(Path.Combine(Data, name & ext), Path.Combine(folder, name & ext))
+        Next
+        ' ChannelConfig.txt beside the record, joined as the program joins it
+        File.WriteAllText(folder & "\ChannelConfig.txt", "AnalogueChannelPhaseConfig=" & channels & vbCrLf & "ActivateImpedanceChannelLimit=0" & vbCrLf)
+        Return Path.Combine(folder, name & ".hdr")
+    End Function
+
+    <Fact>
+    Public Sub AOneCycleDFTOfASineGivesItsMagnitudeAndAngle()
+        Scenario(Sub()
+                     Dim form = OpenWithSettings()
+                     Dim samples(25, 10000) As Double
+                     For n = 0 To 199
+                         ' 100 kV RMS at 30 degrees, 20 samples a cycle
+                         samples(0, n) = 100000 * Math.Sqrt(2) * Math.Cos(2 * Math.PI * n / 20 + Math.PI / 6)
+                         For c = 1 To 6
+                             samples(c, n) = 1000 * Math.Cos(2 * Math.PI * n / 20 - c)
+                         Next
+                     Next
+                     Assert.Equal("OK", LorbezoTests.CallForm(form, "CreateDFTSamples", samples, 59, "Normal", "Manual"))
+                     ' window 0 is the cycle of samples 40 to 59, which starts at the phase of sample 0
+                     Dim phasor = LorbezoTests.Ctl(Of ListView)(form, "ListView_VoltageCurrentDFT").Items(0).SubItems(1).Text
+                     Assert.Equal("86.6, 50.0", phasor)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheFaultOfARecordIsLocatedWhereItWasMade()
+        For Each name In {"Fault1", "Fault1b"}
+            Dim hdr = Record(name, "1,2,3,4,5,6,7")
+            Scenario(Sub()
+                         Dim form = OpenWithSettings()
+                         Assert.Equal("OK", LorbezoTests.CallForm(form, "ReadOperationData", hdr, "Normal", "Manual"))
+                         Dim args = New Object() {"R1", hdr, "", "", "CalcFaultLocRMS", "Manual"}
+                         Assert.Equal("OK", form.GetType().GetMethod("CalculateFaultLocation", Flags).Invoke(form, args))
+                         ' made at 40 % of the line with no fault resistance
+                         Assert.InRange(CDbl(Val(args(2))), 39.0, 41.0)
+                         Assert.InRange(CDbl(Val(args(3))), -0.5, 0.5)
+                     End Sub)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ARecordWithoutTheConfiguredChannelsIsReported()
+        Dim hdr = Record("Fault1", "1,2,3,4,5,6,7,8,9,10")
+        Scenario(Sub()
+                     Dim form = OpenWithSettings()
+                     Assert.Equal("Channel Configuration File must be updated !" & vbNewLine & " Click Configuration/Channel Configuration to update the file.",
+                                  LorbezoTests.CallForm(form, "ReadOperationData", hdr, "Normal", "Manual"))
+                 End Sub)
+    End Sub
 End Class
