@@ -190,11 +190,11 @@ Partial Public Class RelayCharacteristic
                 PlotLoop = Me.ComboBox_FaultLoop.SelectedIndex + 1
                 ' PlotLoop is the combo index plus one, so loop columns start at 1. With no combo
                 ' selection it becomes 0.
-                Label_FaultImpedanceLoopRMS.Text = ListView_ImpedanceRMS.Columns(PlotLoop).Text
-                Label_FaultImpedanceLoopDFT.Text = ListView_ImpedanceDFT.Columns(PlotLoop).Text
+                Label_FaultImpedanceLoopRMS.Text = ListView_ImpedanceRMS.Columns(CInt(PlotLoop)).Text
+                Label_FaultImpedanceLoopDFT.Text = ListView_ImpedanceDFT.Columns(CInt(PlotLoop)).Text
                 ' PlotLoop_deb is not set here, so the DEB label keeps the loop from the previous
                 ' value.
-                Label_FaultImpedanceLoopDEB.Text = ListView_ImpedanceDEB.Columns(PlotLoop_deb).Text
+                Label_FaultImpedanceLoopDEB.Text = ListView_ImpedanceDEB.Columns(CInt(PlotLoop_deb)).Text
 
                 'Set the charcteristic graphics area
                 myGraph = Nothing
@@ -267,7 +267,7 @@ Partial Public Class RelayCharacteristic
         If PlotLoop = "0" Then
             Exit Sub
         End If
-        Label_FaultImpedanceLoopRMS.Text = ListView_ImpedanceRMS.Columns(PlotLoop).Text
+        Label_FaultImpedanceLoopRMS.Text = ListView_ImpedanceRMS.Columns(CInt(PlotLoop)).Text
         retval = Plot("")
         If retval <> "OK" Then
             MsgBox(retval, MsgBoxStyle.Exclamation, "DAP 640")
@@ -469,7 +469,7 @@ Partial Public Class RelayCharacteristic
         End If
 
         ' Loop 7 falls back to loop 1 first, so the label and the plot use the same column.
-        Label_FaultImpedanceLoopRMS.Text = ListView_ImpedanceRMS.Columns(PlotLoop).Text
+        Label_FaultImpedanceLoopRMS.Text = ListView_ImpedanceRMS.Columns(CInt(PlotLoop)).Text
         retval = Plot("")
         If retval <> "OK" Then
             MsgBox(retval, MsgBoxStyle.Exclamation, "DAP 640")
@@ -482,7 +482,7 @@ Partial Public Class RelayCharacteristic
             CheckBox_PlotVoltageCurrentSamplesDFT.Checked = False
             CheckBox_PlotCalculatedFaultLocationDFT.Checked = False
         End If
-        Label_FaultImpedanceLoopDEB.Text = ListView_ImpedanceDEB.Columns(PlotLoop_deb).Text
+        Label_FaultImpedanceLoopDEB.Text = ListView_ImpedanceDEB.Columns(CInt(PlotLoop_deb)).Text
         retval = Plot("")
         If retval <> "OK" Then
             MsgBox(retval, MsgBoxStyle.Exclamation, "DAP 640")
@@ -507,7 +507,7 @@ Partial Public Class RelayCharacteristic
                 PlotLoop = 1
             End If
 
-            Label_FaultImpedanceLoopDFT.Text = ListView_ImpedanceDFT.Columns(PlotLoop).Text
+            Label_FaultImpedanceLoopDFT.Text = ListView_ImpedanceDFT.Columns(CInt(PlotLoop)).Text
 
         End If
         ' If the default scale cannot be set, the redraw is skipped.

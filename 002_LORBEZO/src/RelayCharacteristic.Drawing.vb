@@ -27,6 +27,9 @@ Partial Public Class RelayCharacteristic
             MsgBox(Answer, MsgBoxStyle.Exclamation, "DAP 640")
             Exit Sub
         End If
+        ' The plotted loops start at the first loop (L1N), the one the fault loop list shows.
+        PlotLoop = ComboBox_FaultLoop.SelectedIndex + 1
+        PlotLoop_deb = "1"
         Answer = CreateAxis(Nothing, True)
         If Answer <> "OK" Then MsgBox(Answer, MsgBoxStyle.Exclamation, "DAP 640")
     End Sub
