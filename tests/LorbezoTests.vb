@@ -156,6 +156,8 @@ Public Class LorbezoTests
                 Ctl(Of RadioButton)(form, "RadioButton_TCP").Checked = True
                 Ctl(Of RadioButton)(form, "RadioButton_FTP_2").Checked = True
                 Ctl(Of CheckBox)(form, "CheckBox_Activate").Checked = True
+                ' local mode: the settings test may have saved Station Server mode in this process's registry
+                Microsoft.Win32.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO\FtpStationServer", "RunningMode", "0")
                 Assert.Equal("OK", CallForm(form, "WriteTerminalData", tml, folder & "\Sms"))
 
                 Dim args = New Object() {tml, Nothing}
