@@ -222,4 +222,67 @@ Public Class RelayCharacteristicTests
                                   LorbezoTests.CallForm(form, "ReadOperationData", hdr, "Normal", "Manual"))
                  End Sub)
     End Sub
+
+    ''' <summary>
+    ''' The calculator's folder as the window names it (InstalledDir\DapCalc): a working folder the
+    ''' stand-in runs in, each file that the window writes or reads there linked to its place in it.
+    ''' </summary>
+    Private Shared Sub InstallDapCalc()
+        Dim dir = CStr(Decl.GetField("InstalledDir", Flags).GetValue(Nothing))
+        Dim folder = Path.Combine(dir, "DapCalc")
+        Directory.CreateDirectory(folder)
+        File.Copy(Path.Combine(Installation.Root, "stubs", "dapcalc", "bin", "Debug", "DapCalc.exe"), Path.Combine(folder, "DapCalc.exe"))
+        Dim links = New List(Of String) From {folder, dir & "\DapCalc"}
+        For Each name In {"DapCalc.exe", "DapCalc.ini", "RelayOperationRMS.txt", "RelayOperationDFT.txt"}
+            links.AddRange({folder & "/" & name, dir & "\DapCalc\" & name})
+        Next
+        ' the input file, which the window writes anew, is read by the stand-in through the folder
+        links.AddRange({dir & "\DapCalc\Data.in", folder & "/Data.in"})
+        For n = 0 To links.Count - 1 Step 2
+            Dim ln = Diagnostics.Process.Start("ln", "-s """ & links(n) & """ """ & links(n + 1) & """")
+            ln.WaitForExit()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ACheckOfOperationOperatesForAFaultInZone1AndNotForOneOutsideAllZones()
+        ' the made-up fault's location (% of the line), and the result shown
+        For Each fault In {("40", "Yes (in)"), ("-50", "No (out)")}
+            For Each box In {"CheckBox_CheckOperationRMS", "CheckBox_CheckOperationDFT"}
+                Dim cwd = Environment.CurrentDirectory
+                Scenario(Sub()
+                             Dim form = OpenWithSettings()
+                             InstallDapCalc()
+                             ' the record in relay R1's download folder, picked in the window's list
+                             Dim dir = CStr(Decl.GetField("InstalledDir", Flags).GetValue(Nothing))
+                             Dim relay = Path.Combine(dir & "\Project\Alpha", "R1")
+                             For Each ext In {".cfg", ".dat", ".hdr"}
+                                 File.Copy(Path.Combine(Data, "Fault1" & ext), relay & "\Fault1" & ext)
+                             Next
+                             ' the channel configuration beside the record, as the reader and the trip check name it
+                             For Each config In {dir & "\Project\Alpha\R1\ChannelConfig.txt", Path.GetDirectoryName(relay & "\Fault1.hdr") & "\ChannelConfig.txt"}
+                                 File.Copy(Path.Combine(Data, "ChannelConfig.txt"), config, True)
+                             Next
+                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_ProjectList").Items.Add("Alpha")
+                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_ProjectList").SelectedIndex = 0
+                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_RelayObjectList").SelectedItem = "R1"
+                             Dim list = LorbezoTests.Ctl(Of ListView)(form, "ListView_DisturbanceList")
+                             list.Items.Add("Fault1.cfg").SubItems.AddRange({"", "", "", ""})
+                             list.FocusedItem = list.Items(0)
+                             Assert.Equal("OK", LorbezoTests.CallForm(form, "ReadOperationData", relay & "\Fault1.hdr", "Normal", "Manual"))
+                             For Each combo In {"ComboBox_LFMax", "ComboBox_LFMin"}
+                                 LorbezoTests.Ctl(Of ComboBox)(form, combo).SelectedItem = fault.Item1
+                             Next
+                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_RFMax").SelectedItem = "1"
+                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_RFStep").SelectedItem = "1"
+                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_OperationCriteria").SelectedItem = "1"
+                             LorbezoTests.Ctl(Of CheckBox)(form, box).Checked = True
+                             Dim label = If(box.EndsWith("RMS"), "Label_OperationStatusRMS", "Label_OperationStatusDFT")
+                             Assert.Equal(fault.Item2, LorbezoTests.Ctl(Of Label)(form, label).Text)
+                             Assert.Equal(fault.Item2, list.Items(0).SubItems(4).Text)
+                         End Sub)
+                Environment.CurrentDirectory = cwd
+            Next
+        Next
+    End Sub
 End Class
