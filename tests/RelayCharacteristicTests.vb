@@ -263,11 +263,11 @@ Public Class RelayCharacteristicTests
                              For Each config In {dir & "\Project\Alpha\R1\ChannelConfig.txt", Path.GetDirectoryName(relay & "\Fault1.hdr") & "\ChannelConfig.txt"}
                                  File.Copy(Path.Combine(Data, "ChannelConfig.txt"), config, True)
                              Next
+                             File.Copy(Path.Combine(Data, "Fault1.cfg"), Path.Combine(relay, "Fault1.cfg"))
                              LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_ProjectList").Items.Add("Alpha")
                              LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_ProjectList").SelectedIndex = 0
                              LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_RelayObjectList").SelectedItem = "R1"
                              Dim list = LorbezoTests.Ctl(Of ListView)(form, "ListView_DisturbanceList")
-                             list.Items.Add("Fault1.cfg").SubItems.AddRange({"", "", "", ""})
                              list.FocusedItem = list.Items(0)
                              Assert.Equal("OK", LorbezoTests.CallForm(form, "ReadOperationData", relay & "\Fault1.hdr", "Normal", "Manual"))
                              For Each combo In {"ComboBox_LFMax", "ComboBox_LFMin"}

@@ -104,7 +104,7 @@ Partial Public Class RelayCharacteristic
             If Records = "" OrElse Not Directory.Exists(Records) Then Exit Sub
             For Each Record As String In Directory.GetFiles(Records)
                 Dim Ext As String = UCase(Path.GetExtension(Record))
-                If Ext = ".CFG" Or Ext = ".CFF" Then ListView_DisturbanceList.Items.Add(Path.GetFileName(Record))
+                If Ext = ".CFG" Or Ext = ".CFF" Then ListView_DisturbanceList.Items.Add(Path.GetFileName(Record)).SubItems.AddRange({"", "", "", ""})
             Next
         Catch ex As Exception
             WriteToLogFile(ErrorLogFile, Me.Name & ".ComboBox_RelayObjectList_SelectedIndexChanged: " & ex.Message, True)
