@@ -193,7 +193,7 @@ Partial Public Class RelayCharacteristic
                 If ListView_ImpedanceRMS.Items.Count = 0 Then
                     Exit Function
                 Else
-                    ' SubItems(PlotLoop) is read below, so PlotLoop must be a valid column of the
+                    ' SubItems(CInt(PlotLoop)) is read below, so PlotLoop must be a valid column of the
                     ' first row. Otherwise the function ends here with "OK".
                     If PlotLoop >= ListView_ImpedanceRMS.Items(0).SubItems.Count Then
                         Exit Function
@@ -218,7 +218,7 @@ Partial Public Class RelayCharacteristic
                     ListView_ImpedanceRMS.Items(1).Focused = True
                 End If
                 If digitSeparator = "," Then
-                    voltagestring = Split(ListView_ImpedanceRMS.FocusedItem.SubItems(PlotLoop).Text, ",")
+                    voltagestring = Split(ListView_ImpedanceRMS.FocusedItem.SubItems(CInt(PlotLoop)).Text, ",")
 
                     FModulus_Impedance = Replace(voltagestring(0), ".", ",")
                     voltagesingle = FModulus_Impedance.Trim
@@ -227,7 +227,7 @@ Partial Public Class RelayCharacteristic
                     currentsingle = FModulus_Impedance.Trim
                 Else
 
-                    voltagestring = Split(ListView_ImpedanceRMS.FocusedItem.SubItems(PlotLoop).Text, ",")
+                    voltagestring = Split(ListView_ImpedanceRMS.FocusedItem.SubItems(CInt(PlotLoop)).Text, ",")
                     voltagesingle = voltagestring(0).Trim
                     currentsingle = voltagestring(1).Trim
                 End If
@@ -295,12 +295,12 @@ Partial Public Class RelayCharacteristic
                             If digitSeparator = "," Then
                                 ' For example, with text "1.5" and SCurrent 10 the point lies 15
                                 ' units up, at y = -15 * Yorg.
-                                SV = CSng(Replace(ListView_VoltageCurrentSamplesTime.Items(vi).SubItems(PlotLoop).Text, ".", ",")) * SCurrent
-                                SC = CSng(Replace(ListView_VoltageCurrentSamplesTime.Items(vi + 1).SubItems(PlotLoop).Text, ".", ",")) * SCurrent
+                                SV = CSng(Replace(ListView_VoltageCurrentSamplesTime.Items(vi).SubItems(CInt(PlotLoop)).Text, ".", ",")) * SCurrent
+                                SC = CSng(Replace(ListView_VoltageCurrentSamplesTime.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ".", ",")) * SCurrent
 
                             Else
-                                SV = CSng(ListView_VoltageCurrentSamplesTime.Items(vi).SubItems(PlotLoop).Text) * SCurrent
-                                SC = CSng(ListView_VoltageCurrentSamplesTime.Items(vi + 1).SubItems(PlotLoop).Text) * SCurrent
+                                SV = CSng(ListView_VoltageCurrentSamplesTime.Items(vi).SubItems(CInt(PlotLoop)).Text) * SCurrent
+                                SC = CSng(ListView_VoltageCurrentSamplesTime.Items(vi + 1).SubItems(CInt(PlotLoop)).Text) * SCurrent
 
                             End If
                             If CInt(PlotLoop) < 4 Then
@@ -399,12 +399,12 @@ Partial Public Class RelayCharacteristic
                     TimeEnd = ListView_VoltageCurrentSamplesDFTTime.Items(vi + 1).Text
 
                     If digitSeparator = "," Then
-                        SV = CSng(Replace(ListView_VoltageCurrentSamplesDFTTime.Items(vi).SubItems(PlotLoop).Text, ".", ",")) * SCurrent
-                        SC = CSng(Replace(ListView_VoltageCurrentSamplesDFTTime.Items(vi + 1).SubItems(PlotLoop).Text, ".", ",")) * SCurrent
+                        SV = CSng(Replace(ListView_VoltageCurrentSamplesDFTTime.Items(vi).SubItems(CInt(PlotLoop)).Text, ".", ",")) * SCurrent
+                        SC = CSng(Replace(ListView_VoltageCurrentSamplesDFTTime.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ".", ",")) * SCurrent
 
                     Else
-                        SV = CSng(ListView_VoltageCurrentSamplesDFTTime.Items(vi).SubItems(PlotLoop).Text) * SCurrent
-                        SC = CSng(ListView_VoltageCurrentSamplesDFTTime.Items(vi + 1).SubItems(PlotLoop).Text) * SCurrent
+                        SV = CSng(ListView_VoltageCurrentSamplesDFTTime.Items(vi).SubItems(CInt(PlotLoop)).Text) * SCurrent
+                        SC = CSng(ListView_VoltageCurrentSamplesDFTTime.Items(vi + 1).SubItems(CInt(PlotLoop)).Text) * SCurrent
 
                     End If
 
@@ -491,23 +491,23 @@ Partial Public Class RelayCharacteristic
                     If ListView_VoltageCurrentDFT.Items(vi).Selected = True And PlotSelectedImpedanceSample = True Or PlotSelectedImpedanceSample = False Then
 
                         If digitSeparator = "," Then
-                            voltagestring = Split(ListView_VoltageCurrentDFT.Items(vi).SubItems(PlotLoop).Text, ",")
+                            voltagestring = Split(ListView_VoltageCurrentDFT.Items(vi).SubItems(CInt(PlotLoop)).Text, ",")
                             FModulus_Impedance = Replace(voltagestring(0), ".", ",")
                             Xstart = CSng(FModulus_Impedance.Trim) * Xorg
                             FModulus_Impedance = Replace(voltagestring(1), ".", ",")
                             Ystart = CSng(FModulus_Impedance.Trim) * Yorg
 
-                            voltagestring = Split(ListView_VoltageCurrentDFT.Items(vi + 1).SubItems(PlotLoop).Text, ",")
+                            voltagestring = Split(ListView_VoltageCurrentDFT.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ",")
                             FModulus_Impedance = Replace(voltagestring(0), ".", ",")
                             Xend = CSng(FModulus_Impedance.Trim) * Xorg
                             FModulus_Impedance = Replace(voltagestring(1), ".", ",")
                             Yend = CSng(FModulus_Impedance.Trim) * Yorg
                         Else
-                            voltagestring = Split(ListView_VoltageCurrentDFT.Items(vi).SubItems(PlotLoop).Text, ",")
+                            voltagestring = Split(ListView_VoltageCurrentDFT.Items(vi).SubItems(CInt(PlotLoop)).Text, ",")
                             Xstart = CSng(voltagestring(0).Trim) * Xorg
                             Ystart = CSng(voltagestring(1).Trim) * Yorg
 
-                            voltagestring = Split(ListView_VoltageCurrentDFT.Items(vi + 1).SubItems(PlotLoop).Text, ",")
+                            voltagestring = Split(ListView_VoltageCurrentDFT.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ",")
                             Xend = CSng(voltagestring(0).Trim) * Xorg
                             Yend = CSng(voltagestring(1).Trim) * Yorg
 
@@ -536,23 +536,23 @@ Partial Public Class RelayCharacteristic
                     If ListView_ImpedanceDFT.Items(vi).Selected = True And PlotSelectedImpedanceSample = True Or PlotSelectedImpedanceSample = False Then
 
                         If digitSeparator = "," Then
-                            voltagestring = Split(ListView_ImpedanceDFT.Items(vi).SubItems(PlotLoop).Text, ",")
+                            voltagestring = Split(ListView_ImpedanceDFT.Items(vi).SubItems(CInt(PlotLoop)).Text, ",")
                             FModulus_Impedance = Replace(voltagestring(0), ".", ",")
                             Xstart = CSng(FModulus_Impedance.Trim) * Xorg
                             FModulus_Impedance = Replace(voltagestring(1), ".", ",")
                             Ystart = CSng(FModulus_Impedance.Trim) * Yorg
 
-                            voltagestring = Split(ListView_ImpedanceDFT.Items(vi + 1).SubItems(PlotLoop).Text, ",")
+                            voltagestring = Split(ListView_ImpedanceDFT.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ",")
                             FModulus_Impedance = Replace(voltagestring(0), ".", ",")
                             Xend = CSng(FModulus_Impedance.Trim) * Xorg
                             FModulus_Impedance = Replace(voltagestring(1), ".", ",")
                             Yend = CSng(FModulus_Impedance.Trim) * Yorg
                         Else
-                            voltagestring = Split(ListView_ImpedanceDFT.Items(vi).SubItems(PlotLoop).Text, ",")
+                            voltagestring = Split(ListView_ImpedanceDFT.Items(vi).SubItems(CInt(PlotLoop)).Text, ",")
                             Xstart = CSng(voltagestring(0).Trim) * Xorg
                             Ystart = CSng(voltagestring(1).Trim) * Yorg
 
-                            voltagestring = Split(ListView_ImpedanceDFT.Items(vi + 1).SubItems(PlotLoop).Text, ",")
+                            voltagestring = Split(ListView_ImpedanceDFT.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ",")
                             Xend = CSng(voltagestring(0).Trim) * Xorg
                             Yend = CSng(voltagestring(1).Trim) * Yorg
 
