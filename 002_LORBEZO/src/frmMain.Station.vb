@@ -26,12 +26,8 @@ Partial Public Class frmMain
     End Function
 
     Private Sub AddStationToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddStationToolStripMenuItem.Click
-        Dim Name As String = InputBox("Station Name:", "Add Station").Trim
+        Dim Name As String = AskFolderName("Station", "Add Station")
         If Name = "" Then Exit Sub
-        If Name.IndexOfAny("\/:*?""<>|".ToCharArray) >= 0 Then
-            MsgBox("Invalid character in Station Name !", MsgBoxStyle.Exclamation, "Add Station")
-            Exit Sub
-        End If
         Try
             Dim Folder As String = InstalledDir & "\" & StationClientFolder & "\" & Name
             If My.Computer.FileSystem.DirectoryExists(Folder) Then

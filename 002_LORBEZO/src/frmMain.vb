@@ -144,13 +144,19 @@ Public Class frmMain
         End Try
     End Sub
 
-    Private Sub NewProjectToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NewProjectToolStripMenuItem.Click
-        Dim Name As String = InputBox("Project Name:", "New Project").Trim
-        If Name = "" Then Exit Sub
+    ''' <summary>Asks for the name of a new folder; "" when none is typed or it holds a character no folder name may.</summary>
+    Private Function AskFolderName(ByVal What As String, ByVal Title As String) As String
+        Dim Name As String = InputBox(What & " Name:", Title).Trim
         If Name.IndexOfAny("\/:*?""<>|".ToCharArray) >= 0 Then
-            MsgBox("Invalid character in Project Name !", MsgBoxStyle.Exclamation, "New Project")
-            Exit Sub
+            MsgBox("Invalid character in " & What & " Name !", MsgBoxStyle.Exclamation, Title)
+            Return ""
         End If
+        Return Name
+    End Function
+
+    Private Sub NewProjectToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NewProjectToolStripMenuItem.Click
+        Dim Name As String = AskFolderName("Project", "New Project")
+        If Name = "" Then Exit Sub
         Try
             If My.Computer.FileSystem.DirectoryExists(InstalledDir & "\Project\" & Name) Then
                 MsgBox(Name & " already exists !", MsgBoxStyle.Exclamation, "New Project")
