@@ -83,7 +83,7 @@ Public Class DapInitTests
 
     ''' <summary>Runs xdotool on DapInit's window (found by its title); "%1" in the commands is that window.</summary>
     Private Shared Sub OnWindow(ByVal commands As String)
-        Using p = Process.Start(New ProcessStartInfo("xdotool", "search --name """ & Title & """ " & commands) With {.UseShellExecute = False})
+        Using p = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name """ & Title & """ " & commands) With {.UseShellExecute = False})
             p.WaitForExit()
         End Using
         Threading.Thread.Sleep(1000)

@@ -102,19 +102,26 @@ Public NotInheritable Class Installation
         Loop
     End Function
 
-    ''' <summary>Waits until a top-level window with this title is on the display.</summary>
+    ''' <summary>Waits until a window with this title is shown on the display (a form's window has its
+    ''' title before its Load has run and it is mapped, and clicks on it are lost until then).</summary>
     Public Shared Function WaitForWindow(ByVal title As String, Optional ByVal waitMs As Integer = 30000) As Boolean
         Dim until = DateTime.Now.AddMilliseconds(waitMs)
         Do
-            Dim info = New ProcessStartInfo("xwininfo", "-root -tree") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-            Using p = Process.Start(info)
-                Dim tree = p.StandardOutput.ReadToEnd()
-                p.WaitForExit()
-                If tree.Contains("""" & title & """") Then Return True
-            End Using
+            For Each line In Output("xwininfo", "-root -tree").Split(ChrW(10))
+                If line.Contains("""" & title & """") AndAlso
+                   Output("xwininfo", "-id " & line.Trim().Split(" "c)(0)).Contains("IsViewable") Then Return True
+            Next
             If DateTime.Now > until Then Return False
             Threading.Thread.Sleep(300)
         Loop
+    End Function
+
+    Private Shared Function Output(ByVal program As String, ByVal args As String) As String
+        Using p = Process.Start(New ProcessStartInfo(program, args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim text = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return text
+        End Using
     End Function
 
     Private Shared Function RunProcess(ByVal program As String, ByVal args As String) As Integer

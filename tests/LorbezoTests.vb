@@ -73,7 +73,7 @@ Public Class LorbezoTests
 
     ''' <summary>Clicks at a point of the top-level window whose title starts with title.</summary>
     Friend Shared Sub ClickIn(ByVal title As String, ByVal x As Integer, ByVal y As Integer)
-        XDo(String.Format("search --limit 1 --name ""^{0}"" mousemove --window %1 {1} {2} click 1", title, x, y))
+        XDo(String.Format("search --onlyvisible --limit 1 --name ""^{0}"" mousemove --window %1 {1} {2} click 1", title, x, y))
     End Sub
 
     Friend Shared Function WaitFor(ByVal check As Func(Of Boolean)) As Boolean

@@ -23,7 +23,7 @@ Public Class UsersTests
         LorbezoTests.ClickIn("LORBEZO - ", 306, 14)   ' Settings
         LorbezoTests.ClickIn("LORBEZO - ", 336, 84)   ' Users ...
         Assert.True(Installation.WaitForWindow(Title))
-        LorbezoTests.XDo("search --limit 1 --name """ & Title & """ windowfocus")
+        LorbezoTests.XDo("search --onlyvisible --limit 1 --name """ & Title & """ windowfocus")
         LorbezoTests.ClickIn(Title, 64, 108)           ' the new row, below Admin
         For i = 0 To values.Length - 1
             If i > 0 Then LorbezoTests.XDo("key Tab")
