@@ -116,7 +116,7 @@ Public NotInheritable Class Installation
         Loop
     End Function
 
-    Private Shared Function Output(ByVal program As String, ByVal args As String) As String
+    Friend Shared Function Output(ByVal program As String, ByVal args As String) As String
         Using p = Process.Start(New ProcessStartInfo(program, args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Dim text = p.StandardOutput.ReadToEnd()
             p.WaitForExit()

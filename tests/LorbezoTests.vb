@@ -64,10 +64,7 @@ Public Class LorbezoTests
     End Sub
 
     Friend Shared Sub XDo(ByVal args As String)
-        Using p = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            p.StandardOutput.ReadToEnd()
-            p.WaitForExit()
-        End Using
+        Installation.Output("xdotool", args)
         Thread.Sleep(700)
     End Sub
 
