@@ -94,12 +94,13 @@ Public Class LorbezoTests
     Public Sub RenamingAProjectRenamesItsFilesAndListEntries()
         Using inst As New Installation()
             Dim dir = inst.InstalledDir
-            Directory.CreateDirectory(Path.Combine(dir, "Project", "Alpha", "R1"))
-            File.WriteAllText(Path.Combine(dir, "ProjectFiles", "ProjectList.txt"), "Alpha" & vbCrLf)
-            File.WriteAllText(Path.Combine(dir, "ProjectFiles", "Alpha.dap"), "R1" & vbCrLf)
+            ' a relay and another project whose names begin with the project's name
+            Directory.CreateDirectory(Path.Combine(dir, "Project", "Alpha", "Alpha 2"))
+            File.WriteAllText(Path.Combine(dir, "ProjectFiles", "ProjectList.txt"), "Alpha" & vbCrLf & "Alpha West" & vbCrLf)
+            File.WriteAllText(Path.Combine(dir, "ProjectFiles", "Alpha.dap"), "Alpha 2" & vbCrLf)
             File.WriteAllText(Path.Combine(dir, "Project", "Alpha", "Prj.txt"), "ProjectName=Alpha" & vbCrLf & "AdditionalText=Feeder bay" & vbCrLf & "CheckedItem=0" & vbCrLf)
-            File.WriteAllText(Path.Combine(dir, "Project", "Alpha", "R1", "Tml.txt"),
-                "TerminalName=R1" & vbCrLf & "TerminalType=REL670" & vbCrLf & "DownloadPath=" & dir & "\Project\Alpha\R1" & vbCrLf)
+            File.WriteAllText(Path.Combine(dir, "Project", "Alpha", "Alpha 2", "Tml.txt"),
+                "TerminalName=Alpha 2" & vbCrLf & "TerminalType=REL670" & vbCrLf & "DownloadPath=" & dir & "\Project\Alpha\Alpha 2" & vbCrLf)
             RegSet(inst, "ProjectName", "Alpha")
             RegSet(inst, "ProjectPath", dir & "\Project\Alpha")
             RegSet(inst, "ProjectFilePath", dir & "\ProjectFiles\Alpha.dap")
@@ -115,13 +116,29 @@ Public Class LorbezoTests
             ClickIn("Edit Project Data", 273, 136) ' OK
 
             Assert.True(Installation.WaitForWindow("LORBEZO - Station1 - Local Mode - Beta"))
-            Assert.True(WaitFor(Function() File.Exists(Path.Combine(dir, "Project", "Beta", "Prj.txt"))))
+            Dim prj = Path.Combine(dir, "Project", "Beta", "Prj.txt")
+            Assert.True(WaitFor(Function() File.Exists(prj)))
             Assert.False(Directory.Exists(Path.Combine(dir, "Project", "Alpha")))
             Assert.True(File.Exists(Path.Combine(dir, "ProjectFiles", "Beta.dap")))
-            Assert.Equal("Beta", File.ReadAllText(Path.Combine(dir, "ProjectFiles", "ProjectList.txt")).Trim())
-            Assert.Contains("ProjectName=Beta", File.ReadAllText(Path.Combine(dir, "Project", "Beta", "Prj.txt")))
-            Assert.Contains("AdditionalText=Feeder bay" & vbLf, File.ReadAllText(Path.Combine(dir, "Project", "Beta", "Prj.txt")))
-            Assert.Contains("DownloadPath=" & dir & "\Project\Beta\R1", File.ReadAllText(Path.Combine(dir, "Project", "Beta", "R1", "Tml.txt")))
+            Assert.Equal("Beta" & vbCrLf & "Alpha West" & vbCrLf, File.ReadAllText(Path.Combine(dir, "ProjectFiles", "ProjectList.txt")))
+            Assert.Contains("ProjectName=Beta", File.ReadAllText(prj))
+            Assert.Contains("AdditionalText=Feeder bay" & vbLf, File.ReadAllText(prj))
+            Dim tml = File.ReadAllText(Path.Combine(dir, "Project", "Beta", "Alpha 2", "Tml.txt"))
+            Assert.Contains("TerminalName=Alpha 2" & vbCrLf, tml)
+            Assert.Contains("DownloadPath=" & dir & "\Project\Beta\Alpha 2" & vbCrLf, tml)
+
+            ' the name kept, only the additional text changed
+            ClickIn("LORBEZO - ", 88, 14)
+            ClickIn("LORBEZO - ", 158, 62)
+            Assert.True(Installation.WaitForWindow("Edit Project Data"))
+            ClickIn("Edit Project Data", 211, 75)  ' Additional Text
+            XDo("key ctrl+a")
+            XDo("type --delay 50 ""Feeder 2""")
+            ClickIn("Edit Project Data", 273, 136) ' OK
+            Assert.True(WaitFor(Function() File.Exists(prj) AndAlso File.ReadAllText(prj).Contains("AdditionalText=Feeder 2" & vbLf)))
+            Assert.True(File.Exists(Path.Combine(dir, "ProjectFiles", "Beta.dap")))
+            Assert.True(File.Exists(Path.Combine(dir, "Project", "Beta", "Alpha 2", "Tml.txt")))
+            Assert.True(Installation.WaitForWindow("LORBEZO - Station1 - Local Mode - Beta"))
         End Using
     End Sub
 

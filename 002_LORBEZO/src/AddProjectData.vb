@@ -31,9 +31,11 @@ Public Class AddProjectData
         'project file and path exists?
         If My.Computer.FileSystem.FileExists(PrjFilePath) = True And My.Computer.FileSystem.DirectoryExists(PrjPath) = True Then
 
-            ' rename project file and project directory 
-            My.Computer.FileSystem.RenameFile(PrjFilePath, TextBox_PrjName.Text & ".dap")
-            My.Computer.FileSystem.RenameDirectory(PrjPath, TextBox_PrjName.Text)
+            ' rename project file and project directory, unless only the additional text changes
+            If TextBox_PrjName.Text <> PrjName Then
+                My.Computer.FileSystem.RenameFile(PrjFilePath, TextBox_PrjName.Text & ".dap")
+                My.Computer.FileSystem.RenameDirectory(PrjPath, TextBox_PrjName.Text)
+            End If
 
             ' update registry data
             My.Computer.Registry.SetValue(regsubkey, "ProjectFilePath", PublicDeclarations.InstalledDir & "\ProjectFiles\" & TextBox_PrjName.Text & ".dap")
@@ -64,7 +66,8 @@ Public Class AddProjectData
         ' If the old name is missing, the dialog closes here, but the file, folder and registry
         ' are already renamed.
         If InStr(PrjList, PrjName) <> 0 Then
-            PrjList = Replace(PrjList, PrjName, TextBox_PrjName.Text)
+            ' only the project's own line, not other projects whose names contain the old one
+            PrjList = Join(Array.ConvertAll(Split(PrjList, vbCrLf), Function(Line) If(Line = PrjName, TextBox_PrjName.Text, Line)), vbCrLf)
             My.Computer.FileSystem.WriteAllText(PrjFilePath, PrjList, False)
         Else
             Dispose()
@@ -109,7 +112,8 @@ Public Class AddProjectData
             If InStr(Path, PrjName) Then
                 PrjList = My.Computer.FileSystem.ReadAllText(txtData)
                 If InStr(PrjList, PrjName) <> 0 Then
-                    PrjList = Replace(PrjList, PrjName, TextBox_PrjName.Text)
+                    ' only the project's folder in DownloadPath, not a relay name that contains the old name
+                    PrjList = Replace(PrjList, "DownloadPath=" & Path, "DownloadPath=" & Replace(Path, PublicDeclarations.InstalledDir & "\Project\" & PrjName & "\", PrjPath & "\"))
                     My.Computer.FileSystem.WriteAllText(txtData, PrjList, False)
                 End If
             End If
