@@ -246,8 +246,9 @@ Public Class RelayCharacteristicTests
 
     <Fact>
     Public Sub ACheckOfOperationOperatesForAFaultInZone1AndNotForOneOutsideAllZones()
-        ' the made-up fault's location (% of the line), and the result shown
-        For Each fault In {("40", "Yes (in)"), ("-50", "No (out)")}
+        ' the made-up fault's location (% of the line), the result shown, and the range's RF max and
+        ' step: one fault point (RF 0) and three (RF 0, 1, 2)
+        For Each fault In {("40", "Yes (in)", "1", "5"), ("40", "Yes (in)", "2", "1"), ("-50", "No (out)", "1", "5"), ("-50", "No (out)", "2", "1")}
             For Each box In {"CheckBox_CheckOperationRMS", "CheckBox_CheckOperationDFT"}
                 Dim cwd = Environment.CurrentDirectory
                 Scenario(Sub()
@@ -273,13 +274,18 @@ Public Class RelayCharacteristicTests
                              For Each combo In {"ComboBox_LFMax", "ComboBox_LFMin"}
                                  LorbezoTests.Ctl(Of ComboBox)(form, combo).SelectedItem = fault.Item1
                              Next
-                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_RFMax").SelectedItem = "1"
-                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_RFStep").SelectedItem = "1"
-                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_OperationCriteria").SelectedItem = "1"
+                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_RFMax").SelectedItem = fault.Item3
+                             LorbezoTests.Ctl(Of ComboBox)(form, "ComboBox_RFStep").SelectedItem = fault.Item4
                              LorbezoTests.Ctl(Of CheckBox)(form, box).Checked = True
                              Dim label = If(box.EndsWith("RMS"), "Label_OperationStatusRMS", "Label_OperationStatusDFT")
                              Assert.Equal(fault.Item2, LorbezoTests.Ctl(Of Label)(form, label).Text)
                              Assert.Equal(fault.Item2, list.Items(0).SubItems(4).Text)
+                             If box.EndsWith("DFT") And fault.Item2 = "Yes (in)" Then
+                                 ' the window's criterion (3 samples in a row) met in the fault's first cycle, after
+                                 ' its first samples, whose DFT still holds the load
+                                 Dim sample = CInt(LorbezoTests.Ctl(Of Label)(form, "Label_OperationSample").Text.Trim("("c, ")"c))
+                                 Assert.InRange(sample, 1, 19)
+                             End If
                          End Sub)
                 Environment.CurrentDirectory = cwd
             Next

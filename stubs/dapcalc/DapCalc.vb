@@ -23,10 +23,13 @@
 ' points and of reactance/direction points, then for reactance A, blinder A, direction A and the
 ' same for B: the LF values, the RF values, the diagram 1 "R,X" pairs, the diagram 2 pairs).
 ' Run code 2 (check of operation) takes the fault points in the order above, relay A, loop PHS,
-' and writes a line per point to RelayOperationRMS.txt and RelayOperationDFT.txt: for zones 1-5
-' and the phase selection (6) four flags, L (reactance), B (blinder), D (direction) and
-' N (ARGN boundary), True where the loop impedance lies on the inner side. The DFT lines start
-' with "DFT" before the first flag.
+' and writes a line per point to RelayOperationRMS.txt: for zones 1-5 and the phase selection (6)
+' four flags, L (reactance), B (blinder), D (direction) and N (ARGN boundary), True where the loop
+' impedance lies on the inner side. RelayOperationDFT.txt holds a line per DFT sample (0 to 95,
+' the window's sample numbers) of the last fault point, the one the window reads from the RMS
+' file: the one-cycle DFT (20 samples a cycle) of the voltages and currents that go from the load
+' state of [Load] into that fault at sample 0, so the first cycle moves from the load impedance
+' to the fault's; its flags as above, after "DFT".
 Module DapCalc
 
     ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
@@ -326,24 +329,50 @@ Module DapCalc
 
     ' ---- run code 2 ----
 
+    Const SamplesPerCycle As Integer = 20, DftSamples As Integer = 96
+
     Sub WriteOperation()
         Dim LoopNo = CInt(Num("PHS", 0))
         If LoopNo < 1 Or LoopNo > 6 Then LoopNo = FaultPhase + 1
+        Dim Last As Measure = Nothing
         Using Rms As New StreamWriter("RelayOperationRMS.txt"), Dft As New StreamWriter("RelayOperationDFT.txt")
             For Each LF In Locations()
                 For Each RF In Resistances()
-                    Dim z = LoopImpedance(Fault(LF, RF)(0), LoopNo)
-                    Dim Line As New List(Of String)
-                    For ZoneNo = 1 To 6
-                        For Each b In Flags(z, ZoneNo, LoopNo <= 3)
-                            Line.Add(If(b, "True", "False"))
-                        Next
-                    Next
-                    Rms.WriteLine(String.Join(",", Line))
-                    Dft.WriteLine("DFT" & String.Join(",", Line))
+                    Last = Fault(LF, RF)(0)
+                    Rms.WriteLine(OperationFlags(LoopImpedance(Last, LoopNo), LoopNo))
                 Next
+            Next
+            Dim Turn = Complex.Pow(Alpha, -FaultPhase)
+            Dim Load = Phases((SourceA - Z1A * ILoad) * Turn, 0, 0, ILoad * Turn, 0, 0)
+            For k = 0 To DftSamples - 1
+                Dft.WriteLine("DFT" & OperationFlags(LoopImpedance(DftWindow(Load, Last, k), LoopNo), LoopNo))
             Next
         End Using
     End Sub
+
+    Function OperationFlags(ByVal z As Complex, ByVal LoopNo As Integer) As String
+        Dim Line As New List(Of String)
+        For ZoneNo = 1 To 6
+            For Each b In Flags(z, ZoneNo, LoopNo <= 3)
+                Line.Add(If(b, "True", "False"))
+            Next
+        Next
+        Return String.Join(",", Line)
+    End Function
+
+    ''' <summary>The one-cycle DFT ending at sample K of the fault (0 its first) of samples of Pre before it and Post from it on.</summary>
+    Function DftWindow(ByVal Pre As Measure, ByVal Post As Measure, ByVal K As Integer) As Measure
+        Dim M As New Measure
+        For n = K - SamplesPerCycle + 1 To K
+            Dim S = If(n < 0, Pre, Post)
+            Dim W = Complex.FromPolarCoordinates(1, 2 * Math.PI * n / SamplesPerCycle)
+            For p = 0 To 2
+                ' the sample sqrt(2) Re(X W) of each phasor X, times the kernel sqrt(2)/N conj(W)
+                M.U(p) += 2 / SamplesPerCycle * (S.U(p) * W).Real * Complex.Conjugate(W)
+                M.I(p) += 2 / SamplesPerCycle * (S.I(p) * W).Real * Complex.Conjugate(W)
+            Next
+        Next
+        Return M
+    End Function
 
 End Module
