@@ -4,15 +4,8 @@
 ''' </summary>
 Public Class ChannelInfo
     Private Sub ChannelInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim FullFilename, StrHdr As String
+        Dim StrHdr As String = ""
         Dim ret As Object
-        Dim TmlData As PublicDeclarations.TerminalData
-        Dim TextFileName As String
-        Dim Filename As String = ""
-
-        StrHdr = ""
-        FullFilename = ""
-        TextFileName = ""
 
         Try
             ListView_AnaChan.Clear()
@@ -24,48 +17,7 @@ Public Class ChannelInfo
                 MsgBox(ret, MsgBoxStyle.Critical, "Channel Info")
             End If
 
-            'get terminal data
-            ret = PublicDeclarations.GetTmlDataInit("Local", TmlData)
-            If ret <> "OK" Then
-                MsgBox(ret, MsgBoxStyle.Critical, "Channel Info")
-                Exit Sub
-            End If
-
-            FullFilename = TmlData.DownloadPath & "\" & PublicDeclarations.LV_DistList.FocusedItem.SubItems(6).Text
-            TextFileName = IO.Path.ChangeExtension(FullFilename, ".txt")
-
-            'Fault .cfg, .dat, .hdr: header in the .hdr; .reh and .cff hold their header
-            If UCase(IO.Path.GetExtension(FullFilename)) = ".CFG" Then
-                StrHdr = IO.Path.ChangeExtension(FullFilename, ".hdr")
-            ElseIf UCase(IO.Path.GetExtension(FullFilename)) = ".REH" Or UCase(IO.Path.GetExtension(FullFilename)) = ".CFF" Then
-                StrHdr = FullFilename
-            End If
-
-            'get hdr type
-            ret = PublicDeclarations.CheckHdrType(StrHdr, Filename)
-            If ret <> "OK" Then
-                MsgBox(ret, MsgBoxStyle.Exclamation, "Channel Info")
-            End If
-
-            If Filename = "Hdr500" Then
-                ret = ZipConvert.ReadFileREH(StrHdr, "ChannelInfo")
-                If ret <> "OK" Then
-                    MsgBox(ret, MsgBoxStyle.Exclamation, "Channel Info")
-                End If
-
-            ElseIf Filename = "Hdr600" Then
-                ret = ZipConvert.ReadFileHDR(StrHdr, TextFileName, "ChannelInfo")
-                If ret <> "OK" Then
-                    MsgBox(ret, MsgBoxStyle.Exclamation, "Channel Info")
-                End If
-
-            Else
-                MsgBox("No information available !", MsgBoxStyle.Exclamation, "Channel Info")
-            End If
-
-            If Dir(TextFileName) <> Nothing Then
-                My.Computer.FileSystem.DeleteFile(TextFileName)
-            End If
+            If Not GeneralInfo.ReadRecordHeader("ChannelInfo", "Channel Info", StrHdr) Then Exit Sub
 
             Me.Text = "Disturbance Channel Data from " & StrHdr
 

@@ -1,14 +1,7 @@
 Public Class GeneralInfo
     Private Sub GeneralInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim FullFilename, StrHdr As String
+        Dim StrHdr As String = ""
         Dim ret As Object
-        Dim TmlData As PublicDeclarations.TerminalData
-        Dim TextFileName As String
-        Dim Filename As String = ""
-
-        StrHdr = ""
-        FullFilename = ""
-        TextFileName = ""
 
         Try
             'clear listview !!
@@ -19,67 +12,7 @@ Public Class GeneralInfo
                 MsgBox(ret, MsgBoxStyle.Critical, "General Info")
             End If
 
-            'get terminal data
-            ret = PublicDeclarations.GetTmlDataInit("Local", TmlData)
-            If ret <> "OK" Then
-                MsgBox(ret, MsgBoxStyle.Critical, "General Info")
-                Exit Sub
-            End If
-
-            ' Column 6 of the focused row in the disturbance list holds the record file name. If
-            ' no row is focused, FocusedItem is Nothing and the exception is only logged.
-            FullFilename = TmlData.DownloadPath & "\" & PublicDeclarations.LV_DistList.FocusedItem.SubItems(6).Text
-            ' The temporary text file sits beside the record with the same base name, e.g.
-            ' "rec.cfg" gives "rec.txt".
-            TextFileName = IO.Path.ChangeExtension(FullFilename, ".txt")
-
-            'Hdr and Cfg of a Fault und Disturbance uses same name !!!
-            'for Fault .cfg, .dat, .hdr and Distu .cff, .dat always suffix relates to file type
-            If UCase(IO.Path.GetExtension(FullFilename)) = ".CFG" Then
-                ' Fault records keep their header in a separate .hdr file with the same base name
-                ' as the .cfg.
-                StrHdr = IO.Path.ChangeExtension(FullFilename, ".hdr")
-            ElseIf UCase(IO.Path.GetExtension(FullFilename)) = ".REH" Or UCase(IO.Path.GetExtension(FullFilename)) = ".CFF" Then
-                ' For .REH and .CFF records, the header is read from the record file itself.
-                StrHdr = FullFilename
-            End If
-
-            'get hdr type
-            ret = PublicDeclarations.CheckHdrType(StrHdr, Filename)
-
-            If ret <> "OK" Then
-                MsgBox(ret, MsgBoxStyle.Exclamation, "General Info")
-            End If
-
-            ' Filename starts as "", so if the header check sets no type, the Else branch reports
-            ' that no information is available.
-            If Filename = "Hdr500" Then
-                'create text array with header infos from "hdr" file
-                'StrHdr already has full filename, passing no dest folder, path is included in StrHdr
-                ret = ZipConvert.ReadFileREH(StrHdr, "GeneralInfo")
-
-                If ret <> "OK" Then
-                    MsgBox(ret, MsgBoxStyle.Exclamation, "General Info")
-                End If
-
-            ElseIf Filename = "Hdr600" Then
-                'create text array with header infos from "hdr" file
-                'StrHdr already has full filename, passing no dest folder, path is included in StrHdr
-                ret = ZipConvert.ReadFileHDR(StrHdr, TextFileName, "GeneralInfo")
-
-                If ret <> "OK" Then
-                    MsgBox(ret, MsgBoxStyle.Exclamation, "General Info")
-                End If
-
-            Else
-                MsgBox("No information available !", MsgBoxStyle.Exclamation, "General Info")
-            End If
-
-            ' Dir returns "" when no file matches, and VB treats that as equal to Nothing. The
-            ' text file is removed whichever branch ran.
-            If Dir(TextFileName) <> Nothing Then
-                My.Computer.FileSystem.DeleteFile(TextFileName)
-            End If
+            If Not ReadRecordHeader("GeneralInfo", "General Info", StrHdr) Then Exit Sub
 
             GroupBox_GeneralData.Text = "General Data from Disturbance File " & StrHdr
 
@@ -88,6 +21,87 @@ Public Class GeneralInfo
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' Reads the header of the record focused in the main window's disturbance list (StrHdr) with
+    ''' ZipConvert's reader of its kind, which fills the lists of Mode ("GeneralInfo" or
+    ''' "ChannelInfo"); messages carry Title. False when the terminal data can't be read.
+    ''' </summary>
+    Friend Shared Function ReadRecordHeader(ByVal Mode As String, ByVal Title As String, ByRef StrHdr As String) As Boolean
+        Dim FullFilename As String
+        Dim ret As Object
+        Dim TmlData As PublicDeclarations.TerminalData
+        Dim TextFileName As String
+        Dim Filename As String = ""
+
+        StrHdr = ""
+        FullFilename = ""
+        TextFileName = ""
+
+        'get terminal data
+        ret = PublicDeclarations.GetTmlDataInit("Local", TmlData)
+        If ret <> "OK" Then
+            MsgBox(ret, MsgBoxStyle.Critical, Title)
+            Return False
+        End If
+
+        ' Column 6 of the focused row in the disturbance list holds the record file name. If
+        ' no row is focused, FocusedItem is Nothing and the exception is only logged.
+        FullFilename = TmlData.DownloadPath & "\" & PublicDeclarations.LV_DistList.FocusedItem.SubItems(6).Text
+        ' The temporary text file sits beside the record with the same base name, e.g.
+        ' "rec.cfg" gives "rec.txt".
+        TextFileName = IO.Path.ChangeExtension(FullFilename, ".txt")
+
+        'Hdr and Cfg of a Fault und Disturbance uses same name !!!
+        'for Fault .cfg, .dat, .hdr and Distu .cff, .dat always suffix relates to file type
+        If UCase(IO.Path.GetExtension(FullFilename)) = ".CFG" Then
+            ' Fault records keep their header in a separate .hdr file with the same base name
+            ' as the .cfg.
+            StrHdr = IO.Path.ChangeExtension(FullFilename, ".hdr")
+        ElseIf UCase(IO.Path.GetExtension(FullFilename)) = ".REH" Or UCase(IO.Path.GetExtension(FullFilename)) = ".CFF" Then
+            ' For .REH and .CFF records, the header is read from the record file itself.
+            StrHdr = FullFilename
+        End If
+
+        'get hdr type
+        ret = PublicDeclarations.CheckHdrType(StrHdr, Filename)
+
+        If ret <> "OK" Then
+            MsgBox(ret, MsgBoxStyle.Exclamation, Title)
+        End If
+
+        ' Filename starts as "", so if the header check sets no type, the Else branch reports
+        ' that no information is available.
+        If Filename = "Hdr500" Then
+            'create text array with header infos from "hdr" file
+            'StrHdr already has full filename, passing no dest folder, path is included in StrHdr
+            ret = ZipConvert.ReadFileREH(StrHdr, Mode)
+
+            If ret <> "OK" Then
+                MsgBox(ret, MsgBoxStyle.Exclamation, Title)
+            End If
+
+        ElseIf Filename = "Hdr600" Then
+            'create text array with header infos from "hdr" file
+            'StrHdr already has full filename, passing no dest folder, path is included in StrHdr
+            ret = ZipConvert.ReadFileHDR(StrHdr, TextFileName, Mode)
+
+            If ret <> "OK" Then
+                MsgBox(ret, MsgBoxStyle.Exclamation, Title)
+            End If
+
+        Else
+            MsgBox("No information available !", MsgBoxStyle.Exclamation, Title)
+        End If
+
+        ' Dir returns "" when no file matches, and VB treats that as equal to Nothing. The
+        ' text file is removed whichever branch ran.
+        If Dir(TextFileName) <> Nothing Then
+            My.Computer.FileSystem.DeleteFile(TextFileName)
+        End If
+
+        Return True
+    End Function
 
     Private Function FillListViewColumnHeaders()
         Dim ret As Object
