@@ -193,7 +193,8 @@ Public Class frmMain
     End Sub
 
     Private Sub AddObjectToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddObjectToolStripMenuItem.Click
-        If StationClientMode() Then
+        Dim ClientMode As Boolean = StationClientMode()
+        If ClientMode Then
             If Not StationNodeSelected(2, "Add Object") Then Exit Sub
         ElseIf ListView_ProjectList.FocusedItem Is Nothing Then
             MsgBox("Select a project first", MsgBoxStyle.Exclamation, "Add Object")
@@ -204,7 +205,7 @@ Public Class frmMain
         AddFlag = True
         ShowDialogBox(AddTerminalData)
         Dim Result As Object = FillTmlList()
-        If StationClientMode() Then Result = CentralServerBrowser()
+        If ClientMode Then Result = CentralServerBrowser()
     End Sub
 
     Private Sub EditObjectToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EditObjectToolStripMenuItem.Click, ListView_TmlList.DoubleClick
