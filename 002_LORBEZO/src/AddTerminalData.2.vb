@@ -113,7 +113,7 @@ Partial Public Class AddTerminalData
 
                 If UsedStationData.RunningMode = "3" And UsedStationData.DialUpConnection = "1" Then
                     ' Index 29 needs at least 30 entries from RelayList.txt. A shorter list throws
-                    ' here, and the handler below ends loading with only a log entry.
+                    ' here, and the handler below logs it, shows it and closes the dialog.
                     ComboBox_TmlType.SelectedIndex = 29
                 Else
                     ComboBox_TmlType.SelectedIndex = 0
@@ -156,12 +156,12 @@ Partial Public Class AddTerminalData
                         MsgBox(ObjectExist, MsgBoxStyle.Exclamation, "Edit Object Data")
                         ' Only the server relay path disposes the form when loading fails. The
                         ' local path below shows the error and goes on with whatever Tdata holds.
-                        Dispose()
+                        BeginInvoke(New MethodInvoker(AddressOf Dispose))
                         Exit Sub
                     End If
                 Else
                     ' This needs a focused item in LV_TmlList, just as the server path needs a
-                    ' selected node in TreeView_Central. Without one the exception is only logged.
+                    ' selected node in TreeView_Central. Without one the exception closes the dialog.
                     Text = "Edit Object " & LV_TmlList.FocusedItem.Text
                     ObjectExist = GetTmlData(LV_TmlList.FocusedItem.Text, Tdata)
                     If Not ObjectExist = "OK" Then
@@ -411,9 +411,11 @@ Partial Public Class AddTerminalData
             End If
 
         Catch ex As Exception
-            ' Any exception stops loading at that step and is only written to the log. Controls
-            ' set before it keep their values, so the dialog is left partly filled.
+            ' Any exception stops loading at that step, is written to the log and shown, and the
+            ' partly filled dialog is closed once it is shown.
             WriteToLogFile(ErrorLogFile, Me.Name + ".AddTerminalData_Load: " & ex.Message, True)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Name)
+            BeginInvoke(New MethodInvoker(AddressOf Dispose))
         End Try
 
     End Sub
