@@ -127,19 +127,9 @@ EndOfSub:
             ResultObject = GetRegistryStationData(StationData)
             If ResultObject <> "OK" Then
                 MsgBox(ResultObject, MsgBoxStyle.Exclamation, "Edit Object Data")
+                WriteTerminalData = ResultObject
                 GoTo EndOfSub
             End If
-
-            FileNumber = FreeFile()
-            FileOpen(FileNumber, FileName, OpenMode.Output)
-            PrintLine(FileNumber, "TerminalName=" & TextBox_TmlName.Text.Trim)
-            ' A terminal type must be selected. With no selection, Trim throws, and the exception
-            ' is logged and returned as the result.
-            UserPassword = ComboBox_TmlType.SelectedItem
-            PrintLine(FileNumber, "TerminalType=" & UserPassword.Trim)
-            PrintLine(FileNumber, "RelayVersion=" + ComboBox_RelayVersion.SelectedItem)
-            PrintLine(FileNumber, "IpAddress=" & TextBox_IpAddress.Text.Trim)
-            PrintLine(FileNumber, "AdditionalText=" & TextBox_AdditionalText.Text.Trim)
 
             ' All four values are encrypted before any of them is written, so no plain credential
             ' reaches the file. An empty field is still passed to EncryptPassword.
@@ -170,6 +160,17 @@ EndOfSub:
                 WriteTerminalData = ResultObject
                 GoTo EndOfSub
             End If
+
+            FileNumber = FreeFile()
+            FileOpen(FileNumber, FileName, OpenMode.Output)
+            PrintLine(FileNumber, "TerminalName=" & TextBox_TmlName.Text.Trim)
+            ' A terminal type must be selected. With no selection, Trim throws, and the exception
+            ' is logged and returned as the result.
+            UserPassword = ComboBox_TmlType.SelectedItem
+            PrintLine(FileNumber, "TerminalType=" & UserPassword.Trim)
+            PrintLine(FileNumber, "RelayVersion=" + ComboBox_RelayVersion.SelectedItem)
+            PrintLine(FileNumber, "IpAddress=" & TextBox_IpAddress.Text.Trim)
+            PrintLine(FileNumber, "AdditionalText=" & TextBox_AdditionalText.Text.Trim)
 
             PrintLine(FileNumber, "UserName=" & UserName)
             PrintLine(FileNumber, "Password=" & Password)
