@@ -44,7 +44,7 @@ Partial Public Class AddTerminalData
             StationData_X = New StationData
             ret = GetRegistryStationData(StationData_X)
             If ret <> "OK" Then
-                VB.MsgBox(ret, MsgBoxStyle.Exclamation, "Edit Object Data")
+                SaveTerminalData = ret
                 Exit Function
             End If
             ret = CheckTyping()
@@ -151,8 +151,8 @@ Partial Public Class AddTerminalData
                     'Write Project
                     '-------------------------------------------------------------------------
                     TmlChecked = ""
-                    ' Requires a focused item in LV_ProjectList.
-                    If LV_ProjectList.FocusedItem.Checked Then
+                    ' Treated as unchecked when LV_ProjectList has no focused item.
+                    If LV_ProjectList.FocusedItem IsNot Nothing AndAlso LV_ProjectList.FocusedItem.Checked Then
                         TmlChecked = "1"
                     Else
                         TmlChecked = "0"
@@ -170,7 +170,9 @@ Partial Public Class AddTerminalData
                     FileClose(aFile)
                     ' Shows the new additional text in the second column of the main window's
                     ' project list.
-                    frmMain.ListView_ProjectList.FocusedItem.SubItems(1).Text = TextBox_ProjectAdditionalText.Text.Trim
+                    If LV_ProjectList.FocusedItem IsNot Nothing Then
+                        frmMain.ListView_ProjectList.FocusedItem.SubItems(1).Text = TextBox_ProjectAdditionalText.Text.Trim
+                    End If
                     '-------------------------------------------------------------------------
                     ret = GetTmlData(TextBox_TmlName.Text, TerminalData_X)
                     If ret <> "OK" Then
@@ -262,7 +264,7 @@ Partial Public Class AddTerminalData
                     strTerminalData = InstalledDir & "\" & frmMain.TreeView_Central.SelectedNode.FullPath.Trim & "\Tml.txt"
                     ret = ReadFile(strTerminalData, "=", "DownloadPathSms", strTmlPath, "Txt")
                     If ret <> "OK" Then
-                        VB.MsgBox(ret, MsgBoxStyle.Exclamation, "Edit Object Data")
+                        SaveTerminalData = ret
                         Exit Function
                     End If
                     ret = WriteTerminalData(strTerminalData, strTmlPath)
