@@ -94,6 +94,14 @@ Public Class RecordsTests
             LorbezoTests.ClickIn("Edit Signal Names", 109, 91)    ' Save all Files
             Assert.True(LorbezoTests.WaitFor(Function() File.ReadAllText(Path.Combine(download, "rec500.cfg")).Contains("1,VL1,A,,kV")))
             Assert.Contains("1,VL1,A,,kV", File.ReadAllText(Path.Combine(download, "rec670.cfg")))
+            ' the same name edited and saved again: the file holds the new name
+            LorbezoTests.XDo("key Return")
+            LorbezoTests.ClickIn("Edit Signal Names", 130, 55)
+            LorbezoTests.XDo("key ctrl+a")
+            LorbezoTests.XDo("type --delay 50 VL2")
+            LorbezoTests.ClickIn("Edit Signal Names", 29, 15)
+            LorbezoTests.ClickIn("Edit Signal Names", 109, 68)    ' Save current File
+            Assert.True(LorbezoTests.WaitFor(Function() File.ReadAllText(Path.Combine(download, "rec600.cfg")).Contains("1,VL2,A,,kV")))
         End Using
     End Sub
 

@@ -13,6 +13,11 @@ Public Class CfgSignalNames
     ''' One entry per channel line, in file order; slots 0 to 100.
     ''' </summary>
     Dim AnalogData(100) As EditCfgFile
+    ''' <summary>
+    ''' The name each channel has in CfgFile itself, updated by each save of the current file.
+    ''' AnalogData keeps the names as read, which the other cfg files still hold for Save all.
+    ''' </summary>
+    Dim SavedSignalName(100) As String
 
 
     Private Sub CfgSignalNames_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -67,6 +72,9 @@ Public Class CfgSignalNames
             Msg = ReadSignalNames(NumberOfChannels)
 
             If Msg <> "OK" Then
+                CfgFile = ""
+                ListView_SignalNames.Items.Clear()
+                Me.Text = "Edit Signal Names"
                 MsgBox(Msg, MsgBoxStyle.Exclamation, "Edit Signal Names")
                 Exit Sub
             End If
@@ -227,6 +235,7 @@ Public Class CfgSignalNames
                 If Index > 2 Then
                     strings = Split(InLine, ",")
                     AnalogData(Index - 3).SignalName = strings(1)
+                    SavedSignalName(Index - 3) = strings(1)
                     ' LineString keeps what follows "number,name" on the line, so "1,Sig,rest"
                     ' gives SignalName "Sig" and LineString ",rest".
                     AnalogData(Index - 3).LineString = Replace(InLine, Index - 2 & "," & strings(1), "")
@@ -272,13 +281,13 @@ Public Class CfgSignalNames
             For i = 0 To ListView_SignalNames.Items.Count - 1
 
                 ' The edited text is rebuilt as channel number, edited name and the stored rest of
-                ' the line; the other text is channel number and the name as read. SignalName is
-                ' not updated here, so a later save uses the name read at open time again.
-                strTempFile = ReplaceItem(CfgFile, i + 1 & "," & ListView_SignalNames.Items(i).SubItems(1).Text & AnalogData(i).LineString, i + 1 & "," & AnalogData(i).SignalName)
+                ' the line; the other text is channel number and the name last saved to this file.
+                strTempFile = ReplaceItem(CfgFile, i + 1 & "," & ListView_SignalNames.Items(i).SubItems(1).Text & AnalogData(i).LineString, i + 1 & "," & SavedSignalName(i))
                 If strTempFile <> "OK" Then
                     Ret = strTempFile
                     Return Ret
                 End If
+                SavedSignalName(i) = ListView_SignalNames.Items(i).SubItems(1).Text
 
             Next
 
