@@ -211,6 +211,7 @@ Partial Public Class CommunicationSettings
             If StationData.RunningMode = "3" Then
                 objResult = ReadTerminalData(StationData.StationProjectPath & "\" & "Stn.txt", TerminalData)
                 If objResult <> "OK" Then
+                    MsgBox(objResult, MsgBoxStyle.Exclamation, "Communication Settings")
                 End If
             End If
 
@@ -301,6 +302,7 @@ Partial Public Class CommunicationSettings
 
                 If Not My.Computer.FileSystem.FileExists(FileName) Then
                     FileName = "File not found: " & FileName
+                    MsgBox(FileName, MsgBoxStyle.Exclamation, "Communication Settings")
                     ' Leaving here skips the rest of the load, so the TCP and serial tabs stay
                     ' empty whenever the modem list file is missing in dial-up mode.
                     Exit Sub
@@ -315,9 +317,8 @@ Partial Public Class CommunicationSettings
                         Me.ComboBox_ModemType.Items.Add(SplitArray(0))
                     End While
                     FileClose(CInt(FileNumber))
-                    ' Needs at least two lines in the modem file when no modem name is stored.
-                    ' With fewer lines this assignment throws, the Catch below logs it, and the
-                    ' TCP and serial tabs stay unfilled.
+                    ' When no modem name is stored, the second line of the modem file is selected.
+                    ' With fewer lines no modem is selected.
                     If TerminalData.ModemName <> Nothing Then
                         For Indx = 0 To ComboBox_ModemType.Items.Count - 1
                             ' A stored modem name that is not in the file leaves no modem
@@ -327,7 +328,7 @@ Partial Public Class CommunicationSettings
                                 Exit For
                             End If
                         Next
-                    Else
+                    ElseIf ComboBox_ModemType.Items.Count > 1 Then
                         ComboBox_ModemType.SelectedIndex = 1
                     End If
 
