@@ -62,7 +62,7 @@ Partial Public Class CommunicationSettings
             ' The central site counts as active only when IP address, user name and password
             ' are all filled in; otherwise CentralSiteActive is "0" whatever the other fields
             ' hold.
-            If TextBox_IpAddress_Ftp.Text = "" Or TextBox_UserName_Ftp.Text = "" Or TextBox_Password_Ftp.Text = "" Then
+            If TextBox_IpAddress_Ftp.Text.Trim = "" Or TextBox_UserName_Ftp.Text.Trim = "" Or TextBox_Password_Ftp.Text.Trim = "" Then
                 My.Computer.Registry.SetValue(RegKey, "CentralSiteActive", "0")
             Else
                 My.Computer.Registry.SetValue(RegKey, "CentralSiteActive", "1")
@@ -145,7 +145,7 @@ Partial Public Class CommunicationSettings
             My.Computer.Registry.SetValue(RegKey, "WebSite", TextBox_WebSite_Web.Text.Trim)
             ' Same rule as the FTP client: all three fields must be filled for
             ' CentralSiteActive to be "1".
-            If TextBox_IpAddress_Web.Text = "" Or TextBox_UserName_Web.Text = "" Or TextBox_Password_Web.Text = "" Then
+            If TextBox_IpAddress_Web.Text.Trim = "" Or TextBox_UserName_Web.Text.Trim = "" Or TextBox_Password_Web.Text.Trim = "" Then
                 My.Computer.Registry.SetValue(RegKey, "CentralSiteActive", "0")
             Else
                 My.Computer.Registry.SetValue(RegKey, "CentralSiteActive", "1")
