@@ -58,6 +58,14 @@ Public Class DataBaseTests
             LorbezoTests.ClickIn(Manager, 30, 14)       ' File
             LorbezoTests.ClickIn(Manager, 104, 84)      ' Save Database
             Assert.True(LorbezoTests.WaitFor(Function() Sql(db, "SELECT Remark FROM Feeders ORDER BY Name;") = "east" & vbLf & "south"))
+            ' F1 is in the first row, the one the navigator shows as 1
+            LorbezoTests.XDo("key Return")              ' "Database Table saved !"
+            LorbezoTests.ClickIn(Manager, 114, 92)      ' F1's Voltage
+            LorbezoTests.ClickIn(Manager, 864, 44)      ' search text
+            LorbezoTests.XDo("type --delay 50 F1")
+            LorbezoTests.ClickIn(Manager, 985, 42)      ' the tool bar's overflow
+            LorbezoTests.ClickIn(Manager, 961, 73)      ' Search
+            Assert.True(Installation.WaitForWindow("Cancel"))  ' "Search item found !" (OK, Cancel)
         End Using
     End Sub
 

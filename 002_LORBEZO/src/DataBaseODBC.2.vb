@@ -81,6 +81,8 @@ Partial Public Class DataBaseODBC
                 Ret = GetRegistryLoginData(LoginData)
                 If Ret <> "OK" Then
                     GetTableNames = Ret
+                    Progress.Dispose()
+                    Application.UseWaitCursor = False
                     Exit Function
                 End If
 
@@ -131,7 +133,7 @@ Partial Public Class DataBaseODBC
                 Else
                     GetTableNames = ex.Message
                 End If
-            ElseIf (InStr(ex.Message, "ERROR [42000]") <> 0) Or 1 Then
+            ElseIf (InStr(ex.Message, "ERROR [42000]") <> 0) Then
                 GetTableNames = "Invalid Username/Password !"
             ElseIf InStr(ex.Message, "ERROR [IM006]") Then
                 GetTableNames = "ODBC Connection failed !"
@@ -401,7 +403,7 @@ Partial Public Class DataBaseODBC
 
         ' Only column 2 (headed Permission) is checked. A non-numeric entry is replaced in the
         ' editor by the cell's stored value.
-        If e.ColumnIndex = 2 Then
+        If e.ColumnIndex = 2 AndAlso DataGridView1.EditingControl IsNot Nothing Then
             If Not IsNumeric(DataGridView1.EditingControl.Text) Then
                 'Show msg incorrect value !
                 MsgBox("No numeric value !", vbExclamation + vbOKOnly, "DAP 640")
@@ -538,6 +540,8 @@ Partial Public Class DataBaseODBC
         ' Implicit conversion of the string to Integer; text that is not numeric throws
         ' InvalidCastException.
         row = CurrentPosition
+        ' The position shown is 1-based; row is the 0-based index of that row.
+        If row > 0 Then row -= 1
 
         Application.UseWaitCursor = True
 
@@ -570,8 +574,7 @@ Partial Public Class DataBaseODBC
                             If InStr(TestValue, SearchToolStripComboBox.Text) Then
 
                                 SearchItemFound = True
-                                ' The position shown is 1-based, so the next search starts at the
-                                ' row after this hit.
+                                ' The position shown is 1-based, so it shows the row of this hit.
                                 BindingNavigatorPositionItem.Text = (row + 1).ToString
                                 BindingNavigatorPositionItem.Focus()
                                 BindingNavigatorPositionItem.Select()
