@@ -119,6 +119,7 @@ Public Class EditStationList
             ' This reads the local copy saved by DownloadStationList, so Download List must have
             ' run first.
             Dim s As String = My.Computer.FileSystem.ReadAllText(InstalledDir & "\Tmp\index.htm")
+            Dim OldList As String = s
 
             Dim strArray() As String = New String(100) {}
             Dim delStr As String = Chr(34)
@@ -126,8 +127,8 @@ Public Class EditStationList
             ' Only an entry whose markup, quotes and CRLF match exactly is removed. Otherwise the
             ' text is unchanged and is still uploaded below.
             s = Replace(s, "<li class=" & delStr & "tablebox_text" & delStr & "><a href=" & delStr & "/" & StationName & "/RemoteDisturbanceList.htm" & delStr & ">" & StationName & "</a></li>" & vbCrLf, "")
-            ' The local copy is rewritten before any server step, so it stays edited even if those
-            ' steps fail.
+            ' The local copy is rewritten before any server step; a failed step below writes the
+            ' old text back, as the item then stays in the list.
             My.Computer.FileSystem.WriteAllText(InstalledDir & "\Tmp\index.htm", s, False)
 
             Result = GetRegistryComData(CentralFtpServer, SpaCom, TcpCom)
@@ -150,34 +151,38 @@ Public Class EditStationList
                 UserURL = CentralFtpServer.RootURL & CentralFtpServer.UserDirectory & "/"
             End If
 
-            ' Failures in these steps are only shown to the user; the remaining steps still run.
+            ' Failures in these steps are recorded in the return value; the remaining steps still run.
             Result = Delete(UserURL & ListView_StationList.FocusedItem.Text & "/RemoteDisturbanceList.htm", TerminalData)
             If Result <> "OK" Then
-                MsgBox(Result, MsgBoxStyle.Exclamation, "Delete")
+                DeleteStationItem = Result
             End If
 
             Result = Delete(UserURL & ListView_StationList.FocusedItem.Text & "/layout.css", TerminalData)
             If Result <> "OK" Then
-                MsgBox(Result, MsgBoxStyle.Exclamation, "Delete")
+                DeleteStationItem = Result
             End If
 
             ' The files are removed first because the server may refuse to remove a folder that
             ' still holds files.
             Result = DeleteDirectory(UserURL & ListView_StationList.FocusedItem.Text & "/", TerminalData)
             If Result <> "OK" Then
-                MsgBox(Result, MsgBoxStyle.Exclamation, "Delete")
+                DeleteStationItem = Result
             End If
 
             Result = Upload(UserURL & "index.htm", InstalledDir & "\Tmp\index.htm", TerminalData)
             If Result <> "OK" Then
-                MsgBox(Result, MsgBoxStyle.Exclamation, "Delete")
+                DeleteStationItem = Result
+            End If
+            If DeleteStationItem <> "OK" Then
+                My.Computer.FileSystem.WriteAllText(InstalledDir & "\Tmp\index.htm", OldList, False)
+                Exit Function
             End If
 
             ' The text is saved before Remove, because FocusedItem no longer refers to this item
             ' afterwards.
             Dim s1 As String = ListView_StationList.FocusedItem.Text
             ListView_StationList.FocusedItem.Remove()
-            ' This runs even when a Delete or Upload above reported an error.
+            ' This runs only when every Delete and Upload above succeeded.
             MsgBox(s1 & " successfully removed from Station List !", MsgBoxStyle.Exclamation, "Edit Station List")
 
         Catch ex As Exception
