@@ -214,6 +214,13 @@ Public Class LorbezoTests
                 Ctl(Of TextBox)(general, "TextBox_LanIpAddress").Text = "127.0.0.5"
                 Ctl(Of RadioButton)(general, "RadioButton_StationServerMode").Checked = True
                 Assert.Equal("OK", CallForm(general, "SaveGeneralSettingsData"))
+                ' with no row selected, Remove and a key other than Delete remove no program
+                Dim programs = Ctl(Of ListView)(general, "ListView_ExternalProgram")
+                programs.Items.Add("a.exe").SubItems.Add("")
+                Dim count = programs.Items.Count
+                CallForm(general, "RemoveFromListToolStripMenuItem_Click", general, EventArgs.Empty)
+                CallForm(general, "ListView_ExternalProgram_KeyUp", programs, New KeyEventArgs(Keys.Down))
+                Assert.Equal(count, programs.Items.Count)
 
                 Dim com = New Object() {Nothing, Nothing, Nothing}
                 Assert.Equal("OK", CallModule("GetRegistryComData", com))

@@ -442,7 +442,7 @@ Public Class GeneralSettings
     End Sub
 
     Private Sub RemoveFromListToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveFromListToolStripMenuItem.Click
-        Dim SelectedItemIndex As Integer
+        Dim SelectedItemIndex As Integer = -1
         Dim Index As Integer
         Try
             For Index = 0 To ListView_ExternalProgram.Items.Count - 1
@@ -451,7 +451,10 @@ Public Class GeneralSettings
                     Exit For
                 End If
             Next
-            ListView_ExternalProgram.Items.Item(SelectedItemIndex).Remove()
+            If SelectedItemIndex <> -1 Then
+                ListView_ExternalProgram.Items.Item(SelectedItemIndex).Remove()
+                SelectedListViewIndex = -1
+            End If
         Catch ex As Exception
             WriteToLogFile(ErrorLogFile, Me.Name & ".RemoveFromListToolStripMenuItem_Click: " & ex.Message, True)
 
@@ -460,7 +463,9 @@ Public Class GeneralSettings
     End Sub
 
     Private Sub ListView_ExternalProgram_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView_ExternalProgram.KeyUp
-        RemoveFromListToolStripMenuItem_Click(sender, e)
+        If e.KeyCode = Keys.Delete Then
+            RemoveFromListToolStripMenuItem_Click(sender, e)
+        End If
     End Sub
 
     Private Sub ListView_ExternalProgram_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView_ExternalProgram.MouseClick
@@ -661,7 +666,11 @@ Public Class GeneralSettings
             ' A known WinEvePath is used without asking. Otherwise the chosen file is stored at
             ' once, and cancelling unchecks the box again.
             If WinEvePath <> "" Then
-                txtDisturbanceEvaluationProgram.Text = WinEvePath & "\WinEve.exe"
+                If File.Exists(WinEvePath) Then
+                    txtDisturbanceEvaluationProgram.Text = WinEvePath
+                Else
+                    txtDisturbanceEvaluationProgram.Text = WinEvePath & "\WinEve.exe"
+                End If
             Else
                 Dim Path As String = ""
                 Dim Answer As DialogResult
@@ -808,14 +817,18 @@ Public Class GeneralSettings
         AutoStart = "OK"
         Try
             If Mode = "Start" Then
-                My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).SetValue("DAP 640", InstalledDir & "\LORBEZO.exe")
+                Using RunKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
+                    RunKey.SetValue("DAP 640", InstalledDir & "\LORBEZO.exe")
+                End Using
             Else
                 RegKeyAutoStart = "HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\Run"
                 PathAutoStart = CStr(My.Computer.Registry.GetValue(RegKeyAutoStart, "DAP 640", Nothing))
                 ' DeleteValue throws for a value that is not there, so the value is removed only
                 ' when present.
                 If PathAutoStart <> "" Then
-                    My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).DeleteValue("DAP 640")
+                    Using RunKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
+                        RunKey.DeleteValue("DAP 640")
+                    End Using
                 End If
             End If
 
