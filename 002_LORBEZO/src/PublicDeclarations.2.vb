@@ -111,6 +111,8 @@ Partial Module PublicDeclarations
                     ServerResponse = My.Computer.FileSystem.ReadAllText(InstalledDir & "\DapFtpS.txt")
                 Else
                     WriteToLogFile(ErrorLogFile, "PublicDeclarations.ListDir: " & InstalledDir & "\DapFtpS.txt not found", True)
+                    ListDir = InstalledDir & "\DapFtpS.txt not found"
+                    Progress.Dispose()
                     Exit Function
                 End If
             End If
@@ -157,6 +159,7 @@ Partial Module PublicDeclarations
             listRequest.Timeout = 3000
 
             Dim listResponse As System.Net.FtpWebResponse = listRequest.GetResponse()
+            listResponse.Close()
         Catch ex As Exception
             WriteToLogFile(ErrorLogFile, "PublicDeclarations.SetPwd: " & ex.Message(), True)
             SetPwd = ex.Message
@@ -199,6 +202,7 @@ Partial Module PublicDeclarations
         PingResult = GetRegistryData(NewProgStruct)
         If PingResult <> "OK" Then
             Download = PingResult
+            Progress.Dispose()
             Exit Function
         End If
 
@@ -410,7 +414,7 @@ Partial Module PublicDeclarations
                 target = myWebRequest.GetRequestStream()
                 ' The request stream is already open at this point. If the local file is missing,
                 ' Open throws, the message is returned, and Finally closes the stream.
-                source = System.IO.File.Open(fileName, System.IO.FileMode.Open)
+                source = System.IO.File.Open(fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.ReadWrite)
 
 
                 Dim buf(1024) As Byte ' read 1 kb chunks
