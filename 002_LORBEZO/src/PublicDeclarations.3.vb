@@ -263,6 +263,11 @@ back2:
                 Dirs(DirIndex) = Dirs(tmlcount - 1) + "/" + LV_TmlList.Items(TmlItem.Index).Text
                 If InStr(ExistingDirList, Dirs(DirIndex).Substring(Dirs(DirIndex).LastIndexOf("/") + 1)) = 0 Then
                     result = MakeDirectory(Dirs(DirIndex), TmlData)
+                    If result <> "OK" Then
+                        retval = result
+                        Progress.Dispose()
+                        GoTo back0
+                    End If
                     Msg = Msg & Dirs(DirIndex).Substring(Dirs(DirIndex).LastIndexOf("/") + 1) & vbCrLf
                     If Mode = "CentralWeb" Then
                         result = frmMain.UploadHtmlDefaultFile(Dirs(DirIndex), CStr(LV_TmlList.Items(TmlItem.Index).Text), "RemoteDisturbanceListRelay")
