@@ -144,6 +144,9 @@ Partial Public Class RelayCharacteristic
         Dim level(500) As String
         Dim LineStart As Short
         Dim ImpedanceLine As String = ""
+        Dim stringFormat As StringFormat = Nothing
+        Dim stringFormat1 As StringFormat = Nothing
+        Dim stringFormat2 As StringFormat = Nothing
         PlotLineImpedance = "OK"
         Try
             ' Pen width is divided by PageScale so the line does not thicken when the caller
@@ -152,9 +155,9 @@ Partial Public Class RelayCharacteristic
             ImpedanceLinePen.Width = 1 / Axis.PageScale
             ImpedanceLinePen.DashStyle = DashStyle.Dot
 
-            Dim stringFormat As StringFormat = New StringFormat(StringFormatFlags.NoClip)
-            Dim stringFormat1 As StringFormat = New StringFormat(stringFormat)
-            Dim stringFormat2 As StringFormat = New StringFormat(stringFormat)
+            stringFormat = New StringFormat(StringFormatFlags.NoClip)
+            stringFormat1 = New StringFormat(stringFormat)
+            stringFormat2 = New StringFormat(stringFormat)
             stringFormat.LineAlignment = StringAlignment.Center
             stringFormat.Alignment = StringAlignment.Center
             stringFormat1.LineAlignment = StringAlignment.Near
@@ -431,6 +434,14 @@ Partial Public Class RelayCharacteristic
         Catch ex As Exception
             WriteToLogFile(ErrorLogFile, Me.Name & ".PlotLineImpedance: " & ex.Message, True)
             PlotLineImpedance = ex.Message
+        Finally
+            Pen.Dispose()
+            ImpedanceLinePen.Dispose()
+            brush.Dispose()
+            font.Dispose()
+            If stringFormat IsNot Nothing Then stringFormat.Dispose()
+            If stringFormat1 IsNot Nothing Then stringFormat1.Dispose()
+            If stringFormat2 IsNot Nothing Then stringFormat2.Dispose()
         End Try
     End Function
 End Class
