@@ -76,6 +76,9 @@ Partial Public Class RelayCharacteristic
                 TextBox_DistanceZone1X0.Text = Replace(TextBox_DistanceZone1X0.Text, ".", ",")
                 TextBox_DirectionArgNegRes.Text = Replace(TextBox_DirectionArgNegRes.Text, ".", ",")
                 TextBox_DirectionArgDir.Text = Replace(TextBox_DirectionArgDir.Text, ".", ",")
+                TextBox_DistanceZone3RFPP.Text = Replace(TextBox_DistanceZone3RFPP.Text, ".", ",")
+                TextBox_DistanceZone3R1.Text = Replace(TextBox_DistanceZone3R1.Text, ".", ",")
+                TextBox_DistanceZone3X1.Text = Replace(TextBox_DistanceZone3X1.Text, ".", ",")
 
             End If
 
@@ -127,7 +130,7 @@ Partial Public Class RelayCharacteristic
                 DistanceZone1R1 = (2 * CSng(TextBox_DistanceZone1R1.Text) + CSng(TextBox_DistanceZone1R0.Text)) / (3) + CSng(TextBox_DistanceZone1RFPE.Text)
                 DistanceZone1X1 = (2 * CSng(TextBox_DistanceZone1X1.Text) + CSng(TextBox_DistanceZone1X0.Text)) / (3)
                 'Berechnung Winkel
-                DistanceZone1XAngle = CSng(TextBox_DistanceZone1X1.Text) * System.Math.Tan((System.Math.PI * (90 - CSng(TextBox_DirectionArgNegRes.Text))) / 180)
+                DistanceZone1XAngle = DistanceZone1X1 * System.Math.Tan((System.Math.PI * (90 - CSng(TextBox_DirectionArgNegRes.Text))) / 180)
                 DistanceZone1Xr = DistanceZone1X1
                 LimitLineR1 = DistanceZone1R1
                 LimitLineXr = DistanceZone1X1
@@ -167,12 +170,11 @@ Partial Public Class RelayCharacteristic
                 LeftLine_X1 = 0
 
                 'Richtungsbestimmung
-                LeftLine_R2 = 0
-                LeftLine_X2 = 0
-                ' This overwrites the left line end points set above with the direction boundary
-                ' at half RFPP.
-                LeftLine_R1 = CSng(TextBox_DistanceZone3RFPP.Text) / 2
-                LeftLine_X1 = (CSng(TextBox_DistanceZone3RFPP.Text)) * System.Math.Tan((System.Math.PI * (360 - CSng(TextBox_DirectionArgDir.Text))) / 180)
+                DirLine_R1 = 0
+                DirLine_X1 = 0
+                ' The direction boundary runs from the origin to half RFPP.
+                DirLine_R2 = CSng(TextBox_DistanceZone3RFPP.Text) / 2
+                DirLine_X2 = (CSng(TextBox_DistanceZone3RFPP.Text) / 2) * System.Math.Tan((System.Math.PI * (360 - CSng(TextBox_DirectionArgDir.Text))) / 180)
                 LowerDirLine_R = CSng(TextBox_DistanceZone3RFPP.Text) / 2
                 LowerDirLine_X = 0
                 UpperDirLine_R = DirLine_R2
@@ -189,6 +191,9 @@ Partial Public Class RelayCharacteristic
                 TextBox_DistanceZone1X0.Text = Replace(TextBox_DistanceZone1X0.Text, ",", ".")
                 TextBox_DirectionArgNegRes.Text = Replace(TextBox_DirectionArgNegRes.Text, ",", ".")
                 TextBox_DirectionArgDir.Text = Replace(TextBox_DirectionArgDir.Text, ",", ".")
+                TextBox_DistanceZone3RFPP.Text = Replace(TextBox_DistanceZone3RFPP.Text, ",", ".")
+                TextBox_DistanceZone3R1.Text = Replace(TextBox_DistanceZone3R1.Text, ",", ".")
+                TextBox_DistanceZone3X1.Text = Replace(TextBox_DistanceZone3X1.Text, ",", ".")
             End If
             'Rückrechnung auf sek. Werte
             calcRFPE = calcRFPE / ratioFactorImpedance
@@ -234,7 +239,7 @@ Partial Public Class RelayCharacteristic
 
             numberOfItems = 0
             numberOfSubItems = 0
-            numberOfListViews = 0
+            numberOfListViews = 2
             listView = Nothing
 
             For l = 1 To numberOfListViews
@@ -247,7 +252,7 @@ Partial Public Class RelayCharacteristic
                         listView = ListView_ImpedanceRMS
                     End If
                 End If
-                For j = 1 To numberOfSubItems
+                For j = 1 To numberOfSubItems - 1
                     For k = 0 To numberOfItems - 1
                         ' This lets each sub item keep its own style instead of the row style.
                         listView.Items(k).UseItemStyleForSubItems = False
