@@ -59,7 +59,7 @@ Partial Public Class RelayCharacteristic
             End If
             For ReactiveAItem = 0 To ListView_Characteristic.Items.Count - 1
                 If ListView_Characteristic.Items(ReactiveAItem).Text = "Reactive A" And ListView_Characteristic.Items(ReactiveAItem).SubItems(2).Text = "0.0" Then
-                    LineArgumentAnalyzedImpedance = Split(ListView_Characteristic.Items.Item(0).SubItems(SCurrentPhase).Text, ",")
+                    LineArgumentAnalyzedImpedance = Split(ListView_Characteristic.Items.Item(ReactiveAItem).SubItems(SCurrentPhase).Text, ",")
                     ' Slot 0 is a horizontal segment from R = 0 to the cell's point at the same X.
                     ' For example, cell "2.5, 4.0" gives "0;4.0;2.5;4.0".
                     Line(0, 0) = "0;" & LineArgumentAnalyzedImpedance(1).Trim & ";" & LineArgumentAnalyzedImpedance(0).Trim & ";" & LineArgumentAnalyzedImpedance(1).Trim
@@ -67,7 +67,7 @@ Partial Public Class RelayCharacteristic
             Next ReactiveAItem
             For ReactiveBItem = 0 To ListView_Characteristic.Items.Count - 1
                 If ListView_Characteristic.Items(ReactiveBItem).Text = "Reactive B" And ListView_Characteristic.Items(ReactiveBItem).SubItems(2).Text = "0.0" Then
-                    LineArgumentAnalyzedImpedance = Split(ListView_Characteristic.Items.Item(0).SubItems(SCurrentPhase).Text, ",")
+                    LineArgumentAnalyzedImpedance = Split(ListView_Characteristic.Items.Item(ReactiveBItem).SubItems(SCurrentPhase).Text, ",")
                     Line(2, 0) = "0;" & LineArgumentAnalyzedImpedance(1).Trim & ";" & LineArgumentAnalyzedImpedance(0).Trim & ";" & LineArgumentAnalyzedImpedance(1).Trim
                 End If
             Next ReactiveBItem
@@ -171,7 +171,7 @@ Partial Public Class RelayCharacteristic
             Next
             ColumnCount = 0
             LineIndex = 0
-            LoopIndex = 0
+            LoopIndex = 2
             SelectedListView = Nothing
             For ResistiveIndexA = 1 To LoopIndex
                 If LoopIndex = 2 Then
@@ -183,7 +183,7 @@ Partial Public Class RelayCharacteristic
                         End If
                     End If
                 End If
-                For x = 1 To LineIndex
+                For x = 1 To LineIndex - 1
                     For ColumnIndex = 0 To ColumnCount - 1
                         PointAR1 = 0.0!
                         PointAX1 = 0.0!
