@@ -12,7 +12,7 @@ Partial Public Class RelayCharacteristic
         Dim sLine As String
         Dim F1 As Short
         Dim Item As ListViewItem = Nothing
-        Dim Value As Short = -1
+        Dim Value As Short = 0
         Dim LoopIndexS As Short
         Dim Status As Object
         ' Starts at -1 so the first line of the file becomes sample 0.
@@ -217,6 +217,8 @@ Partial Public Class RelayCharacteristic
             If Res1 <> "OK" Then Res = Res1 : Return Res
 
         Catch exp As Exception : WriteToLogFile(ErrorLogFile, Me.Name & ".PlotStaticCharacteristic: " & exp.Message, True) : Res = exp.Message
+        Finally
+            StaticCharacteristicPen.Dispose()
         End Try
 
         Return Res
@@ -225,6 +227,8 @@ Partial Public Class RelayCharacteristic
     Private Function PlotStaticCharacteristicZones(ByVal FaultType As String, ByVal ImpedanceType As String, ByVal R1 As String, ByVal X1 As String, ByVal R0 As String, ByVal X0 As String, ByVal RFPE As String, ByVal RFPP As String, ByVal ArgNegRes As String, ByVal ArgDir As String, ByRef Axis As Graphics) As Object
         Dim Res As Object = "OK"
         Dim Pen As New Pen(Color.Purple, 1)
+        Dim Brush As New SolidBrush(Color.Black)
+        Dim Font As New Font("Default", 7)
         Dim KN As ComplexNumber
         Dim Beta As Single
         Dim PointX, PointY As Single
@@ -245,8 +249,6 @@ Partial Public Class RelayCharacteristic
             End If
 
             Dim Res1 As Object
-            Dim Brush As New SolidBrush(Color.Black)
-            Dim Font As New Font("Default", 7)
             Res1 = GetScaleFactor(ScaleFactorX, ScaleFactorY)
             If Res1 <> "OK" Then Res = Res1 : Return Res
 
@@ -305,7 +307,11 @@ Partial Public Class RelayCharacteristic
 
                     ' Example: ArgNegRes 120 and X1 10 give tan(-30°)·10 = -5.77 before the
                     ' (1+KN_R) divisor, putting the left edge at 120° from the R axis.
-                    CenterX = CSng(X1) * Tan(PI * (90 - CSng(ArgNegRes)) / 180) / (1 + KN_R)
+                    If CheckBox_KN_Compensation.Checked = True Then
+                        CenterX = CSng(X1) * Tan(PI * (90 - CSng(ArgNegRes)) / 180) / (1 + KN_R)
+                    Else
+                        CenterX = CSng(X1) * Tan(PI * (90 - CSng(ArgNegRes)) / 180)
+                    End If
                     ' CenterY already holds -X1 and is drawn without negation, so this corner sits
                     ' at reactance +X1, level with the reach point.
                     CenterY = -CSng(X1)
@@ -393,6 +399,10 @@ Partial Public Class RelayCharacteristic
             End If
 
         Catch exp As Exception : WriteToLogFile(ErrorLogFile, Me.Name & ".PlotStaticCharacteristicZones: " & exp.Message, True) : Res = exp.Message
+        Finally
+            Pen.Dispose()
+            Brush.Dispose()
+            Font.Dispose()
         End Try
 
         Return Res
