@@ -37,6 +37,8 @@ Partial Public Class RelayCharacteristic
             Dim Font4 As New System.Drawing.Font("Default", 7)
 
             Axis.DrawString("Primary ohm in p.u. of Z1L", Font4, CType(SolidBrush4, System.Drawing.Brush), CSng(-140 / Axis.PageScale), -X0)
+            SolidBrush4.Dispose()
+            Font4.Dispose()
             ' Get scaling factor:
             Dim glRet = GetScaleFactor(factorR, factorX)
             If glRet <> "OK" Then
@@ -151,10 +153,18 @@ Partial Public Class RelayCharacteristic
                     ' falls off the mark interval.
                     If pr = (CInt(ComboBox_RFMax.SelectedItem) / CInt(ComboBox_RFStep.SelectedItem)) - 1 Then
                         Axis.DrawString("+", MarkFont, CType(ResBrush, System.Drawing.Brush), impedance(MeasurementType, 0, ik, pr + 1), -impedance(MeasurementType, 1, ik, pr + 1), DrawFormatRowsCentered)
-                        Axis.DrawString(CStr(ImpCount * CInt(ComboBox_RFStep.SelectedItem)), ResFont, CType(ImpBrush, System.Drawing.Brush), impedance(MeasurementType, 0, ik, pr + 1), -impedance(MeasurementType, 1, ik, pr + 1), DrawFormat)
+                        Axis.DrawString(CStr((pr + 1) * CInt(ComboBox_RFStep.SelectedItem)), ResFont, CType(ImpBrush, System.Drawing.Brush), impedance(MeasurementType, 0, ik, pr + 1), -impedance(MeasurementType, 1, ik, pr + 1), DrawFormat)
                     End If
                 Next
             Next
+            SolidBrush2.Dispose()
+            ImpFont.Dispose()
+            ImpBrush.Dispose()
+            ResFont.Dispose()
+            ResBrush.Dispose()
+            MarkFont.Dispose()
+            DrawFormatRowsCentered.Dispose()
+            DrawFormat.Dispose()
             FileClose(filenum)
         Catch ex As Exception
             WriteToLogFile(ErrorLogFile, Me.Name & ".PlotImpedanceCurves: " & ex.Message, True)
@@ -163,6 +173,7 @@ Partial Public Class RelayCharacteristic
         End Try
 
 FunctionExit:
+        ImpedanceCurvesPen.Dispose()
         Return retObject
 
     End Function
@@ -217,6 +228,7 @@ FunctionExit:
             If glRet <> "OK" Then
                 ' Exit in case of error.
                 retObject = glRet
+                FileClose(filenum)
                 GoTo FunctionExit
             End If
 
