@@ -24,6 +24,8 @@ Partial Public Class RelayCharacteristic
         Dim OutR(5, 502) As Single, OutX(5, 502) As Single
         Dim Ret As Object, ScaleX As Single, ScaleY As Single
         Dim PenShape As New Drawing.Pen(MyCharacteristicDialog.Color, 1)
+        Dim FormatCenter As Drawing.StringFormat = Nothing, FormatLeft As Drawing.StringFormat = Nothing, FormatRigth As Drawing.StringFormat = Nothing
+        Dim Brush As Drawing.SolidBrush = Nothing, Font As Drawing.Font = Nothing
 
         ' Set first so every path that leaves without an error returns "OK".
         PlotCalculatedCharacteristic = "OK"
@@ -138,10 +140,10 @@ Partial Public Class RelayCharacteristic
 
             ' ***Plot dapcalc Characteristic*** 
 
-            Dim FormatCenter As New Drawing.StringFormat(Drawing.StringFormatFlags.NoClip)
+            FormatCenter = New Drawing.StringFormat(Drawing.StringFormatFlags.NoClip)
             ' Both copies take the NoClip flag from FormatCenter before its alignment is set, so
             ' only the flag is shared.
-            Dim FormatLeft As New Drawing.StringFormat(FormatCenter), FormatRigth As New Drawing.StringFormat(FormatCenter)
+            FormatLeft = New Drawing.StringFormat(FormatCenter) : FormatRigth = New Drawing.StringFormat(FormatCenter)
             FormatCenter.LineAlignment = Drawing.StringAlignment.Center
             FormatCenter.Alignment = Drawing.StringAlignment.Center
             FormatLeft.LineAlignment = Drawing.StringAlignment.Near
@@ -151,8 +153,8 @@ Partial Public Class RelayCharacteristic
             FormatRigth.LineAlignment = Drawing.StringAlignment.Far
             FormatRigth.Alignment = Drawing.StringAlignment.Far
 
-            Dim Brush As New Drawing.SolidBrush(MyCharacteristicDialog.Color)
-            Dim Font As New Drawing.Font("Arial", 7, Drawing.FontStyle.Regular)
+            Brush = New Drawing.SolidBrush(MyCharacteristicDialog.Color)
+            Font = New Drawing.Font("Arial", 7, Drawing.FontStyle.Regular)
             Dim Flag As Boolean = True
 
             ' For fault types other than these three, Diagram2 and Diagram4 are made selectable.
@@ -590,6 +592,13 @@ Partial Public Class RelayCharacteristic
             FileClose(FileNum)
             Exit Function
 
+        Finally
+            PenShape.Dispose()
+            If Brush IsNot Nothing Then Brush.Dispose()
+            If Font IsNot Nothing Then Font.Dispose()
+            If FormatCenter IsNot Nothing Then FormatCenter.Dispose()
+            If FormatLeft IsNot Nothing Then FormatLeft.Dispose()
+            If FormatRigth IsNot Nothing Then FormatRigth.Dispose()
         End Try
 
     End Function
