@@ -29,6 +29,12 @@ Partial Public Class RelayCharacteristic
             ElseIf RadioButton_Diagram3.Checked = True Or RadioButton_Diagram4.Checked = True Then
             End If
 
+            MyFont.Dispose()
+            SolidBrushGreen.Dispose()
+            StringFormatRC.Dispose()
+            StringFormatCC.Dispose()
+            StringFormatLC.Dispose()
+
         Catch ex As Exception
             WriteToLogFile(ErrorLogFile, Me.Name & ".PlotFixedCalculatedCharacteristic: " & ex.Message, True)
             ReturnValue = ex.Message
