@@ -560,7 +560,7 @@ Partial Public Class RelayCharacteristic
 
                         Axis.DrawLine(PenLineYellow, Xstart, -Ystart, Xend, -Yend)
                         Axis.DrawString("+", Font_Impedance, SolidBrushGreen, Xstart, -Ystart, FormatCenter)
-                        Axis.DrawString(ListView_VoltageCurrentDFT.Items(vi).Text, Font_Impedance, SolidBrushGreen, Xstart, -Ystart, FormatFar)
+                        Axis.DrawString(ListView_ImpedanceDFT.Items(vi).Text, Font_Impedance, SolidBrushGreen, Xstart, -Ystart, FormatFar)
                         ' The loop marks only start points, so the final end point gets its own
                         ' "+" and the number LastSample. With FirstSample 2 and LastSample 5,
                         ' segments 2-3, 3-4 and 4-5 are drawn and 5 is written at the end.
@@ -589,14 +589,14 @@ Partial Public Class RelayCharacteristic
                             Xstart = CSng(FModulus_Impedance.Trim) * Xorg
                             LStr1 = ListView_ImpedanceDEB.Items(vi).SubItems(2).Text
                             FModulus_Impedance = Replace(LStr1, ".", ",")
-                            Ystart = CSng(FModulus_Impedance.Trim) * Xorg
+                            Ystart = CSng(FModulus_Impedance.Trim) * Yorg
 
                             LStr = ListView_ImpedanceDEB.Items(vi + 1).SubItems(1).Text
                             FModulus_Impedance = Replace(LStr, ".", ",")
                             Xend = CSng(FModulus_Impedance.Trim) * Xorg
                             LStr1 = ListView_ImpedanceDEB.Items(vi + 1).SubItems(2).Text
                             FModulus_Impedance = Replace(LStr1, ".", ",")
-                            Yend = CSng(FModulus_Impedance.Trim) * Xorg
+                            Yend = CSng(FModulus_Impedance.Trim) * Yorg
                         Else
 
                             voltagestring = Split(ListView_ImpedanceDEB.Items(vi).SubItems(PlotLoop_deb).Text, ",")
@@ -657,8 +657,8 @@ Partial Public Class RelayCharacteristic
                     ' The loop never starts at the last row, so that row's value is written on the
                     ' final pass instead.
                     If vi = ListView_CalculatedFaultLocationDFT.Items.Count - 2 Then
-                        Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeStart * Xorg, -SV * Yorg, FormatCenter)
-                        Axis.DrawString(ListView_CalculatedFaultLocationDFT.Items(vi + 1).SubItems(1).Text, Font_Impedance, SolidBrushRed, TimeStart * Xorg, -SV * Yorg, FormatNear)
+                        Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeEnd * Xorg, -SC * Yorg, FormatCenter)
+                        Axis.DrawString(ListView_CalculatedFaultLocationDFT.Items(vi + 1).SubItems(1).Text, Font_Impedance, SolidBrushRed, TimeEnd * Xorg, -SC * Yorg, FormatNear)
                     End If
                 Next
             End If
@@ -669,6 +669,26 @@ Partial Public Class RelayCharacteristic
             ' Whatever was drawn before the failure stays on the surface.
             WriteToLogFile(ErrorLogFile, Me.Name & ".PlotPolarCoordinates: " & ex.Message, True)
             PlotPolarCoordinates = ex.Message
+        Finally
+            PenLineGreen.Dispose()
+            PenLineRed.Dispose()
+            PenLineYellow.Dispose()
+            PenLineViolet.Dispose()
+            PenLineGrey.Dispose()
+            PenDashedRed.Dispose()
+            PenDashedBlue.Dispose()
+            BrushGreen.Dispose()
+            BrushRed.Dispose()
+            BrushViolet.Dispose()
+            SolidBrushRed.Dispose()
+            SolidBrushGreen.Dispose()
+            SolidBrushLine.Dispose()
+            SolidBrushDimGray.Dispose()
+            FontLabel.Dispose()
+            Font_Impedance.Dispose()
+            FormatCenter.Dispose()
+            FormatNear.Dispose()
+            FormatFar.Dispose()
         End Try
     End Function
 #End Region
