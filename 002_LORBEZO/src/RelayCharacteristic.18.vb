@@ -7,7 +7,7 @@ Partial Public Class RelayCharacteristic
     ''' Writes the form's relay settings and the selected fault case to FileName as a DapCalc input
     ''' file, replacing any existing file. Mode decides whether empty numeric fields get defaults
     ''' ("MenuSave" or "SaveAs" only). The form itself is changed: empty fields are filled in, and
-    ''' numbers get a trailing point. Returns "OK" or an exception message.
+    ''' numbers get a trailing point. Returns "OK", the station data error text, or an exception message.
     ''' </summary>
     Public Function WriteDapCalcInputdata(ByVal FileName As String, ByVal Mode As String)
         Dim lSAFileNr As Integer
@@ -15,7 +15,8 @@ Partial Public Class RelayCharacteristic
 
         Dim Status As Object
 
-        ' Stays "OK" unless an exception is caught, in which case it holds the exception message.
+        ' Stays "OK" unless the station data cannot be read or an exception is caught, in which
+        ' case it holds that error text or the exception message.
         ' The caller gets it as the function result.
         Status = "OK" ' Initialization
 
@@ -26,9 +27,10 @@ Partial Public Class RelayCharacteristic
             ReturnStr = GetRegistryStationData(StationData)
 
             ' When the station data cannot be read, the message is shown and Exit Try skips all
-            ' file work, so nothing is deleted or written. Status keeps its initial "OK".
+            ' file work, so nothing is deleted or written. Status takes the error text.
             If ReturnStr <> "OK" Then
                 MsgBox(ReturnStr, MsgBoxStyle.Exclamation, "DAP 640")
+                Status = ReturnStr
                 Exit Try
             End If
 
