@@ -25,6 +25,7 @@ Partial Public Class RelayCharacteristic
         Dim newHdrText As String
         Dim changedHdrText As String
         Dim VersionNumber As String
+        Dim hdrStripped As Boolean = False
         Try
             ' Trim drops trailing whitespace and newlines, so that once the closing tag is removed
             ' the appended block follows the last element with no run of blank lines.
@@ -32,9 +33,9 @@ Partial Public Class RelayCharacteristic
             ' delete last line of header file, otherwise no appending of text possible and remove extra blank lines around </DisturbanceRecording> element
             changedHdrText = Replace(newHdrText, "</DisturbanceRecording>", "")
             ' The rewrite must finish before FileOpen below, because the same path is then opened
-            ' again through a file number. From this point on, a failure leaves the file on disk
-            ' without its closing tag.
+            ' again through a file number. From this point on, a failure restores the text read above.
             My.Computer.FileSystem.WriteAllText(HdrFile, changedHdrText, False)
+            hdrStripped = True
             ' open header file 
             FileIO = FreeFile()
             ' Mode is compared case-sensitively, so "append" matches neither branch.
@@ -135,6 +136,9 @@ Partial Public Class RelayCharacteristic
             RetString = ex.Message
             ' Releases the file number after a failure, so the header file is not left open.
             FileClose(FileIO)
+            If hdrStripped Then
+                My.Computer.FileSystem.WriteAllText(HdrFile, newHdrText, False)
+            End If
         End Try
         Return RetString
     End Function
