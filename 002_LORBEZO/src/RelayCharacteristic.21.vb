@@ -97,6 +97,7 @@ Partial Public Class RelayCharacteristic
             Me.TextBox_EB.Text = Trim(TempArray(1))
             Me.TextBox_S.Text = Trim(TempArray(2))
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "Z1A", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
@@ -114,6 +115,7 @@ Partial Public Class RelayCharacteristic
             Me.TextBox_Z1A_R.Text = Trim(TempArray(0))
             Me.TextBox_Z1A_X.Text = Trim(TempArray(1))
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "Z0A", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
@@ -129,6 +131,7 @@ Partial Public Class RelayCharacteristic
             Me.TextBox_Z0A_R.Text = Trim(TempArray(0))
             Me.TextBox_Z0A_X.Text = Trim(TempArray(1))
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "Z1B", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
@@ -144,6 +147,7 @@ Partial Public Class RelayCharacteristic
             Me.TextBox_Z1B_R.Text = Trim(TempArray(0))
             Me.TextBox_Z1B_X.Text = Trim(TempArray(1))
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "Z0B", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
@@ -159,6 +163,7 @@ Partial Public Class RelayCharacteristic
             Me.TextBox_Z0B_R.Text = Trim(TempArray(0))
             Me.TextBox_Z0B_X.Text = Trim(TempArray(1))
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "Z1L", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
@@ -174,6 +179,7 @@ Partial Public Class RelayCharacteristic
             Me.TextBox_Z1L_R.Text = Trim(TempArray(0))
             Me.TextBox_Z1L_X.Text = Trim(TempArray(1))
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "Z0L", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
@@ -189,6 +195,7 @@ Partial Public Class RelayCharacteristic
             Me.TextBox_Z0L_R.Text = Trim(TempArray(0))
             Me.TextBox_Z0L_X.Text = Trim(TempArray(1))
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "Z1LP", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
@@ -204,6 +211,7 @@ Partial Public Class RelayCharacteristic
             Me.TextBox_Z1LP_R.Text = Trim(TempArray(0))
             Me.TextBox_Z1LP_X.Text = Trim(TempArray(1))
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "Z0LP", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
@@ -219,6 +227,7 @@ Partial Public Class RelayCharacteristic
             Me.TextBox_Z0LP_R.Text = Trim(TempArray(0))
             Me.TextBox_Z0LP_X.Text = Trim(TempArray(1))
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "Z0M", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
@@ -234,6 +243,7 @@ Partial Public Class RelayCharacteristic
             Me.TextBox_Z0M_R.Text = Trim(TempArray(0))
             Me.TextBox_Z0M_X.Text = Trim(TempArray(1))
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "Z1P", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
@@ -249,6 +259,7 @@ Partial Public Class RelayCharacteristic
             Me.TextBox_Z1P_R.Text = Trim(TempArray(0))
             Me.TextBox_Z1P_X.Text = Trim(TempArray(1))
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "Z0P", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
@@ -303,6 +314,7 @@ Partial Public Class RelayCharacteristic
                 Me.CheckBox_ConnectedExternalLine.Checked = True
             End If
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "RF", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
@@ -320,6 +332,7 @@ Partial Public Class RelayCharacteristic
             Me.ComboBox_RFMax.SelectedItem = Trim(TempArray(0)).TrimEnd("."c)
             Me.ComboBox_RFStep.SelectedItem = Trim(TempArray(1)).TrimEnd("."c)
 
+            Array.Clear(TempArray, 0, TempArray.Length)
             Result = ReadFile(FileName, "=", "LF", KeyString, "Txt")
             If Result <> "OK" Then
                 Exit Try
