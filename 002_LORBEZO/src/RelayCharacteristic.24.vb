@@ -371,6 +371,7 @@ Partial Public Class RelayCharacteristic
             Result = ReadRelayVersionListFile(TerminalData, VersionList)
             If Result <> "OK" Then
                 ReadRelaySettingDataDB = Result
+                Progress.Dispose()
                 Exit Function
             End If
 
@@ -379,6 +380,7 @@ Partial Public Class RelayCharacteristic
             Result = DecryptPassword(VersionList.PWD, NewPassword)
             If Result <> "OK" Then
                 ReadRelaySettingDataDB = Result
+                Progress.Dispose()
                 Exit Function
             End If
 
@@ -396,7 +398,7 @@ Partial Public Class RelayCharacteristic
                 Exit Function
             End If
 
-            For p = 0 To RecNr
+            For p = 0 To RecNr - 1
                 For k = 0 To TempTable.Rows.Count - 1
                     ' A row is shown only when both the DB parameter name and the index match
                     ' ObjOid and LineId.
