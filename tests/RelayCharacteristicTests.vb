@@ -211,6 +211,17 @@ Public Class RelayCharacteristicTests
                          Assert.InRange(CDbl(Val(args(3))), -0.5, 0.5)
                      End Sub)
         Next
+        ' the same record in one combined file with an upper-case extension: it is split for the read
+        Dim folder = Path.GetDirectoryName(Record("Fault1", "1,2,3,4,5,6,7"))
+        Dim cff = Path.Combine(folder, "FAULT1.CFF")
+        File.WriteAllText(cff, String.Concat({"CFG", "HDR", "DAT ASCII"}.Select(Function(part) "--- file type: " & part & " ---" & vbCrLf &
+                                                 File.ReadAllText(Path.Combine(folder, "Fault1." & LCase(part.Split(" "c)(0)))))))
+        For Each ext In {".cfg", ".dat", ".hdr"}
+            File.Delete(Path.Combine(folder, "Fault1" & ext))
+        Next
+        Scenario(Sub()
+                     Assert.Equal("OK", LorbezoTests.CallForm(OpenWithSettings(), "ReadOperationData", cff, "Normal", "Manual"))
+                 End Sub)
     End Sub
 
     <Fact>

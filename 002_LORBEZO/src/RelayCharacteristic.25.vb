@@ -128,7 +128,7 @@ Partial Public Class RelayCharacteristic
                     End If
                 End If
 
-            ElseIf ComtradeDatFileType = "ASCII" And UCase(Path.GetExtension(CfgFile) = ".cff") Then
+            ElseIf ComtradeDatFileType = "ASCII" And UCase(Path.GetExtension(CfgFile)) = ".CFF" Then
                 If Not My.Computer.FileSystem.FileExists(IO.Path.ChangeExtension(CfgFile, ".cfg")) Then
                     opStr = PublicDeclarations.SplitCffFile(CfgFile, "1", "Split")
                     If opStr <> "OK" Then
@@ -184,6 +184,15 @@ Partial Public Class RelayCharacteristic
             If IO.File.Exists(ChannelsConfig) Then
                 opStr = PublicDeclarations.ReadFile(ChannelsConfig, "=", "AnalogueChannelPhaseConfig", PhaseChannelsConfigFile, "Txt")
                 If opStr <> "OK" Then
+                    resultString = opStr
+                    If My.Computer.FileSystem.FileExists(ZipConvertOutputFile) Then
+                        My.Computer.FileSystem.DeleteFile(ZipConvertOutputFile)
+                    End If
+                    If My.Computer.FileSystem.FileExists(ZipConvertOutputFile1) Then
+                        My.Computer.FileSystem.DeleteFile(ZipConvertOutputFile1)
+                    End If
+                    My.Forms.Progress.Dispose()
+                    Exit Try
                 End If
             Else
                 resultString = "Channel Configuration File for reading samples not found !" & vbNewLine & " Click Configuration/Channel Configuration to create a file."
@@ -208,6 +217,13 @@ Partial Public Class RelayCharacteristic
                 flagImpedanceChannelsUpdated = True
             ElseIf STmp.Length > 7 And STmp.Length < 23 Then
                 resultString = "Channel Configuration File must be updated !" & vbNewLine & " Click Configuration/Channel Configuration to update the file."
+                If My.Computer.FileSystem.FileExists(ZipConvertOutputFile) Then
+                    My.Computer.FileSystem.DeleteFile(ZipConvertOutputFile)
+                End If
+                If My.Computer.FileSystem.FileExists(ZipConvertOutputFile1) Then
+                    My.Computer.FileSystem.DeleteFile(ZipConvertOutputFile1)
+                End If
+                My.Forms.Progress.Dispose()
                 Exit Try
             End If
 
@@ -378,7 +394,7 @@ Partial Public Class RelayCharacteristic
 
 
             ' Take the configured factors if separator is comma
-            For ii As Integer = 0 To 8
+            For ii As Integer = 0 To 22
                 If digitSeparator = "," Then
                     STmp3(ii) = Replace(STmp3(ii), ".", ",")
                 End If
@@ -431,6 +447,13 @@ Partial Public Class RelayCharacteristic
                 End If
             Else
                 resultString = "No Power System Data" & vbNewLine & "Select first a file in Disturbance File List"
+                If My.Computer.FileSystem.FileExists(ZipConvertOutputFile) Then
+                    My.Computer.FileSystem.DeleteFile(ZipConvertOutputFile)
+                End If
+                If My.Computer.FileSystem.FileExists(ZipConvertOutputFile1) Then
+                    My.Computer.FileSystem.DeleteFile(ZipConvertOutputFile1)
+                End If
+                My.Forms.Progress.Dispose()
                 Exit Try
             End If
 
@@ -695,20 +718,6 @@ Partial Public Class RelayCharacteristic
                 My.Computer.FileSystem.DeleteFile(ZipConvertOutputFile1)
             End If
 
-            ' Only files produced by the split are deleted, so the .cff remains the single copy of
-            ' the recording.
-            If CfgFileExisted = True Then
-                If My.Computer.FileSystem.FileExists(CfgFile) Then
-                    My.Computer.FileSystem.DeleteFile(CfgFile)
-                End If
-                If My.Computer.FileSystem.FileExists(System.IO.Path.ChangeExtension(CfgFile, ".dat")) Then
-                    My.Computer.FileSystem.DeleteFile(System.IO.Path.ChangeExtension(CfgFile, ".dat"))
-                End If
-                If My.Computer.FileSystem.FileExists(System.IO.Path.ChangeExtension(CfgFile, ".hdr")) Then
-                    My.Computer.FileSystem.DeleteFile(System.IO.Path.ChangeExtension(CfgFile, ".hdr"))
-                End If
-            End If
-
         Catch ex As Exception
             ' The error is logged and returned as text, open handles are closed, and the temporary
             ' copies are removed.
@@ -724,6 +733,20 @@ Partial Public Class RelayCharacteristic
             End If
             My.Forms.Progress.Dispose()
         End Try
+
+        ' Files produced by the split are removed on every exit path. Only those are deleted, so
+        ' the .cff remains the single copy of the recording.
+        If CfgFileExisted = True Then
+            If My.Computer.FileSystem.FileExists(CfgFile) Then
+                My.Computer.FileSystem.DeleteFile(CfgFile)
+            End If
+            If My.Computer.FileSystem.FileExists(System.IO.Path.ChangeExtension(CfgFile, ".dat")) Then
+                My.Computer.FileSystem.DeleteFile(System.IO.Path.ChangeExtension(CfgFile, ".dat"))
+            End If
+            If My.Computer.FileSystem.FileExists(System.IO.Path.ChangeExtension(CfgFile, ".hdr")) Then
+                My.Computer.FileSystem.DeleteFile(System.IO.Path.ChangeExtension(CfgFile, ".hdr"))
+            End If
+        End If
 
         Return resultString
 
