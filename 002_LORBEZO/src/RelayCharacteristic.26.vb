@@ -87,6 +87,11 @@ Partial Public Class RelayCharacteristic
                 TextBox_DistanceZone2X1.Text = Replace(TextBox_DistanceZone2X1.Text, ".", ",")
                 TextBox_DistanceZone2R1.Text = Replace(TextBox_DistanceZone2R1.Text, ".", ",")
                 TextBox_DirectionArgNegRes.Text = Replace(TextBox_DirectionArgNegRes.Text, ".", ",")
+                TextBox_DirectionArgDir.Text = Replace(TextBox_DirectionArgDir.Text, ".", ",")
+                TextBox_DistanceZone1RFPE.Text = Replace(TextBox_DistanceZone1RFPE.Text, ".", ",")
+                TextBox_DistanceZone2RFPE.Text = Replace(TextBox_DistanceZone2RFPE.Text, ".", ",")
+                TextBox_DistanceZone1RFPP.Text = Replace(TextBox_DistanceZone1RFPP.Text, ".", ",")
+                TextBox_DistanceZone2RFPP.Text = Replace(TextBox_DistanceZone2RFPP.Text, ".", ",")
             End If
 
             'Zones
@@ -122,6 +127,11 @@ Partial Public Class RelayCharacteristic
                 TextBox_DistanceZone2X1.Text = Replace(TextBox_DistanceZone2X1.Text, ",", ".")
                 TextBox_DistanceZone2R1.Text = Replace(TextBox_DistanceZone2R1.Text, ",", ".")
                 TextBox_DirectionArgNegRes.Text = Replace(TextBox_DirectionArgNegRes.Text, ",", ".")
+                TextBox_DirectionArgDir.Text = Replace(TextBox_DirectionArgDir.Text, ",", ".")
+                TextBox_DistanceZone1RFPE.Text = Replace(TextBox_DistanceZone1RFPE.Text, ",", ".")
+                TextBox_DistanceZone2RFPE.Text = Replace(TextBox_DistanceZone2RFPE.Text, ",", ".")
+                TextBox_DistanceZone1RFPP.Text = Replace(TextBox_DistanceZone1RFPP.Text, ",", ".")
+                TextBox_DistanceZone2RFPP.Text = Replace(TextBox_DistanceZone2RFPP.Text, ",", ".")
             End If
 
             'Open the output file
@@ -146,10 +156,10 @@ Partial Public Class RelayCharacteristic
             PrintLine(intFreeFile, TAB(3), "BEGIN SHAPE")
             ' The last LINE in each shape uses the line angle from Z1LineAsPosArg, so changing the
             ' Z1 line inputs moves every zone.
-            PrintLine(intFreeFile, TAB(4), "LINE    0, " + CStr(dblZone1) + ", 180")
-            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + CStr(dblNegRes))
-            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + CStr(dblDirArg))
-            PrintLine(intFreeFile, TAB(4), "LINE    " + CStr(dblZone1RFPE) + ", 0, " + CStr(Z1LineAsPosArg))
+            PrintLine(intFreeFile, TAB(4), "LINE    0, " + dblZone1.ToString(System.Globalization.CultureInfo.InvariantCulture) + ", 180")
+            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + dblNegRes.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + dblDirArg.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            PrintLine(intFreeFile, TAB(4), "LINE    " + dblZone1RFPE.ToString(System.Globalization.CultureInfo.InvariantCulture) + ", 0, " + Z1LineAsPosArg.ToString(System.Globalization.CultureInfo.InvariantCulture))
             PrintLine(intFreeFile, TAB(3), "END SHAPE")
             PrintLine(intFreeFile, TAB(2), "END ZONE")
 
@@ -159,10 +169,10 @@ Partial Public Class RelayCharacteristic
             PrintLine(intFreeFile, TAB(3), "ACTIVE    YES")
             PrintLine(intFreeFile, TAB(3), "FAULTLOOP    LN")
             PrintLine(intFreeFile, TAB(3), "BEGIN SHAPE")
-            PrintLine(intFreeFile, TAB(4), "LINE    0, " + CStr(dblZone1) + ", 180")
-            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + CStr(dblNegRes))
-            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + CStr(dblDirArg))
-            PrintLine(intFreeFile, TAB(4), "LINE    " + CStr(dblZone2RFPE) + ", 0, " + CStr(Z1LineAsPosArg))
+            PrintLine(intFreeFile, TAB(4), "LINE    0, " + dblZone2.ToString(System.Globalization.CultureInfo.InvariantCulture) + ", 180")
+            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + dblNegRes.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + dblDirArg.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            PrintLine(intFreeFile, TAB(4), "LINE    " + dblZone2RFPE.ToString(System.Globalization.CultureInfo.InvariantCulture) + ", 0, " + Z1LineAsPosArg.ToString(System.Globalization.CultureInfo.InvariantCulture))
             PrintLine(intFreeFile, TAB(3), "END SHAPE")
             PrintLine(intFreeFile, TAB(2), "END ZONE")
 
@@ -172,10 +182,10 @@ Partial Public Class RelayCharacteristic
             PrintLine(intFreeFile, TAB(3), "ACTIVE    YES")
             PrintLine(intFreeFile, TAB(3), "FAULTLOOP    LL")
             PrintLine(intFreeFile, TAB(3), "BEGIN SHAPE")
-            PrintLine(intFreeFile, TAB(4), "LINE    0, " + CStr(dblZone2) + ", 180")
-            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + CStr(dblNegRes))
-            PrintLine(intFreeFile, TAB(4), "LINE     0, 0,  " + CStr(dblDirArg))
-            PrintLine(intFreeFile, TAB(4), "LINE    " + CStr(dblZone1RFPP) + ", 0, " + CStr(Z1LineAsPosArg))
+            PrintLine(intFreeFile, TAB(4), "LINE    0, " + dblZone1.ToString(System.Globalization.CultureInfo.InvariantCulture) + ", 180")
+            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + dblNegRes.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            PrintLine(intFreeFile, TAB(4), "LINE     0, 0,  " + dblDirArg.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            PrintLine(intFreeFile, TAB(4), "LINE    " + dblZone1RFPP.ToString(System.Globalization.CultureInfo.InvariantCulture) + ", 0, " + Z1LineAsPosArg.ToString(System.Globalization.CultureInfo.InvariantCulture))
             PrintLine(intFreeFile, TAB(3), "END SHAPE")
             PrintLine(intFreeFile, TAB(2), "END ZONE")
 
@@ -185,10 +195,10 @@ Partial Public Class RelayCharacteristic
             PrintLine(intFreeFile, TAB(3), "ACTIVE    YES")
             PrintLine(intFreeFile, TAB(3), "FAULTLOOP    LL")
             PrintLine(intFreeFile, TAB(3), "BEGIN SHAPE")
-            PrintLine(intFreeFile, TAB(4), "LINE    0, " + CStr(dblZone2) + ", 180")
-            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + CStr(dblNegRes))
-            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + CStr(dblDirArg))
-            PrintLine(intFreeFile, TAB(4), "LINE    " + CStr(dblZone2RFPP) + ", 0, " + CStr(Z1LineAsPosArg))
+            PrintLine(intFreeFile, TAB(4), "LINE    0, " + dblZone2.ToString(System.Globalization.CultureInfo.InvariantCulture) + ", 180")
+            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + dblNegRes.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            PrintLine(intFreeFile, TAB(4), "LINE    0, 0,  " + dblDirArg.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            PrintLine(intFreeFile, TAB(4), "LINE    " + dblZone2RFPP.ToString(System.Globalization.CultureInfo.InvariantCulture) + ", 0, " + Z1LineAsPosArg.ToString(System.Globalization.CultureInfo.InvariantCulture))
             PrintLine(intFreeFile, TAB(3), "END SHAPE")
             PrintLine(intFreeFile, TAB(2), "END ZONE")
 
