@@ -74,6 +74,11 @@ Partial Public Class RelayCharacteristic
             Loop
             FileClose(CmdFile)
 
+            If VTNumerator = False Or CTNumerator = False Then
+                CalculatePrimSecRatio = "No voltage or current channel found in " & HdrFile & " !"
+                Exit Function
+            End If
+
             '20111011
             SeparatorSign = NumberFormatInfo.CurrentInfo.NumberDecimalSeparator
             ' The header writes decimals with a point, while CDbl parses with the current culture,
@@ -137,7 +142,7 @@ Partial Public Class RelayCharacteristic
             AGReal = CDbl(Format(ProductComplex.Real / ResultComplex.Real, "0.000"))
             AGImag = CDbl(Format(ProductComplex.Imaginary / ResultComplex.Imaginary, "0.000"))
 
-            RERL_XEXL = CDbl(AGReal) & "," & CDbl(AGImag)
+            RERL_XEXL = AGReal.ToString(CultureInfo.InvariantCulture) & "," & AGImag.ToString(CultureInfo.InvariantCulture)
 
             TextBox_RERL.Text = CStr(AGReal)
             TextBox_XEXL.Text = AGImag
@@ -502,6 +507,11 @@ CloseFile:
                                 End If
                             End If
                         Loop
+
+                        If Line = "</RIO>" Then
+                            GroupIndex = GroupIndex + 1
+                            ParameterCounter = ParameterCounter + CInt(GroupArray(1))
+                        End If
 
                         ' Every group is searched from the start of the file, so groups may appear
                         ' in any order in it.
