@@ -282,7 +282,6 @@ Partial Public Class RelayCharacteristic
                 Return
             End If
 
-            Progress.Text = "Connecting to " & DownLoadAddress.IpAddress & " ..."
             Progress.Show()
 
             Status = GetStnData(ComboBox_StationList.SelectedItem, ComboBox_ProjectList.SelectedItem, ComboBox_RelayObjectList.SelectedItem, DownLoadAddress)
@@ -293,6 +292,7 @@ Partial Public Class RelayCharacteristic
                 Progress.Dispose()
                 Return
             End If
+            Progress.Text = "Connecting to " & DownLoadAddress.IpAddress & " ..."
 
             If My.Computer.FileSystem.FileExists(DownLoadAddress.DownloadPath & "\RelaySettingsBase.dpc") = True Then
                 sResponse = MsgBox("Setting Data file already exits !" & vbCrLf & "Overwrite ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "DAP 640")
@@ -331,6 +331,7 @@ Partial Public Class RelayCharacteristic
                 If Status <> "OK" Then
                     MsgBox(Status, MsgBoxStyle.Exclamation, "DAP 640")
                     Progress.Dispose()
+                    Return
                 End If
             Else
                 MsgBox("Access is denied !", MsgBoxStyle.Exclamation, "DAP 640")
