@@ -219,11 +219,13 @@ Partial Public Class RelayCharacteristic
                 retval = FillArgumentArrayValues(argArrayPar)
                 If retval <> "OK" Then
                     MsgBox(retval, MsgBoxStyle.Exclamation, "DAP 640")
+                    Progress.Dispose()
                     Exit Sub
                 End If
                 retval = CalculateRERL_XEXL(ValueStr, argArrayPar)
                 If retval <> "OK" Then
                     MsgBox(retval, MsgBoxStyle.Exclamation, "DAP 640")
+                    Progress.Dispose()
                     Exit Sub
                 End If
             Else
