@@ -106,6 +106,9 @@ Partial Public Class RelayCharacteristic
                 ' Only SettingGroup is used from the header here. The version and station unit
                 ' outputs are discarded.
                 ReturnValue = ReadHdrSettingData(HdrFile, SettingGroup, DummyRelayVersion, DummyStationUnit)
+                If ReturnValue <> "OK" Then
+                    Return ReturnValue
+                End If
             Else
                 SettingGroup = ComboBox_SettingGroup.SelectedItem
                 ComboBox_FaultType.SelectedIndex = 0
