@@ -194,8 +194,8 @@ Partial Public Class RelayCharacteristic
                             SplitSubString3(1) = Format(CSng(SplitSubString3(1)), "F")
                             TextBox_UBase.Text = SplitSubString3(1)
                         ElseIf SplitSubString(1) = "1" Then
-                            ' Unlike the voltage path, CSng here parses with the current culture.
-                            SplitSubString3(1) = Format(CSng(SplitSubString3(1)), "F")
+                            ' As in the voltage path, Val parses a dot decimal regardless of culture.
+                            SplitSubString3(1) = Format(CSng(Val(SplitSubString3(1))), "F")
                             TextBox_IBase.Text = SplitSubString3(1)
                         End If
                     End If
