@@ -33,7 +33,7 @@ Public Class Users
         frmMain.FolderBrowserDialog1.SelectedPath = UserPath
 
         If frmMain.FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            DataGridView1.CurrentCell.Value = frmMain.FolderBrowserDialog1.SelectedPath
+            If FolderRowIndex >= 0 Then DataGridView1.Rows(FolderRowIndex).Cells(3).Value = frmMain.FolderBrowserDialog1.SelectedPath
             ResizeDataGridView()
 
         End If
@@ -41,11 +41,13 @@ Public Class Users
     End Sub
 
     Private strip As ContextMenuStrip
+    Private FolderRowIndex As Integer = -1
     Private Sub DataGridView1_CellContextMenuStripNeeded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellContextMenuStripNeededEventArgs) Handles DataGridView1.CellContextMenuStripNeeded
 
         ' If the ContextMenuStrip hasn't been created yet, create it.
         If strip Is Nothing And e.ColumnIndex = 3 Then
             strip = New ContextMenuStrip()
+            FolderRowIndex = e.RowIndex
 
             ' Create a new menu entry.
             AddUserPath.Text = "Add User Folder"
@@ -111,7 +113,7 @@ Public Class Users
     Private Sub DataGridView1_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
         Try
             'Conversion error
-            If e.ColumnIndex = 2 And DataGridView1.EditingControl.Text <> "" Then
+            If e.ColumnIndex = 2 AndAlso DataGridView1.EditingControl IsNot Nothing AndAlso DataGridView1.EditingControl.Text <> "" Then
                 If Not IsNumeric(DataGridView1.EditingControl.Text) Then
                     MsgBox("No numeric value !", MsgBoxStyle.Exclamation, "DAP 640")
                     DataGridView1.EditingControl.Text = DataGridView1.CurrentCell.Value.ToString()
@@ -412,6 +414,7 @@ Public Class Users
             Answer = ViewTables()
             If Answer <> "OK" Then
                 MsgBox(Answer, MsgBoxStyle.Exclamation, "DAP 640")
+                CFSAnswer = Answer
                 Exit Try
             End If
 
@@ -452,7 +455,7 @@ Public Class Users
 
             Answer = SaveTableData()
             If Answer <> "OK" Then
-                Answer = CFSAnswer
+                CFSAnswer = Answer
             End If
 
         Catch ex As Exception
