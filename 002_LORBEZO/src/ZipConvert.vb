@@ -1900,17 +1900,21 @@ Module ZipConvert
 
         ' leaveOpen is False, so disposing the GZipStream also closes sourceFile; the later Close
         ' on it has no further effect.
-        Using input As GZipStream = New GZipStream(sourceFile, CompressionMode.Decompress, False)
-            Console.WriteLine("Decompressing {0} to {1}.", sourceFile.Name, destinationFile.Name)
-            n = input.Read(buffer, 0, buffer.Length)
-            destinationFile.Write(buffer, 0, n)
-            ' The final Write with n = 0 writes nothing. Exceptions are not caught here and reach
-            ' the caller.
-            While n > 0
+        Try
+            Using input As GZipStream = New GZipStream(sourceFile, CompressionMode.Decompress, False)
+                Console.WriteLine("Decompressing {0} to {1}.", sourceFile.Name, destinationFile.Name)
                 n = input.Read(buffer, 0, buffer.Length)
                 destinationFile.Write(buffer, 0, n)
-            End While
-        End Using
+                ' The final Write with n = 0 writes nothing. Exceptions are not caught here and reach
+                ' the caller.
+                While n > 0
+                    n = input.Read(buffer, 0, buffer.Length)
+                    destinationFile.Write(buffer, 0, n)
+                End While
+            End Using
+        Finally
+            destinationFile.Close()
+        End Try
 
         sourceFile.Close()
         destinationFile.Close()
