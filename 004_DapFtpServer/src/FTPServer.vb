@@ -36,11 +36,11 @@ Public Class FTPServer
             ' GetValue returns Nothing when the key or value is missing, and Nothing equals ""
             ' below, so port 21 is used.
             MessagePortNumber = My.Computer.Registry.GetValue(RegistryKey, "FtpPortNumber", Nothing)
-            ListViewPortNumber = MessagePortNumber
-
             If MessagePortNumber = "" Then
                 MessagePortNumber = "21"
             End If
+
+            ListViewPortNumber = MessagePortNumber
 
             ' A non-numeric or out-of-range port throws here and lands in the catch.
             Listener = New TcpListener(System.Net.IPAddress.Any, MessagePortNumber)
