@@ -56,17 +56,18 @@ Public Class Form1
             ' FTPServer.Main sets this on any failure to start, not only when the port is taken.
             If FtpServerAlreadyStarted Then
 
-                ' This holds the raw registry value, so it is empty when the default port 21 was
-                ' used.
-                LstViewItem = LV.Items.Add("Another FTP Server is running on port " & ListViewPortNumber & " !")
+                ' The same port number that the start message shows.
+                LstViewItem = LV.Items.Add("Another FTP Server is running on port " & MessagePortNumber & " !")
 
                 LstViewItem = LV.Items.Add("Terminate that server or changed FTP Server port number in DAP 640 !")
 
+            Else
+
+                Label_StartServer.Text = Today & " " & TimeOfDay & "  Server started on port: " & MessagePortNumber
+
+                WriteToLogFile(MessageLogFile, Label_StartServer.Text, True)
+
             End If
-
-            Label_StartServer.Text = Today & " " & TimeOfDay & "  Server started on port: " & MessagePortNumber
-
-            WriteToLogFile(MessageLogFile, Label_StartServer.Text, True)
 
             'Update the columnheader with the number of messages received
             ListView_Message.Columns(0).Text = "Communication Messages " & "(" & ListView_Message.Items.Count.ToString & ")"
