@@ -168,6 +168,7 @@ Module PublicDeclarations
             Catch ex As Exception
 
                 Call FileClose(FileNumber)
+                Call WriteToLogFile(ErrorLogFile, ex.Message, 1)
                 MessageProcess = True
 
             End Try
@@ -202,7 +203,7 @@ Module PublicDeclarations
                         Message = Mid(Message, 1, Idx - 1) + Mid(Message, Idx + 1, Len(Message))
                     End If
                 Loop
-                Message.Trim()
+                Message = Message.Trim()
 
             End If
 
