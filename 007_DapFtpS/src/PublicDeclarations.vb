@@ -515,7 +515,7 @@ Module PublicDeclarations
                         Message = Mid(Message, 1, I - 1) & Mid(Message, I + 1, Len(Message))
                     End If
                 Loop
-                Message.Trim()
+                Message = Message.Trim()
             End If
             If Character <> Nothing Then
                 I = CShort(InStr(Message, Character))
