@@ -855,7 +855,7 @@ Public Class FTPSession
             End If
 
             If My.Computer.FileSystem.FileExists(fileName) Then
-                fs = File.Open(fileName, FileMode.Open)
+                fs = File.Open(fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                 SendMessage("150 Opening data connection for file " & fileName & ".")
             Else
                 SendMessage("550 Requested action not taken. File not found: " & fileName & ".")
