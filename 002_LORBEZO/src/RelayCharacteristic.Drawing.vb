@@ -128,6 +128,7 @@ Partial Public Class RelayCharacteristic
                 Axis.DrawLine(AxisPen, 0, Top, 0, Bottom)
                 Axis.DrawString("R", AxisFont, Brush, Right - 30 / ZoomFactor, -14 / ZoomFactor)
                 Axis.DrawString("jX", AxisFont, Brush, -16 / ZoomFactor, Top + 14 / ZoomFactor)
+                AxisPen.Dispose() : GridPen.Dispose() : Brush.Dispose() : AxisFont.Dispose()
             End If
             GroupBox_Plot.Invalidate()
         Catch ex As Exception
