@@ -63,7 +63,7 @@ Partial Public Class RelayCharacteristic
             Dim HdrFile As String = ""
             ' A .cff name is used as the header file as it stands. Any other name gets the
             ' extension "hdr", e.g. "x.cfg" becomes "x.hdr".
-            If System.IO.Path.GetExtension(ListView_DisturbanceList.FocusedItem.Text) = ".cff" Then
+            If UCase(System.IO.Path.GetExtension(ListView_DisturbanceList.FocusedItem.Text)) = ".CFF" Then
                 HdrFile = DfrFileFolder & "\" & ListView_DisturbanceList.FocusedItem.Text
             Else
                 HdrFile = DfrFileFolder & "\" & System.IO.Path.ChangeExtension(ListView_DisturbanceList.FocusedItem.Text, "hdr")
