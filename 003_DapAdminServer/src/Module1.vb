@@ -143,7 +143,7 @@ Module Module1
                         Message = Mid(Message, 1, Position - 1) & Mid(Message, Position + 1, Len(Message))
                     End If
                 End While
-                Message.Trim()
+                Message = Message.Trim()
             End If
             If Character <> Nothing Then
                 Position = InStr(Message, Character)
