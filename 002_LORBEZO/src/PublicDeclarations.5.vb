@@ -60,7 +60,7 @@ Partial Module PublicDeclarations
                         Message = Mid(Message, 1, Position - 1) & Mid(Message, Position + 1, Len(Message))
                     End If
                 End While
-                Message.Trim()
+                Message = Message.Trim()
             End If
             If Character <> Nothing Then
                 Position = InStr(Message, Character)
