@@ -1,4 +1,0 @@
-Partial Public Class RelayCharacteristic
-    Inherits System.Windows.Forms.Form
-
-End Class
