@@ -111,7 +111,7 @@ EndOfSub:
     ByVal DownloadPathSms As String) As Object
 
         Dim FileNumber As Short
-        Dim UserPassword As String
+        Dim TerminalType As String
         Dim UserName As String = ""
         Dim ResultObject As Object
         Dim UserNameDB As String = ""
@@ -166,8 +166,8 @@ EndOfSub:
             PrintLine(FileNumber, "TerminalName=" & TextBox_TmlName.Text.Trim)
             ' A terminal type must be selected. With no selection, Trim throws, and the exception
             ' is logged and returned as the result.
-            UserPassword = ComboBox_TmlType.SelectedItem
-            PrintLine(FileNumber, "TerminalType=" & UserPassword.Trim)
+            TerminalType = ComboBox_TmlType.SelectedItem
+            PrintLine(FileNumber, "TerminalType=" & TerminalType.Trim)
             PrintLine(FileNumber, "RelayVersion=" + ComboBox_RelayVersion.SelectedItem)
             PrintLine(FileNumber, "IpAddress=" & TextBox_IpAddress.Text.Trim)
             PrintLine(FileNumber, "AdditionalText=" & TextBox_AdditionalText.Text.Trim)
