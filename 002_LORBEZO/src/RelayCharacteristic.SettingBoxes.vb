@@ -20,12 +20,12 @@ Partial Public Class RelayCharacteristic
         Dim ComplexKN As ComplexNumber
         Dim ComplexKNret As Object
         Dim KN As Double
-        Dim R0MultX1 As Double
-        Dim R0DivR1 As Double
-        Dim R0MultX1A As Double
-        Dim R0MultX1B As Double
-        Dim R0DivR1A As Double
-        Dim R0DivR1B As Double
+        Dim R0L As Double
+        Dim X0L As Double
+        Dim X0A As Double
+        Dim X0B As Double
+        Dim R0A As Double
+        Dim R0B As Double
         Dim SplitSubString() As String
         Dim SplitSubString2() As String
         Dim SplitSubString3() As String
@@ -114,13 +114,11 @@ Partial Public Class RelayCharacteristic
                 ' CDbl parses with the current culture. Under a comma culture, dots are turned
                 ' into commas first so that a value like "0.5" still parses.
                 If digitSeparator = "," Then
-                    ' From here on, R0MultX1 holds the R0L value and R0DivR1 holds the X0L value.
-                    ' The ratio at 192 depends on this.
-                    R0MultX1 = CDbl(Replace(TextBox_R0L.Text, ".", ","))
-                    R0DivR1 = CDbl(Replace(TextBox_X0L.Text, ".", ","))
+                    R0L = CDbl(Replace(TextBox_R0L.Text, ".", ","))
+                    X0L = CDbl(Replace(TextBox_X0L.Text, ".", ","))
                 Else
-                    R0MultX1 = CDbl(TextBox_R0L.Text)
-                    R0DivR1 = CDbl(TextBox_X0L.Text)
+                    R0L = CDbl(TextBox_R0L.Text)
+                    X0L = CDbl(TextBox_X0L.Text)
                 End If
                 ' A result other than "OK" aborts before any of the four fields is written.
                 ComplexKNret = CalculateComplexKN(TextBox_R1L.Text, TextBox_X1L.Text, TextBox_R0L.Text, TextBox_X0L.Text, ComplexKN, FaultRes)
@@ -133,20 +131,20 @@ Partial Public Class RelayCharacteristic
                 If digitSeparator = "," Then
                     ' X0A = X1A·(3·KN+1), rounded to two decimals by Format before any further
                     ' use. For example, X1A 10 with KN 0.5 gives 25.00.
-                    R0MultX1A = CDbl(Format(CDbl(Replace(TextBox_X1A.Text, ".", ",")) * (3 * KN + 1), "#0.00"))
-                    R0MultX1B = CDbl(Format(CDbl(Replace(TextBox_X1B.Text, ".", ",")) * (3 * KN + 1), "#0.00"))
+                    X0A = CDbl(Format(CDbl(Replace(TextBox_X1A.Text, ".", ",")) * (3 * KN + 1), "#0.00"))
+                    X0B = CDbl(Format(CDbl(Replace(TextBox_X1B.Text, ".", ",")) * (3 * KN + 1), "#0.00"))
                 Else
-                    R0MultX1A = CDbl(Format(CDbl(TextBox_X1A.Text) * (3 * KN + 1), "#0.00"))
-                    R0MultX1B = CDbl(Format(CDbl(TextBox_X1B.Text) * (3 * KN + 1), "#0.00"))
+                    X0A = CDbl(Format(CDbl(TextBox_X1A.Text) * (3 * KN + 1), "#0.00"))
+                    X0B = CDbl(Format(CDbl(TextBox_X1B.Text) * (3 * KN + 1), "#0.00"))
                 End If
                 ' R0A = X0A·R0L/X0L, which keeps the line's zero-sequence R/X ratio at the reach.
                 ' For example, X0A 25, R0L 2, X0L 8 gives 25/(8/2) = 6.25.
-                R0DivR1A = CDbl(Format(R0MultX1A / (R0DivR1 / R0MultX1), "#0.00"))
-                R0DivR1B = CDbl(Format(R0MultX1B / (R0DivR1 / R0MultX1), "#0.00"))
-                TextBox_R0A.Text = R0DivR1A.ToString()
-                TextBox_X0A.Text = R0MultX1A.ToString()
-                TextBox_R0B.Text = R0DivR1B.ToString()
-                TextBox_X0B.Text = R0MultX1B.ToString()
+                R0A = CDbl(Format(X0A / (X0L / R0L), "#0.00"))
+                R0B = CDbl(Format(X0B / (X0L / R0L), "#0.00"))
+                TextBox_R0A.Text = R0A.ToString()
+                TextBox_X0A.Text = X0A.ToString()
+                TextBox_R0B.Text = R0B.ToString()
+                TextBox_X0B.Text = X0B.ToString()
                 ' Written back with a dot whatever the culture, so these fields always hold
                 ' dot-decimal text.
                 If digitSeparator = "," Then
@@ -164,7 +162,7 @@ Partial Public Class RelayCharacteristic
             If TextBox_UBase.Text = "" Then
                 QuotationMark = Chr(34) 'QuotationMark
                 If My.Computer.FileSystem.FileExists(HdrFile) = True Then
-                    ' FileNo was taken from FreeFile at the start. It is closed at 239, or in the
+                    ' FileNo was taken from FreeFile at the start. It is closed after the read, or in the
                     ' Catch if reading fails.
                     FileOpen(FileNo, HdrFile, OpenMode.Input)
                 Else
