@@ -153,10 +153,6 @@ Partial Public Class RelayCharacteristic
                     TextBox_R0B.Text = Replace(TextBox_R0B.Text, ",", ".")
                     TextBox_X0B.Text = Replace(TextBox_X0B.Text, ",", ".")
                 End If
-                TextBox_R0A.Text = CType(TextBox_R0A.Text, String)
-                TextBox_X0A.Text = CType(TextBox_X0A.Text, String)
-                TextBox_R0B.Text = CType(TextBox_R0B.Text, String)
-                TextBox_X0B.Text = CType(TextBox_X0B.Text, String)
             End If
             'Overwrite UBase and IBase with values from HDR Analogiskanel (more accurate)
             If TextBox_UBase.Text = "" Then

@@ -106,10 +106,6 @@ Partial Public Class RelayCharacteristic
                 Me.TextBox_R0B.Text = Replace(Me.TextBox_R0B.Text, ",", ".")
                 Me.TextBox_X0B.Text = Replace(Me.TextBox_X0B.Text, ",", ".")
             End If
-            Me.TextBox_R0A.Text = Me.TextBox_R0A.Text
-            Me.TextBox_X0A.Text = Me.TextBox_X0A.Text
-            Me.TextBox_R0B.Text = Me.TextBox_R0B.Text
-            Me.TextBox_X0B.Text = Me.TextBox_X0B.Text
 
         Catch ex As Exception
             ' Every failure is logged with the form name and the method, and the message itself
