@@ -86,7 +86,7 @@ Module ZipConvert
         Dim AnaChan(19) As AnalogChannels
         Dim DigChan(7) As DigitalChannels
         Dim Faultloc(4) As FaultLocation
-        Dim Flopec(4) As EventChannels
+        Dim EventChan(4) As EventChannels
         Dim Settings(55) As RelaySettings
         Dim Calculated(10) As CalculatedData
         Dim Afname As String = ""
@@ -107,7 +107,7 @@ Module ZipConvert
             End If
 
             'Create HDR file struct 
-            RetVal = GetHeaderInfo(HDRGeneral, AnaChan, DigChan, Faultloc, Flopec, Settings, Calculated)
+            RetVal = GetHeaderInfo(HDRGeneral, AnaChan, DigChan, Faultloc, EventChan, Settings, Calculated)
             If RetVal <> "OK" Then
                 ConvertXMLtoREH = RetVal
                 Exit Function
@@ -428,7 +428,7 @@ Module ZipConvert
             Faultloc(4).Comment = "Fault direction, 0 = Not valid, 1 = Forward, 2 = Forward beyond range, -1 = Not applicable"
 
 
-            'Flopec
+            'Event channels
             EventChan(1).identifier = "channelno"
             EventChan(1).PrintName = "#"
             EventChan(1).ColumnHeaderName = "Event Channel Number"
@@ -721,7 +721,7 @@ Module ZipConvert
         Dim AnaChan(19) As AnalogChannels
         Dim DigChan(7) As DigitalChannels
         Dim Faultloc(4) As FaultLocation
-        Dim Flopec(4) As EventChannels
+        Dim EventChan(4) As EventChannels
         Dim Settings(55) As RelaySettings
         Dim Calculated(10) As CalculatedData
         Dim ListView As ListViewItem
@@ -737,7 +737,7 @@ Module ZipConvert
         Try
             If Mode = "GeneralInfo" Then
                 'Read general headerinfo
-                RetVal = GetHeaderInfo(HDRGeneral, AnaChan, DigChan, Faultloc, Flopec, Settings, Calculated)
+                RetVal = GetHeaderInfo(HDRGeneral, AnaChan, DigChan, Faultloc, EventChan, Settings, Calculated)
                 If RetVal <> "OK" Then
                     ReadFileREH = RetVal
                     Exit Function
@@ -991,7 +991,7 @@ Module ZipConvert
                     End If
                     If InStr(LineString, "+Event!") Then
                         ' At most 150 events are listed; reading stops earlier at -Event!.
-                        For I = 1 To 150            '150 flopecrecord
+                        For I = 1 To 150            '150 event records
 
                             LineString = LineInput(FileNum)
                             If InStr(LineString, "-Event!") Then
@@ -1051,7 +1051,7 @@ Module ZipConvert
         Dim AnaChan(19) As AnalogChannels
         Dim DigChan(7) As DigitalChannels
         Dim Faultloc(5) As FaultLocation
-        Dim Flopec(4) As EventChannels
+        Dim EventChan(4) As EventChannels
         Dim Settings(55) As RelaySettings
         Dim Calculated(10) As CalculatedData
         Dim FileNum As Short
@@ -1106,7 +1106,7 @@ Module ZipConvert
             End If
 
             'Create HDR file struct 
-            RetVal = GetHeaderInfo(HDRGeneral, AnaChan, DigChan, Faultloc, Flopec, Settings, Calculated)
+            RetVal = GetHeaderInfo(HDRGeneral, AnaChan, DigChan, Faultloc, EventChan, Settings, Calculated)
             If RetVal <> "OK" Then
                 ReadFileHDR = RetVal
                 Exit Function
@@ -1616,7 +1616,7 @@ Module ZipConvert
                 ' Each line holds four quoted values in EventChan order: number, date/time, name,
                 ' status.
                 For J = 1 To 4
-                    RetVal = GetXmlValue(HDRLineString, "", Flopec(J).Value, "Channels")
+                    RetVal = GetXmlValue(HDRLineString, "", EventChan(J).Value, "Channels")
                     If RetVal <> "OK" Then
                         WriteToLogFile(ErrorLogFile, "ZipConvert." + RetVal, True)
                         Exit While
@@ -1629,27 +1629,27 @@ Module ZipConvert
                 ' Without a comma, the previous event's date and time are reused. On the first
                 ' event StartName is still empty, so the split below has no third part and the
                 ' conversion ends through the handler.
-                PosQuota = InStr(Flopec(2).Value, ",")              'Handling of different date and time format (used by REOR)
+                PosQuota = InStr(EventChan(2).Value, ",")              'Handling of different date and time format (used by REOR)
                 If PosQuota Then
-                    StartName = Left(Flopec(2).Value, PosQuota - 1)
-                    DistTime = Mid(Flopec(2).Value, PosQuota + 1)
+                    StartName = Left(EventChan(2).Value, PosQuota - 1)
+                    DistTime = Mid(EventChan(2).Value, PosQuota + 1)
                 End If
                 KeyValue = Split(StartName, "/")                 'date as format --> yymmdd
 
                 ' The date parts are reversed: "P1/P2/P3,T" gives "P3-P2-P1 T".
                 StartName = KeyValue(2) & "-" & KeyValue(1) & "-" & KeyValue(0)
-                Flopec(2).Value = StartName & " " & DistTime
+                EventChan(2).Value = StartName & " " & DistTime
 
                 'Write line to file
-                TextLine = "#" & Flopec(1).Value & "," & Flopec(2).Value & " " & Flopec(3).Value & " " & Flopec(4).Value & "!"
+                TextLine = "#" & EventChan(1).Value & "," & EventChan(2).Value & " " & EventChan(3).Value & " " & EventChan(4).Value & "!"
                 PrintLine(TempReh, TextLine)
 
                 If Mode = "ChannelInfo" Then
                     'Fill ListView with Event Chan
-                    ListItem = ChannelInfo.ListView_EventChan.Items.Add(Flopec(1).Value)
-                    ListItem.SubItems.Add(Flopec(3).Value)      'Name
-                    ListItem.SubItems.Add(Flopec(2).Value)      'Date and time
-                    ListItem.SubItems.Add(Flopec(4).Value)      'Status
+                    ListItem = ChannelInfo.ListView_EventChan.Items.Add(EventChan(1).Value)
+                    ListItem.SubItems.Add(EventChan(3).Value)      'Name
+                    ListItem.SubItems.Add(EventChan(2).Value)      'Date and time
+                    ListItem.SubItems.Add(EventChan(4).Value)      'Status
                 End If
 
             End While   'While not EOF(FileNum)
