@@ -202,7 +202,7 @@ Partial Public Class RelayCharacteristic
         Dim UseFileTransfer As Boolean = False
         Dim OpenTerminal As Boolean = False
         Dim ErrMsg As String = ""
-        Dim Simulate As String = "1"
+        Dim SettingGroup As String = "1"
         Dim NewDpcFileName As String
         Dim NewDpcFilePath As String
         Dim StationData As New StationData
@@ -305,11 +305,11 @@ Partial Public Class RelayCharacteristic
             '
             ' Read the header file (.hdr) 
             Dim HdrFilePath As String = DownLoadAddress.DownloadPath & "\" & HdrFileName
-            ' The header is read here only if it is already in the download folder, and the first
-            ' pass gets Simulate ("1"). The second read after the .dpc is loaded passes an empty
-            ' string instead.
+            ' The header is read here only if it is already in the download folder; SettingGroup
+            ' starts as "1" and takes the header's setting group. The second read after the .dpc
+            ' is loaded passes an empty string instead.
             If My.Computer.FileSystem.FileExists(HdrFilePath) = True Then
-                Status = ReadHdrSettingData(HdrFilePath, Simulate, "", "")
+                Status = ReadHdrSettingData(HdrFilePath, SettingGroup, "", "")
                 If Status <> "OK" Then
                     MsgBox(Status, MsgBoxStyle.Exclamation, "DAP 640")
                     Progress.Dispose()
@@ -325,9 +325,9 @@ Partial Public Class RelayCharacteristic
             End If
 
             If level > 1 Then
-                ' The argument is "project\relay" followed by a comma and the Simulate flag, so
-                ' the relay-side call receives the same flag used for the first header read.
-                Status = frmMain.RemoteFunctionsClient("RemoteRelaySettings", ComboBox_ProjectList.SelectedItem + "\" + ComboBox_RelayObjectList.SelectedItem + "," + Simulate, ErrMsg)
+                ' The argument is "project\relay" followed by a comma and the setting group, so the
+                ' relay-side call receives the group of the first header read.
+                Status = frmMain.RemoteFunctionsClient("RemoteRelaySettings", ComboBox_ProjectList.SelectedItem + "\" + ComboBox_RelayObjectList.SelectedItem + "," + SettingGroup, ErrMsg)
                 If Status <> "OK" Then
                     MsgBox(Status, MsgBoxStyle.Exclamation, "DAP 640")
                     Progress.Dispose()
