@@ -21,11 +21,11 @@ Partial Public Class AddTerminalData
             Dim Check As Object
             Dim ProgName As String = ""
             Dim Msg As String = ""
-            Dim Msg1 As String = ""
-            Dim TempStr As String
+            Dim LoginReply As String = ""
             Dim Reply As String
-            TempStr = ""
+            Dim TmlText As String
             Reply = ""
+            TmlText = ""
 
             Check = GetRegistryStationData(StnData)
             If Check <> "OK" Then
@@ -105,14 +105,14 @@ Partial Public Class AddTerminalData
                     If Answer = MsgBoxResult.No Then Exit Sub
 
                     Dim Flag As Boolean
-                    Dim Result As Integer
-                    Check = CheckRemoteLogin("", Flag, Result, Msg1)
+                    Dim Level As Integer
+                    Check = CheckRemoteLogin("", Flag, Level, LoginReply)
                     If Check <> "OK" Then
                         MsgBox(Check, MsgBoxStyle.Exclamation, "Add/Edit Relay Object")
                         Exit Sub
                     End If
                     ' A login that succeeds with an access level below 10 is still refused.
-                    If Result < 10 Then
+                    If Level < 10 Then
                         MsgBox("Access is denied !", MsgBoxStyle.Exclamation, "Add/Edit Relay Object")
                         Exit Sub
                     End If
@@ -124,7 +124,7 @@ Partial Public Class AddTerminalData
                     If StnData.DialUpConnection <> "1" Then     ' Dialup restrictions
                         ' Save the new data on Server
                         If My.Computer.FileSystem.FileExists(StnData.StationProjectPath & "\" & frmMain.TreeView_Central.SelectedNode.Text & "\" & TextBox_TmlName.Text & "\Tml.txt") = True Then
-                            Reply = My.Computer.FileSystem.ReadAllText(StnData.StationProjectPath & "\" & frmMain.TreeView_Central.SelectedNode.Text & "\" & TextBox_TmlName.Text & "\Tml.txt")   ' Read the text file
+                            TmlText = My.Computer.FileSystem.ReadAllText(StnData.StationProjectPath & "\" & frmMain.TreeView_Central.SelectedNode.Text & "\" & TextBox_TmlName.Text & "\Tml.txt")   ' Read the text file
                         Else
                             MsgBox("File not found " & StnData.StationProjectPath & "\" & frmMain.TreeView_Central.SelectedNode.Text & "\" & TextBox_TmlName.Text & "\Tml.txt", MsgBoxStyle.Exclamation, "Add/Edit Relay Object")
                             Exit Sub
@@ -132,15 +132,15 @@ Partial Public Class AddTerminalData
                         ' Payload layout is station & "$" & relay & "£" & the Tml.txt text. For
                         ' example, station Sub1 and relay R1 give "Sub1$R1£" followed by the file
                         ' contents.
-                        Check = frmMain.RemoteFunctionsClient("RemoteAddRelay", frmMain.TreeView_Central.SelectedNode.Text & "$" & TextBox_TmlName.Text & "£" & Reply, TempStr)   ' send the string to the server
-                        ' Check reports whether the call itself worked, and TempStr holds the
+                        Check = frmMain.RemoteFunctionsClient("RemoteAddRelay", frmMain.TreeView_Central.SelectedNode.Text & "$" & TextBox_TmlName.Text & "£" & TmlText, Reply)   ' send the string to the server
+                        ' Check reports whether the call itself worked, and Reply holds the
                         ' server's own answer. A refusal from the server is shown but does not
                         ' exit, so the dialog still closes.
                         If Check <> "OK" Then
                             MsgBox(Check, MsgBoxStyle.Exclamation, "Add Relay Object")
                             Exit Sub
-                        ElseIf TempStr <> "OK" Then
-                            MsgBox(TempStr, MsgBoxStyle.Exclamation, "Add Relay Object")
+                        ElseIf Reply <> "OK" Then
+                            MsgBox(Reply, MsgBoxStyle.Exclamation, "Add Relay Object")
                         Else
                             MsgBox("Configuration Data for Relay Object " & TextBox_TmlName.Text & " uploaded to Server", MsgBoxStyle.Exclamation, "Add Relay Object")
                         End If
@@ -149,17 +149,17 @@ Partial Public Class AddTerminalData
                     If StnData.DialUpConnection <> "1" Then     ' Dialup restrictions
                         ' Save the data on Server
                         If My.Computer.FileSystem.FileExists(StnData.StationProjectPath & "\" & frmMain.TreeView_Central.SelectedNode.Parent.Text & "\" & TextBox_TmlName.Text & "\Tml.txt") = True Then
-                            Reply = My.Computer.FileSystem.ReadAllText(StnData.StationProjectPath & "\" & frmMain.TreeView_Central.SelectedNode.Parent.Text & "\" & TextBox_TmlName.Text & "\Tml.txt")   ' Read the text file
+                            TmlText = My.Computer.FileSystem.ReadAllText(StnData.StationProjectPath & "\" & frmMain.TreeView_Central.SelectedNode.Parent.Text & "\" & TextBox_TmlName.Text & "\Tml.txt")   ' Read the text file
                         Else
                             MsgBox("File not found " & StnData.StationProjectPath & "\" & frmMain.TreeView_Central.SelectedNode.Parent.Text & "\" & TextBox_TmlName.Text & "\Tml.txt", MsgBoxStyle.Exclamation, "Add/Edit Relay Object")
                             Exit Sub
                         End If
-                        Check = frmMain.RemoteFunctionsClient("RemoteEditRelay", frmMain.TreeView_Central.SelectedNode.Parent.Text & "$" & TextBox_TmlName.Text & "£" & Reply, TempStr)   ' send the string to the server
+                        Check = frmMain.RemoteFunctionsClient("RemoteEditRelay", frmMain.TreeView_Central.SelectedNode.Parent.Text & "$" & TextBox_TmlName.Text & "£" & TmlText, Reply)   ' send the string to the server
                         If Check <> "OK" Then
                             MsgBox(Check, MsgBoxStyle.Exclamation, "Edit Relay Object")
                             Exit Sub
-                        ElseIf TempStr <> "OK" Then
-                            MsgBox(TempStr, MsgBoxStyle.Exclamation, "Edit Relay Object")
+                        ElseIf Reply <> "OK" Then
+                            MsgBox(Reply, MsgBoxStyle.Exclamation, "Edit Relay Object")
                         Else
                             MsgBox("Configuration Data for Relay Object " & TextBox_TmlName.Text & " uploaded to Server", MsgBoxStyle.Exclamation, "Edit Relay Object")
                         End If
