@@ -11,7 +11,7 @@ Partial Public Class RelayCharacteristic
     ''' </summary>
     Public Function WriteDapCalcInputdata(ByVal FileName As String, ByVal Mode As String)
         Dim lSAFileNr As Integer
-        Dim RegistryKey As String = ""
+        Dim ProjectName As String = ""
 
         Dim Status As Object
 
@@ -38,11 +38,11 @@ Partial Public Class RelayCharacteristic
             ' it from the local machine registry. If the key or value is missing, GetValue gives
             ' Nothing and the Prj line is written with no name.
             If StationData.RunningMode = "3" Then
-                RegistryKey = StationData.StationProjectNameRemote
+                ProjectName = StationData.StationProjectNameRemote
             Else
                 Dim CurrentSubKey As String
                 CurrentSubKey = "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO"
-                RegistryKey = CStr(My.Computer.Registry.GetValue(CurrentSubKey, "ProjectName", Nothing))
+                ProjectName = CStr(My.Computer.Registry.GetValue(CurrentSubKey, "ProjectName", Nothing))
             End If
 
             ' The file is opened in Append mode below, so any existing file is deleted first.
@@ -62,7 +62,7 @@ Partial Public Class RelayCharacteristic
             ' The header values are fixed; only Prj depends on the registry or station data.
             PrintLine(lSAFileNr, "Ver= " & "1.0")
             PrintLine(lSAFileNr, "Tml= " & "REL511")
-            PrintLine(lSAFileNr, "Prj= " & RegistryKey)
+            PrintLine(lSAFileNr, "Prj= " & ProjectName)
 
             ' Station names get their defaults in every Mode, unlike the numeric fields below.
             If TextBox_StationA.Text = "" Then
