@@ -14,7 +14,7 @@ Partial Public Class RelayCharacteristic
         Dim ListViewItem1 As ListViewItem = Nothing
         Dim ListViewItem2 As ListViewItem = Nothing
         Dim ListViewItem3 As ListViewItem = Nothing
-        Dim PhaseChannelsConfigFile As String = ""
+        Dim PhaseChannels As String = ""
         Dim STmp(25) As String
         Dim FilePtr As Integer = FreeFile()
         Dim FilePtr1 As Integer = FreeFile()
@@ -28,14 +28,14 @@ Partial Public Class RelayCharacteristic
         Dim TMSSettings(55) As ZipConvert.RelaySettings
         Dim CalculatedData(10) As ZipConvert.CalculatedData
 
-        Dim PositionOrRecloseSettings As String
+        Dim HeaderFile As String
         ' The temporary copies sit beside the recording as <name>_tmp.cfg and <name>_tmp.dat, and
         ' each copy overwrites an older one. They are built from the original path;
         ' ChangeExtension later keeps the same base name, so the names stay valid.
         Dim ZipConvertOutputFile As String = IO.Path.GetDirectoryName(CfgFile) & "\" & IO.Path.GetFileNameWithoutExtension(CfgFile) & "_tmp.cfg"
         Dim ZipConvertOutputFile1 As String = IO.Path.GetDirectoryName(CfgFile) & "\" & IO.Path.GetFileNameWithoutExtension(CfgFile) & "_tmp.dat"
         Dim ChannelsConfig As String = ""
-        Dim StartSample As String = ""
+        Dim ActivateImpedanceChannelLimit As String = ""
 
         Dim ComtradeDatFileType As String = ""
         Dim CfgFileExisted As Boolean = False
@@ -63,7 +63,7 @@ Partial Public Class RelayCharacteristic
             ' When ActivateImpedanceChannelLimit is "1", ImpedanceChannelLimit is run on the
             ' temporary .cfg. This happens in the BINARY and ASCII branches but not in the FLOAT32
             ' branch.
-            resultString = PublicDeclarations.ReadFile(ChannelsConfig, "=", "ActivateImpedanceChannelLimit", StartSample, "Txt")
+            resultString = PublicDeclarations.ReadFile(ChannelsConfig, "=", "ActivateImpedanceChannelLimit", ActivateImpedanceChannelLimit, "Txt")
             If resultString <> "OK" Then
                 Exit Try
             End If
@@ -120,7 +120,7 @@ Partial Public Class RelayCharacteristic
                     resultString = opStr
                     Exit Try
                 End If
-                If StartSample = "1" Then
+                If ActivateImpedanceChannelLimit = "1" Then
                     opStr = ImpedanceChannelLimit(ZipConvertOutputFile, "")
                     If opStr <> "OK" Then
                         resultString = opStr
@@ -148,7 +148,7 @@ Partial Public Class RelayCharacteristic
                     Exit Try
                 End If
                 My.Computer.FileSystem.CopyFile(IO.Path.ChangeExtension(CfgFile, ".dat"), ZipConvertOutputFile1, True)
-                If StartSample = "1" Then
+                If ActivateImpedanceChannelLimit = "1" Then
                     opStr = ImpedanceChannelLimit(ZipConvertOutputFile, "")
                     If opStr <> "OK" Then
                         resultString = opStr
@@ -161,7 +161,7 @@ Partial Public Class RelayCharacteristic
                 ' and the Catch block handles it.
                 My.Computer.FileSystem.CopyFile(CfgFile, ZipConvertOutputFile, True)
                 My.Computer.FileSystem.CopyFile(IO.Path.ChangeExtension(CfgFile, ".dat"), ZipConvertOutputFile1, True)
-                If StartSample = "1" Then
+                If ActivateImpedanceChannelLimit = "1" Then
                     opStr = ImpedanceChannelLimit(ZipConvertOutputFile, "")
                     If opStr <> "OK" Then
                         resultString = opStr
@@ -182,7 +182,7 @@ Partial Public Class RelayCharacteristic
             ' ChannelConfig.txt must sit in the recording's folder. Without it the temporary
             ' copies are removed and the user is pointed to the configuration dialog.
             If IO.File.Exists(ChannelsConfig) Then
-                opStr = PublicDeclarations.ReadFile(ChannelsConfig, "=", "AnalogueChannelPhaseConfig", PhaseChannelsConfigFile, "Txt")
+                opStr = PublicDeclarations.ReadFile(ChannelsConfig, "=", "AnalogueChannelPhaseConfig", PhaseChannels, "Txt")
                 If opStr <> "OK" Then
                     resultString = opStr
                     If My.Computer.FileSystem.FileExists(ZipConvertOutputFile) Then
@@ -210,7 +210,7 @@ Partial Public Class RelayCharacteristic
             ' or fewer entries mean only the phase slots 0 to 6 are used. Exactly 23 entries add
             ' slots 7 to 22 as eight R/X impedance pairs. Any count from 8 to 22 stops with the
             ' update message. More than 23 leaves the flag False.
-            STmp = Split(PhaseChannelsConfigFile, ",")
+            STmp = Split(PhaseChannels, ",")
             If STmp.Length <= 7 Then
                 flagImpedanceChannelsUpdated = False
             ElseIf STmp.Length = 23 Then
@@ -418,14 +418,14 @@ Partial Public Class RelayCharacteristic
             ' For .cff the settings are read from the same file; otherwise they come from the .hdr
             ' with the same base name.
             If Path.GetExtension(CfgFile) = ".cff" Then
-                PositionOrRecloseSettings = CfgFile
+                HeaderFile = CfgFile
             Else
-                PositionOrRecloseSettings = System.IO.Path.ChangeExtension(CfgFile, ".hdr")
+                HeaderFile = System.IO.Path.ChangeExtension(CfgFile, ".hdr")
             End If
 
             ' PrefaultDefinition is later used through CInt, so a non-numeric value throws and
             ' ends in the Catch block.
-            resultString = PublicDeclarations.ReadFile(PositionOrRecloseSettings, "value=", HDRGeneral(16).identifier, PrefaultDefinition, "Xml")
+            resultString = PublicDeclarations.ReadFile(HeaderFile, "value=", HDRGeneral(16).identifier, PrefaultDefinition, "Xml")
             If resultString <> "OK" Then
                 If My.Computer.FileSystem.FileExists(ZipConvertOutputFile) Then
                     My.Computer.FileSystem.DeleteFile(ZipConvertOutputFile)
