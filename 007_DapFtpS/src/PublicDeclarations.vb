@@ -586,8 +586,8 @@ Module PublicDeclarations
     Public Function ReadTerminalData(FileName As String, ByRef Tdata As TerminalData)
         'This function populates the Tdata structure
         Dim SearchItem As Object = ""
-        Dim PwBytes As String = ""
-        Dim PwOutString As String = ""
+        Dim EncryptedUserName As String = ""
+        Dim EncryptedPassword As String = ""
 
         ReadTerminalData = "OK"
         Try
@@ -599,28 +599,28 @@ Module PublicDeclarations
                 Exit Function
             End If
 
-            SearchItem = ReadFile(FileName, "=", "UserName", PwBytes, "Txt")
+            SearchItem = ReadFile(FileName, "=", "UserName", EncryptedUserName, "Txt")
             If SearchItem <> "OK" Then
                 ReadTerminalData = SearchItem
                 Exit Function
             End If
 
-            SearchItem = ReadFile(FileName, "=", "Password", PwOutString, "Txt")
+            SearchItem = ReadFile(FileName, "=", "Password", EncryptedPassword, "Txt")
             If SearchItem <> "OK" Then
                 ReadTerminalData = SearchItem
                 Exit Function
             End If
             'Decrypts password
-            If PwBytes <> "" Then
-                SearchItem = PublicDeclarations.DecryptPassword(PwBytes, Tdata.UserName)
+            If EncryptedUserName <> "" Then
+                SearchItem = PublicDeclarations.DecryptPassword(EncryptedUserName, Tdata.UserName)
                 If SearchItem <> "OK" Then
                     ReadTerminalData = SearchItem
                     Exit Function
                 End If
             End If
             'Decrypts password
-            If PwOutString <> "" Then
-                SearchItem = PublicDeclarations.DecryptPassword(PwOutString, Tdata.Password)
+            If EncryptedPassword <> "" Then
+                SearchItem = PublicDeclarations.DecryptPassword(EncryptedPassword, Tdata.Password)
                 If SearchItem <> "OK" Then
                     ReadTerminalData = SearchItem
                     Exit Function
