@@ -36,7 +36,7 @@ Partial Public Class RelayCharacteristic
             Dim SolidBrush4 = New System.Drawing.SolidBrush(Color.Black)
             Dim Font4 As New System.Drawing.Font("Default", 7)
 
-            Axis.DrawString("Primary ohm in p.u. of Z1L", Font4, CType(SolidBrush4, System.Drawing.Brush), CSng(-140 / Axis.PageScale), -X0)
+            Axis.DrawString("Primary ohm in p.u. of Z1L", Font4, SolidBrush4, CSng(-140 / Axis.PageScale), -X0)
             SolidBrush4.Dispose()
             Font4.Dispose()
             ' Get scaling factor:
@@ -134,15 +134,15 @@ Partial Public Class RelayCharacteristic
 
                     If pr = ImpCount Then
                         If pr = 0 Then
-                            Axis.DrawString("+", MarkFont, CType(ResBrush, System.Drawing.Brush), impedance(MeasurementType, 0, ik, pr), -impedance(MeasurementType, 1, ik, pr), DrawFormatRowsCentered)
+                            Axis.DrawString("+", MarkFont, ResBrush, impedance(MeasurementType, 0, ik, pr), -impedance(MeasurementType, 1, ik, pr), DrawFormatRowsCentered)
                             ' Load labels appear only for 0 to 100 percent, and only on the first
                             ' point of a curve.
                             If LF >= 0 And LF <= 100 Then
-                                Axis.DrawString(LF & "%", ImpFont, CType(SolidBrush2, System.Drawing.Brush), impedance(MeasurementType, 0, ik, pr), -impedance(MeasurementType, 1, ik, pr), DrawFormat)
+                                Axis.DrawString(LF & "%", ImpFont, SolidBrush2, impedance(MeasurementType, 0, ik, pr), -impedance(MeasurementType, 1, ik, pr), DrawFormat)
                             End If
                         Else
-                            Axis.DrawString("+", MarkFont, CType(ResBrush, System.Drawing.Brush), impedance(MeasurementType, 0, ik, pr), -impedance(MeasurementType, 1, ik, pr), DrawFormatRowsCentered)
-                            Axis.DrawString(CStr(ImpCount * CInt(ComboBox_RFStep.SelectedItem)), ResFont, CType(ImpBrush, System.Drawing.Brush), impedance(MeasurementType, 0, ik, pr), -impedance(MeasurementType, 1, ik, pr), DrawFormat)
+                            Axis.DrawString("+", MarkFont, ResBrush, impedance(MeasurementType, 0, ik, pr), -impedance(MeasurementType, 1, ik, pr), DrawFormatRowsCentered)
+                            Axis.DrawString(CStr(ImpCount * CInt(ComboBox_RFStep.SelectedItem)), ResFont, ImpBrush, impedance(MeasurementType, 0, ik, pr), -impedance(MeasurementType, 1, ik, pr), DrawFormat)
                         End If
                         ' Mark spacing in points is RFMark / RFStep, rounded to an integer. For
                         ' example, RFMark 10 with RFStep 2 marks every 5th point and labels the
@@ -152,8 +152,8 @@ Partial Public Class RelayCharacteristic
                     ' The end point of each curve always gets a mark and a label, even when it
                     ' falls off the mark interval.
                     If pr = (CInt(ComboBox_RFMax.SelectedItem) / CInt(ComboBox_RFStep.SelectedItem)) - 1 Then
-                        Axis.DrawString("+", MarkFont, CType(ResBrush, System.Drawing.Brush), impedance(MeasurementType, 0, ik, pr + 1), -impedance(MeasurementType, 1, ik, pr + 1), DrawFormatRowsCentered)
-                        Axis.DrawString(CStr((pr + 1) * CInt(ComboBox_RFStep.SelectedItem)), ResFont, CType(ImpBrush, System.Drawing.Brush), impedance(MeasurementType, 0, ik, pr + 1), -impedance(MeasurementType, 1, ik, pr + 1), DrawFormat)
+                        Axis.DrawString("+", MarkFont, ResBrush, impedance(MeasurementType, 0, ik, pr + 1), -impedance(MeasurementType, 1, ik, pr + 1), DrawFormatRowsCentered)
+                        Axis.DrawString(CStr((pr + 1) * CInt(ComboBox_RFStep.SelectedItem)), ResFont, ImpBrush, impedance(MeasurementType, 0, ik, pr + 1), -impedance(MeasurementType, 1, ik, pr + 1), DrawFormat)
                     End If
                 Next
             Next
