@@ -129,7 +129,7 @@ Public Class FTPSession
     Public Sub SendDirectoryList(ByVal Msg As String)
         Dim RemoteEndpoint As IPEndPoint = clientSocket.RemoteEndPoint
         Dim clientAddress As IPAddress = RemoteEndpoint.Address
-        Dim dataRemoteEndpoint As New IPEndPoint(clientAddress, Int32.Parse(dataPortActive))
+        Dim dataRemoteEndpoint As New IPEndPoint(clientAddress, dataPortActive)
         Try
             Dim thdSender As Thread
             thdSender = Thread.CurrentThread
@@ -844,7 +844,7 @@ Public Class FTPSession
     Public Function Download(ByVal fileName As String)
         Dim RemoteEndpoint As IPEndPoint = clientSocket.RemoteEndPoint
         Dim clientAddress As IPAddress = RemoteEndpoint.Address
-        Dim dataRemoteEndpoint As New IPEndPoint(clientAddress, Int32.Parse(dataPortActive))
+        Dim dataRemoteEndpoint As New IPEndPoint(clientAddress, dataPortActive)
         Dim fs As FileStream = Nothing
         Download = "OK"
         Try
@@ -906,7 +906,7 @@ Public Class FTPSession
         Dim ByteArray(1024) As Byte
         Dim RemoteEndpoint As IPEndPoint = clientSocket.RemoteEndPoint
         Dim clientAddress As IPAddress = RemoteEndpoint.Address
-        Dim dataRemoteEndpoint As New IPEndPoint(clientAddress, Int32.Parse(dataPortActive))
+        Dim dataRemoteEndpoint As New IPEndPoint(clientAddress, dataPortActive)
         Upload = "OK"
         Dim nRet As Integer
         Try
