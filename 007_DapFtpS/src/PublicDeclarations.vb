@@ -118,7 +118,7 @@ Module PublicDeclarations
 
             Using session As New Session
                 ' Set up session logging
-                session.DebugLogLevel = "2"
+                session.DebugLogLevel = 2
                 session.SessionLogPath = FtpLogFile
                 ' Connect
                 session.Open(sessionOptions)
@@ -182,7 +182,7 @@ Module PublicDeclarations
 
             Using session As New Session
                 ' Set up session logging
-                session.DebugLogLevel = "2"
+                session.DebugLogLevel = 2
                 session.SessionLogPath = FtpLogFile
 
                 ' Connect
@@ -245,7 +245,7 @@ Module PublicDeclarations
 
             Using session As New Session
                 ' Set up session logging
-                session.DebugLogLevel = "2"
+                session.DebugLogLevel = 2
                 session.SessionLogPath = FtpLogFile
 
                 ' Connect
@@ -309,7 +309,7 @@ Module PublicDeclarations
 
             Using session As New Session
                 ' Set up session logging
-                session.DebugLogLevel = "2"
+                session.DebugLogLevel = 2
                 session.SessionLogPath = FtpLogFile
 
                 ' Connect
@@ -367,7 +367,7 @@ Module PublicDeclarations
 
             Using session As New Session
                 ' Set up session logging
-                session.DebugLogLevel = "2"
+                session.DebugLogLevel = 2
                 session.SessionLogPath = FtpLogFile
 
                 ' Connect
@@ -425,7 +425,7 @@ Module PublicDeclarations
 
             Using session As New Session
                 ' Set up session logging
-                session.DebugLogLevel = "2"
+                session.DebugLogLevel = 2
                 session.SessionLogPath = FtpLogFile
 
                 ' Connect
