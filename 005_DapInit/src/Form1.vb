@@ -431,8 +431,7 @@ Public Class Form1
         ' delete a PC from the list
         Dim VirtualKey As Short = e.KeyCode
         Select Case VirtualKey
-            ' 46 is the key code of Keys.Delete.
-            Case 46
+            Case Keys.Delete
                 DeletePCToolStripMenuItem_Click(sender, e)
         End Select
     End Sub
