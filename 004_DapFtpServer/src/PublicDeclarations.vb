@@ -188,17 +188,17 @@ Module PublicDeclarations
         Try
 
             If Mode = True Then
-                Idx = InStr(Message, Chr(13))
+                Idx = InStr(Message, vbCr)
                 Do While CBool(Idx)
-                    Idx = InStr(Message, Chr(13))
+                    Idx = InStr(Message, vbCr)
                     If Idx <> 0 Then
                         Message = Mid(Message, 1, Idx - 1) + Mid(Message, Idx + 1, Len(Message))
                     End If
                 Loop
 
-                Idx = InStr(Message, Chr(10))
+                Idx = InStr(Message, vbLf)
                 Do While CBool(Idx)
-                    Idx = InStr(Message, Chr(10))
+                    Idx = InStr(Message, vbLf)
                     If Idx <> 0 Then
                         Message = Mid(Message, 1, Idx - 1) + Mid(Message, Idx + 1, Len(Message))
                     End If

@@ -499,17 +499,17 @@ Module PublicDeclarations
             If Mode = True Then
                 '30-03-2012
                 'At the beginning deletes the ending of line codes if any
-                I = CShort(InStr(Message, Chr(13)))
+                I = CShort(InStr(Message, vbCr))
                 Do While I <> 0
-                    I = CShort(InStr(Message, Chr(13)))
+                    I = CShort(InStr(Message, vbCr))
                     If I <> 0 Then
                         'One or more item found: delete the item
                         Message = Mid(Message, 1, I - 1) & Mid(Message, I + 1, Len(Message))
                     End If
                 Loop
-                I = CShort(InStr(Message, Chr(10)))
+                I = CShort(InStr(Message, vbLf))
                 Do While I <> 0
-                    I = CShort(InStr(Message, Chr(10)))
+                    I = CShort(InStr(Message, vbLf))
                     If I <> 0 Then
                         'One or more item found: delete the item
                         Message = Mid(Message, 1, I - 1) & Mid(Message, I + 1, Len(Message))
