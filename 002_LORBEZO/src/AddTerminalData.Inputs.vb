@@ -69,7 +69,7 @@ Partial Public Class AddTerminalData
     ''' Returns "OK" or the first failing rule's message, checked in order.
     ''' </summary>
     Private Function CheckTyping()
-        Dim DobbelCola As String = Chr(34)
+        Dim DoubleQuote As String = Chr(34)
         CheckTyping = "OK"
         Try
             If TextBox_TmlName.Text = "" Then
@@ -81,10 +81,10 @@ Partial Public Class AddTerminalData
             ' test means the character was found. These characters are the ones Windows forbids in
             ' folder names, and the name becomes a folder under the project path.
             If InStr(TextBox_TmlName.Text, "\") <> Nothing Or InStr(TextBox_TmlName.Text, "/") <> Nothing Or InStr(TextBox_TmlName.Text, ":") <> Nothing Or InStr(TextBox_TmlName.Text, "*") <> Nothing Or _
-               InStr(TextBox_TmlName.Text, "?") <> Nothing Or InStr(TextBox_TmlName.Text, DobbelCola) <> Nothing Or InStr(TextBox_TmlName.Text, "<") <> Nothing Or InStr(TextBox_TmlName.Text, ">") <> Nothing Or _
+               InStr(TextBox_TmlName.Text, "?") <> Nothing Or InStr(TextBox_TmlName.Text, DoubleQuote) <> Nothing Or InStr(TextBox_TmlName.Text, "<") <> Nothing Or InStr(TextBox_TmlName.Text, ">") <> Nothing Or _
                InStr(TextBox_TmlName.Text, "|") <> Nothing Then
                 CheckTyping = "Invalid character in Object Name !" & vbCrLf & _
-                              "\/:*?<>|" & DobbelCola & " are not valid !"
+                              "\/:*?<>|" & DoubleQuote & " are not valid !"
                 Exit Function
             End If
             ' With no selection, SelectedItem is Nothing, and VB compares Nothing equal to "", so

@@ -65,7 +65,7 @@ Public Class CreateDirectory
             End If
 
             ' Holds the double-quote character, one of the characters rejected below.
-            Dim SinglePos As String = ControlChars.Quote
+            Dim DoubleQuote As String = ControlChars.Quote
 
             ' InStr returns 0 when a character is absent, so the Or of the results is nonzero if
             ' any of these characters occurs. These are the characters Windows forbids in file
@@ -75,12 +75,12 @@ Public Class CreateDirectory
                InStr(TextBox_CreateDir.Text, ":") Or _
                InStr(TextBox_CreateDir.Text, "*") Or _
                InStr(TextBox_CreateDir.Text, "?") Or _
-               InStr(TextBox_CreateDir.Text, SinglePos) Or _
+               InStr(TextBox_CreateDir.Text, DoubleQuote) Or _
                InStr(TextBox_CreateDir.Text, "<") Or _
                InStr(TextBox_CreateDir.Text, ">") Or _
                InStr(TextBox_CreateDir.Text, "|") Then
                 MsgBox("Invalid character in Directory Name !" & vbCrLf & _
-                        "\" & "/:*?" & "<>|" & SinglePos & " are not valid !", _
+                        "\" & "/:*?" & "<>|" & DoubleQuote & " are not valid !", _
                         MsgBoxStyle.Critical, _
                         "Create Directory")
                 Exit Sub
