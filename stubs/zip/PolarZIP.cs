@@ -81,7 +81,7 @@ namespace PolarZipEngine
                     foreach (var entry in zip.Entries.Where(e => added.ContainsKey(e.FullName)))
                         foreach (var sink in Sinks) sink.FileCompressed(entry.FullName, (int)entry.Length, (int)entry.CompressedLength, added[entry.FullName]);
                 File.Copy(temp, zipFile, true);
-                return 0;
+                return (int)pzePolarZipErrorConstants.pzeErrorNone;
             }
             catch (Exception e)
             {
@@ -123,7 +123,7 @@ namespace PolarZipEngine
                         foreach (var sink in Sinks) sink.FileDecompressed(entry.FullName, (int)entry.Length, (int)entry.CompressedLength, crc);
                     }
                 }
-                return 0;
+                return (int)pzePolarZipErrorConstants.pzeErrorNone;
             }
             catch (Exception e)
             {
