@@ -54,8 +54,8 @@ Partial Module PublicDeclarations
                 listStream = New System.IO.StreamReader(listResponse.GetResponseStream())
                 ServerResponse = listStream.ReadToEnd().ToString()
             ElseIf Tdata.FtpType = "1" Or Tdata.FtpType = "2" Then
-                Dim ProcessName As String
-                Dim RegData As String
+                Dim FtpsDir As String
+                Dim RetVarFile As String
 
                 Dim RegKey As String = ""
                 Dim RelPath As String = ""
@@ -75,13 +75,13 @@ Partial Module PublicDeclarations
                     End If
                 End If
                 RegKey = "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO"
-                ProcessName = My.Computer.Registry.GetValue(RegKey, "FTPSDir", Nothing)
+                FtpsDir = My.Computer.Registry.GetValue(RegKey, "FTPSDir", Nothing)
 
                 Dim FtpSProcess As New Process
                 ' The helper gets one comma-separated argument: Url, action, terminal folder,
                 ' file, FtpType, CentralType. A comma inside Url or RelPath would shift every
                 ' later field.
-                FtpSProcess = System.Diagnostics.Process.Start(ProcessName & "\DapFtpS.exe", Url & ",List," & RelPath & ",File," & Tdata.FtpType & "," & Tdata.CentralType)
+                FtpSProcess = System.Diagnostics.Process.Start(FtpsDir & "\DapFtpS.exe", Url & ",List," & RelPath & ",File," & Tdata.FtpType & "," & Tdata.CentralType)
                 ' This polls every 500 ms and has no timeout, so the calling thread is blocked
                 ' until the helper exits.
                 Do Until FtpSProcess.HasExited = True
@@ -92,8 +92,8 @@ Partial Module PublicDeclarations
                 ' "OK", so a trailing newline is reported as an error. It is deleted only on
                 ' success and kept on failure. If the file is missing, the call is treated as
                 ' success.
-                RegData = InstalledDir & "\DapFtpS_RetVar.log"
-                If My.Computer.FileSystem.FileExists(RegData) Then
+                RetVarFile = InstalledDir & "\DapFtpS_RetVar.log"
+                If My.Computer.FileSystem.FileExists(RetVarFile) Then
                     ListDir = My.Computer.FileSystem.ReadAllText(InstalledDir & "\DapFtpS_RetVar.log")
                     If ListDir <> "OK" Then
                         WriteToLogFile(ErrorLogFile, "PublicDeclarations.ListDir: " & ListDir, True)
@@ -102,7 +102,7 @@ Partial Module PublicDeclarations
                         Progress.Dispose()
                         Exit Function
                     Else
-                        My.Computer.FileSystem.DeleteFile(RegData)
+                        My.Computer.FileSystem.DeleteFile(RetVarFile)
                     End If
                 End If
 
@@ -280,9 +280,9 @@ Partial Module PublicDeclarations
             ElseIf Tdata.FtpType = "1" Or Tdata.FtpType = "2" Then
                 Dim Path As String
                 Dim RelPath As String
-                Dim ProcessName As String
+                Dim FtpsDir As String
                 Dim RegKeyPath As String
-                Dim RegData As String
+                Dim RetVarFile As String
 
                 RegKeyPath = ""
                 RelPath = ""
@@ -303,10 +303,10 @@ Partial Module PublicDeclarations
                     RelPath = "RelayPath"
                 End If
                 RegKeyPath = "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO"
-                ProcessName = My.Computer.Registry.GetValue(RegKeyPath, "FTPSDir", Nothing)
+                FtpsDir = My.Computer.Registry.GetValue(RegKeyPath, "FTPSDir", Nothing)
 
                 Dim FtpSProcess As New Process
-                FtpSProcess = System.Diagnostics.Process.Start(ProcessName & "\DapFtpS.exe", Url & ",Download," & RelPath & ",File," & Tdata.FtpType & "," & Tdata.CentralType)
+                FtpSProcess = System.Diagnostics.Process.Start(FtpsDir & "\DapFtpS.exe", Url & ",Download," & RelPath & ",File," & Tdata.FtpType & "," & Tdata.CentralType)
 
                 Do Until FtpSProcess.HasExited = True
                     Sleep(500)
@@ -325,15 +325,15 @@ Partial Module PublicDeclarations
                     End If
                 Next
 
-                RegData = InstalledDir & "\DapFtpS_RetVar.log"
-                If My.Computer.FileSystem.FileExists(RegData) Then
+                RetVarFile = InstalledDir & "\DapFtpS_RetVar.log"
+                If My.Computer.FileSystem.FileExists(RetVarFile) Then
                     Download = My.Computer.FileSystem.ReadAllText(InstalledDir & "\DapFtpS_RetVar.log")
                     If Download <> "OK" Then
                         WriteToLogFile(ErrorLogFile, "PublicDeclarations.Download: " & Download, True)
                         Progress.Dispose()
                         Exit Function
                     Else
-                        My.Computer.FileSystem.DeleteFile(RegData)
+                        My.Computer.FileSystem.DeleteFile(RetVarFile)
                     End If
                 End If
             End If
@@ -440,9 +440,9 @@ Partial Module PublicDeclarations
                 Dim Path As String
                 Dim DefaultPath As String
                 Dim RelPath As String
-                Dim ProcessName As String
+                Dim FtpsDir As String
                 Dim RegKeyPath As String
-                Dim RegData As String
+                Dim RetVarFile As String
 
                 RegKeyPath = ""
                 RelPath = ""
@@ -460,18 +460,18 @@ Partial Module PublicDeclarations
                     End If
                 End If
                 RegKeyPath = "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO"
-                ProcessName = My.Computer.Registry.GetValue(RegKeyPath, "FTPSDir", Nothing)
+                FtpsDir = My.Computer.Registry.GetValue(RegKeyPath, "FTPSDir", Nothing)
 
                 Dim FtpSProcess As New Process
                 ' For uploads, the local fileName takes the fourth field, which list and download
                 ' fill with the word "File".
-                FtpSProcess = System.Diagnostics.Process.Start(ProcessName & "\DapFtpS.exe", Url & ",Upload," & RelPath & "," & fileName & "," & Tdata.FtpType & "," & Tdata.CentralType)
+                FtpSProcess = System.Diagnostics.Process.Start(FtpsDir & "\DapFtpS.exe", Url & ",Upload," & RelPath & "," & fileName & "," & Tdata.FtpType & "," & Tdata.CentralType)
                 Do Until FtpSProcess.HasExited = True
                     Sleep(500)
                 Loop
 
-                RegData = InstalledDir & "\DapFtpS_RetVar.log"
-                If My.Computer.FileSystem.FileExists(RegData) Then
+                RetVarFile = InstalledDir & "\DapFtpS_RetVar.log"
+                If My.Computer.FileSystem.FileExists(RetVarFile) Then
                     ' PingResult is reused here to hold the helper's result text.
                     PingResult = My.Computer.FileSystem.ReadAllText(InstalledDir & "\DapFtpS_RetVar.log")
                     If PingResult <> "OK" Then
@@ -480,7 +480,7 @@ Partial Module PublicDeclarations
                         Upload = PingResult
                         Exit Function
                     Else
-                        My.Computer.FileSystem.DeleteFile(RegData)
+                        My.Computer.FileSystem.DeleteFile(RetVarFile)
                     End If
                 End If
             End If
