@@ -248,7 +248,7 @@ Module Module1
             Dim numberOfInstances3 As Integer
             Dim Path As String = "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO\FtpStationServer"
             Dim strArray() As String
-            Dim Filename As String
+            Dim Request As String
             Dim newClient As Process()
             Dim newClient1 As Process()
             Dim newClient2 As Process()
@@ -274,17 +274,17 @@ Module Module1
                 Application.DoEvents()
                 Sleep(100)
                 Dim NetworkStream As NetworkStream = client.GetStream()
-                Filename = Nothing
+                Request = Nothing
                 bytesRead = NetworkStream.Read(ByteRecven, 0, ByteRecven.Length)
                 While (bytesRead <> 0)
-                    Filename = System.Text.Encoding.UTF8.GetString(ByteRecven)
+                    Request = System.Text.Encoding.UTF8.GetString(ByteRecven)
                     Array.Clear(ByteRecven, 0, bytesRead)
-                    Filename = Filename.Substring(0, Filename.IndexOf(ControlChars.NullChar))
-                    If InStr(Filename, "/RemoteLoginAdmin=") = 0 Then
-                        CreateListViewMessage("Receive: " & Filename)
+                    Request = Request.Substring(0, Request.IndexOf(ControlChars.NullChar))
+                    If InStr(Request, "/RemoteLoginAdmin=") = 0 Then
+                        CreateListViewMessage("Receive: " & Request)
                     End If
-                    If InStr(Filename, "/RemoteLoginAdmin=") <> 0 Then
-                        strArray = Split(Filename, "=")
+                    If InStr(Request, "/RemoteLoginAdmin=") <> 0 Then
+                        strArray = Split(Request, "=")
                         Message = strArray(1)
                         If Message <> "" Then
                             strArray = Split(Message, ",")
@@ -305,7 +305,7 @@ Module Module1
                             Message = StationNameLocal & "|" & UserLoginData.PermissionLevel.ToString & "|" & UserLoginData.UserPath
                         End If
                         CreateListViewMessage("User: " + UserLoginData.UserName + " (" + UserLoginData.PermissionLevel.ToString + ")")
-                    ElseIf InStr(Filename, "/RemoteStartLORBEZO=") <> 0 Then
+                    ElseIf InStr(Request, "/RemoteStartLORBEZO=") <> 0 Then
                         newClient = System.Diagnostics.Process.GetProcessesByName("LORBEZO")
                         numberOfInstances = newClient.Length
                         For index As Integer = 0 To numberOfInstances - 1 Step 1
@@ -317,14 +317,14 @@ Module Module1
                         Else
                             Message = "DAP 640 could not be restarted in Server PC"
                         End If
-                    ElseIf InStr(Filename, "/RemoteStopLORBEZO=") <> 0 Then
+                    ElseIf InStr(Request, "/RemoteStopLORBEZO=") <> 0 Then
                         newClient1 = System.Diagnostics.Process.GetProcessesByName("LORBEZO")
                         numberOfInstances1 = newClient1.Length
                         For index As Integer = 0 To numberOfInstances1 - 1 Step 1
                             newClient1(index).Kill()
                         Next
                         Message = "OK"
-                    ElseIf InStr(Filename, "/RemoteCheckLORBEZO=") <> 0 Then
+                    ElseIf InStr(Request, "/RemoteCheckLORBEZO=") <> 0 Then
                         newClient2 = System.Diagnostics.Process.GetProcessesByName("LORBEZO")
                         If newClient2.Length > 0 Then
                             Message = "DAP 640 is running in Server PC"
@@ -332,7 +332,7 @@ Module Module1
                             Message = "DAP 640 is stopped in Server PC"
                         End If
 
-                    ElseIf InStr(Filename, "/RemoteStartFtpServer=") <> 0 Then
+                    ElseIf InStr(Request, "/RemoteStartFtpServer=") <> 0 Then
                         FtpResult = Shell(InstalledDir & "\" & "DapFtpServer.exe", AppWinStyle.MinimizedFocus)
                         If FtpResult <> 0 Then
                             Message = "OK"
@@ -340,7 +340,7 @@ Module Module1
                             Message = "DAP 640 FTP Server could not be started in Server PC"
                         End If
 
-                    ElseIf InStr(Filename, "/RemoteStopFtpServer=") <> 0 Then
+                    ElseIf InStr(Request, "/RemoteStopFtpServer=") <> 0 Then
                         newClient3 = System.Diagnostics.Process.GetProcessesByName("DapFtpServer")
                         numberOfInstances3 = newClient3.Length
                         If newClient3.Length <> 0 Then
@@ -352,7 +352,7 @@ Module Module1
                             Message = "DAP 640 FTP Server stopped in Server PC"
                         End If
 
-                    ElseIf InStr(Filename, "/RemoteCheckFtpServer=") <> 0 Then
+                    ElseIf InStr(Request, "/RemoteCheckFtpServer=") <> 0 Then
                         newClient3 = System.Diagnostics.Process.GetProcessesByName("DapFtpServer")
                         If newClient3.Length > 0 Then
                             Message = "DAP 640 FTP Server running in Server PC"

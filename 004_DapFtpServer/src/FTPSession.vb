@@ -801,10 +801,10 @@ Public Class FTPSession
                         Dim fileDate As String = Format(fi.LastWriteTime, "MM-dd-yy  HH:mm")
                         Dim fiLen As Long
                         fiLen = fi.Length
-                        Dim sFileNameLen As String = fiLen.ToString
+                        Dim sFileLength As String = fiLen.ToString
                         Dim fileName = Path.GetFileName(strFile)
-                        Dim strSpace As New String(" "c, 20 - sFileNameLen.Length)
-                        fileList = fileList & fileDate & strSpace & sFileNameLen + " " + fileName + vbCrLf
+                        Dim strSpace As New String(" "c, 20 - sFileLength.Length)
+                        fileList = fileList & fileDate & strSpace & sFileLength + " " + fileName + vbCrLf
                     Else
                         Dim fileName = Path.GetFileName(strFile)
                         fileList = fileList & fileName & vbCrLf
