@@ -83,8 +83,8 @@ Partial Public Class RelayCharacteristic
 
     Public Function CopyRelaySettingDataToPowerSettingData(ByVal HdrFile As String) As Object
         Dim Result As Object
-        Dim Ebase As Single
-        Dim Z0 As PublicDeclarations.ComplexNumber
+        Dim KN As Single
+        Dim ComplexKN As PublicDeclarations.ComplexNumber
 
         CopyRelaySettingDataToPowerSettingData = "OK"
         Try
@@ -108,27 +108,27 @@ Partial Public Class RelayCharacteristic
                 X0L = TextBox_X0L.Text
             End If
 
-            Result = CalculateComplexKN(TextBox_R1L.Text, TextBox_X1L.Text, TextBox_R0L.Text, TextBox_X0L.Text, Z0, Ebase)
+            Result = CalculateComplexKN(TextBox_R1L.Text, TextBox_X1L.Text, TextBox_R0L.Text, TextBox_X0L.Text, ComplexKN, KN)
             If Result <> "OK" Then
                 CopyRelaySettingDataToPowerSettingData = Result
                 Exit Function
             End If
-            ' Ebase from CalculateComplexKN is replaced by the real part of Z0, which drives the
-            ' scaling below.
-            Ebase = Z0.Real
+            ' The magnitude from CalculateComplexKN is replaced by the real part of ComplexKN,
+            ' which drives the scaling below.
+            KN = ComplexKN.Real
 
-            Dim Z1L_X As Single
-            Dim Z0L_X As Single
+            Dim Z0A_X As Single
+            Dim Z0B_X As Single
 
             If digitSeparator = "," Then
-                ' The reactance is scaled by (3 * Ebase + 1). Example: Ebase 0.5 gives a factor of
+                ' The reactance is scaled by (3 * KN + 1). Example: KN 0.5 gives a factor of
                 ' 2.5, so X1A 4.00 becomes 10.00. Format rounds the result to two decimals before
                 ' it is stored back as Single.
-                Z1L_X = Format(CSng(Replace(TextBox_X1A.Text, ".", ",")) * (3 * Ebase + 1), "#0.00")
-                Z0L_X = Format(CSng(Replace(TextBox_X1B.Text, ".", ",")) * (3 * Ebase + 1), "#0.00")
+                Z0A_X = Format(CSng(Replace(TextBox_X1A.Text, ".", ",")) * (3 * KN + 1), "#0.00")
+                Z0B_X = Format(CSng(Replace(TextBox_X1B.Text, ".", ",")) * (3 * KN + 1), "#0.00")
             Else
-                Z1L_X = Format(CSng(TextBox_X1A.Text) * (3 * Ebase + 1), "#0.00")
-                Z0L_X = Format(CSng(TextBox_X1B.Text) * (3 * Ebase + 1), "#0.00")
+                Z0A_X = Format(CSng(TextBox_X1A.Text) * (3 * KN + 1), "#0.00")
+                Z0B_X = Format(CSng(TextBox_X1B.Text) * (3 * KN + 1), "#0.00")
             End If
 
             Dim Z0A_R As Single
@@ -136,8 +136,8 @@ Partial Public Class RelayCharacteristic
 
             ' The R part is derived so R/X equals R0L/X0L. Example: X = 10.00, X0L = 3, R0L = 0.6
             ' gives a ratio of 5 and R = 2.00.
-            Z0A_R = Format(Z1L_X / (CSng(X0L) / CSng(R0L)), "#0.00")
-            Z0B_R = Format(Z0L_X / (CSng(X0L) / CSng(R0L)), "#0.00")
+            Z0A_R = Format(Z0A_X / (CSng(X0L) / CSng(R0L)), "#0.00")
+            Z0B_R = Format(Z0B_X / (CSng(X0L) / CSng(R0L)), "#0.00")
 
             ' Default names are set only when station A is empty; station B is overwritten as
             ' well.
@@ -151,9 +151,9 @@ Partial Public Class RelayCharacteristic
             TextBox_Z1B_X.Text = TextBox_X1B.Text
 
             TextBox_Z0A_R.Text = Z0A_R.ToString
-            TextBox_Z0A_X.Text = Z1L_X.ToString
+            TextBox_Z0A_X.Text = Z0A_X.ToString
             TextBox_Z0B_R.Text = Z0B_R.ToString
-            TextBox_Z0B_X.Text = Z0L_X.ToString
+            TextBox_Z0B_X.Text = Z0B_X.ToString
 
             TextBox_Z1L_R.Text = TextBox_R1L.Text
             TextBox_Z1L_X.Text = TextBox_X1L.Text
