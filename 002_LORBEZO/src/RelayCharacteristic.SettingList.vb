@@ -9,7 +9,7 @@ Partial Public Class RelayCharacteristic
     ''' </summary>
     Function FaultLocator()
         Dim rc As Double
-        Dim Impedance1 As PublicDeclarations.ComplexNumber
+        Dim ComplexKN As PublicDeclarations.ComplexNumber
         Dim R0 As Double
         Dim X0 As Double
         FaultLocator = "OK"
@@ -58,45 +58,45 @@ Partial Public Class RelayCharacteristic
             End If
             ' Anything other than "OK" from this call is passed on unchanged as this function's
             ' result, and the A/B boxes are left as they were.
-            Dim returnCode As Object = Me.CalculateComplexKN(Me.TextBox_R1L.Text, Me.TextBox_X1L.Text, Me.TextBox_R0L.Text, Me.TextBox_X0L.Text, Impedance1, rc)
+            Dim returnCode As Object = Me.CalculateComplexKN(Me.TextBox_R1L.Text, Me.TextBox_X1L.Text, Me.TextBox_R0L.Text, Me.TextBox_X0L.Text, ComplexKN, rc)
 
             If returnCode <> "OK" Then
                 FaultLocator = returnCode
                 Exit Function
             End If
 
-            ' rc2 is the real part of Impedance1 after CalculateComplexKN returns. Below it is
-            ' used as the earth-return factor in (3 * rc2 + 1).
-            Dim rc2 As Double = Impedance1.Real
+            ' kn is the real part of ComplexKN after CalculateComplexKN returns. Below it is
+            ' used as the earth-return factor in (3 * kn + 1).
+            Dim kn As Double = ComplexKN.Real
 
-            Dim x1a_temp As Double
-            Dim x1b_temp As Double
+            Dim x0a As Double
+            Dim x0b As Double
             If digitSeparator = "," Then
-                ' X0 is X1 scaled by (3 * rc2 + 1), rounded to two decimals by Format, and
-                ' converted back to Double. Example: X1A 10 and rc2 0.5 give 10 * 2.5 = 25.00.
+                ' X0 is X1 scaled by (3 * kn + 1), rounded to two decimals by Format, and
+                ' converted back to Double. Example: X1A 10 and kn 0.5 give 10 * 2.5 = 25.00.
                 ' Format and the conversion back both use the current culture, so the round trip
                 ' holds in either decimal style.
-                x1a_temp = Format((Replace(Me.TextBox_X1A.Text, ".", ",") * (3 * rc2 + 1)), "#0.00")
-                x1b_temp = Format((Replace(Me.TextBox_X1B.Text, ".", ",") * (3 * rc2 + 1)), "#0.00")
+                x0a = Format((Replace(Me.TextBox_X1A.Text, ".", ",") * (3 * kn + 1)), "#0.00")
+                x0b = Format((Replace(Me.TextBox_X1B.Text, ".", ",") * (3 * kn + 1)), "#0.00")
             Else
                 ' Here the culture already reads "." as the decimal point, so the texts are
                 ' multiplied as they stand.
-                x1a_temp = Format(((Me.TextBox_X1A.Text) * (3 * rc2 + 1)), "#0.00")
-                x1b_temp = Format(((Me.TextBox_X1B.Text) * (3 * rc2 + 1)), "#0.00")
+                x0a = Format(((Me.TextBox_X1A.Text) * (3 * kn + 1)), "#0.00")
+                x0b = Format(((Me.TextBox_X1B.Text) * (3 * kn + 1)), "#0.00")
             End If
 
             ' R is chosen so that R0A/X0A keeps the line's R0L/X0L ratio. Example: X0L 30 and R0L
             ' 10 give a ratio of 3, so X0A 25 yields R0A 25 / 3 = 8.33. With R0L zero and X0L
             ' nonzero, the ratio is infinite and R0A becomes 0.
-            Dim r0a As Double = Format(x1a_temp / (X0 / R0), "#0.00")
-            Dim r0b As Double = Format(x1b_temp / (X0 / R0), "#0.00")
+            Dim r0a As Double = Format(x0a / (X0 / R0), "#0.00")
+            Dim r0b As Double = Format(x0b / (X0 / R0), "#0.00")
 
             ' ToString drops trailing zeros, so 25.00 appears as "25". It also uses the current
             ' culture's decimal mark, which the next block undoes.
             Me.TextBox_R0A.Text = r0a.ToString()
-            Me.TextBox_X0A.Text = x1a_temp.ToString()
+            Me.TextBox_X0A.Text = x0a.ToString()
             Me.TextBox_R0B.Text = r0b.ToString()
-            Me.TextBox_X0B.Text = x1b_temp.ToString()
+            Me.TextBox_X0B.Text = x0b.ToString()
 
             ' Converts results written with a decimal comma back to "." so they match the format
             ' of the settings values.
