@@ -25,7 +25,7 @@ Partial Public Class RelayCharacteristic
         Dim FormatFar As StringFormat
         Dim PenLineGrey As System.Drawing.Pen
         Dim BrushRed As SolidBrush
-        Dim voltagesingle As Single
+        Dim PartX As Single
         Dim Xstart As Single
         Dim Xend As Single
         Dim PenLineRed As New System.Drawing.Pen(Color.Red, 1)
@@ -34,7 +34,7 @@ Partial Public Class RelayCharacteristic
         Dim errs
         Dim BrushViolet As SolidBrush
         Dim FontLabel As Font
-        Dim FModulus_Impedance As String
+        Dim PartText As String
         Dim BrushGreen As SolidBrush
         Dim PenLineViolet As New System.Drawing.Pen(Color.Violet, 1)
         PenLineGrey = New System.Drawing.Pen(Color.Green, 1)
@@ -42,7 +42,7 @@ Partial Public Class RelayCharacteristic
         PenDashedRed.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
         PenDashedBlue = New System.Drawing.Pen(Color.Blue, 1)
         PenDashedBlue.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-        Dim voltagestring(1) As String
+        Dim Parts(1) As String
         ' FormatNear and FormatFar copy the NoClip flag from FormatCenter, and each gets its own
         ' alignment below.
         FormatCenter = New StringFormat(StringFormatFlags.NoClip)
@@ -66,9 +66,9 @@ Partial Public Class RelayCharacteristic
         ' The result starts as "OK" and every early Exit Function below keeps it. So an empty
         ' list, no focused row or PlotLoop 0 ends all later sections and still reports success.
         PlotPolarCoordinates = "OK"
-        Dim Yorg As Single
-        Dim Xorg As Single
-        Dim currentsingle As Single
+        Dim ScaleX As Single
+        Dim ScaleR As Single
+        Dim PartY As Single
         Dim Ystart As Single
         Dim Yend As Single
         Dim FirstSample As Integer
@@ -100,10 +100,9 @@ Partial Public Class RelayCharacteristic
             PenLineViolet.Width = 1 / Axis.PageScale
             PenLineGrey.Width = 1 / Axis.PageScale
 
-            ' Xorg and Yorg are not assigned anywhere else in this function, yet every drawn
-            ' coordinate is multiplied by them. Any result other than "OK" is returned unchanged
-            ' before anything is drawn.
-            errs = GetScaleFactor(Xorg, Yorg)
+            ' Every drawn coordinate is multiplied by these scale factors. Any result other than
+            ' "OK" is returned unchanged before anything is drawn.
+            errs = GetScaleFactor(ScaleR, ScaleX)
             If errs <> "OK" Then
                 PlotPolarCoordinates = errs
                 Exit Function
@@ -129,26 +128,25 @@ Partial Public Class RelayCharacteristic
                     End If
                 End If
                 ' Subitems 3 to 5 are drawn as UL1 to UL3, and subitems 6 to 9 as IL1 to IL3 and
-                ' IN. Each cell holds two components: the first becomes x and the second y,
-                ' whatever the variable names say.
+                ' IN. Each cell holds two components: the first becomes x and the second y.
                 For vi = 3 To 9
                     If digitSeparator = "," Then
                         ' The comma separates the two components, so the stored numbers must use
                         ' "." as the decimal mark. Each part then has "." swapped for "," so the
                         ' culture-dependent conversion to Single can read it. For example,
                         ' "12.5,-3.1" gives 12.5 and -3.1.
-                        voltagestring = Split(ListView_VoltageCurrent.FocusedItem.SubItems(vi).Text, ",")
-                        FModulus_Impedance = Replace(voltagestring(0), ".", ",")
-                        voltagesingle = FModulus_Impedance.Trim
-                        FModulus_Impedance = Replace(voltagestring(1), ".", ",")
-                        currentsingle = FModulus_Impedance.Trim
+                        Parts = Split(ListView_VoltageCurrent.FocusedItem.SubItems(vi).Text, ",")
+                        PartText = Replace(Parts(0), ".", ",")
+                        PartX = PartText.Trim
+                        PartText = Replace(Parts(1), ".", ",")
+                        PartY = PartText.Trim
 
                     Else
                         ' Here the parts are converted as they stand, which relies on the current
                         ' culture reading the stored text directly.
-                        voltagestring = Split(ListView_VoltageCurrent.FocusedItem.SubItems(vi).Text, ",")
-                        voltagesingle = voltagestring(0).Trim
-                        currentsingle = voltagestring(1).Trim
+                        Parts = Split(ListView_VoltageCurrent.FocusedItem.SubItems(vi).Text, ",")
+                        PartX = Parts(0).Trim
+                        PartY = Parts(1).Trim
 
                     End If
 
@@ -158,27 +156,27 @@ Partial Public Class RelayCharacteristic
                         ' Y is negated because the drawing surface grows downward. Each vector
                         ' runs from the world origin to its tip, and FormatFar puts the label's
                         ' bottom right corner on the tip.
-                        Axis.DrawString("UL1", FontLabel, BrushGreen, voltagesingle * Xorg, -currentsingle * Yorg, FormatFar)
-                        Axis.DrawLine(PenLineGreen, 0, 0, voltagesingle * Xorg, -currentsingle * Yorg)
+                        Axis.DrawString("UL1", FontLabel, BrushGreen, PartX * ScaleR, -PartY * ScaleX, FormatFar)
+                        Axis.DrawLine(PenLineGreen, 0, 0, PartX * ScaleR, -PartY * ScaleX)
                     ElseIf vi = 4 And CheckBox_PlotVoltage.Checked = True Then
-                        Axis.DrawString("UL2", FontLabel, BrushGreen, voltagesingle * Xorg, -currentsingle * Yorg, FormatFar)
-                        Axis.DrawLine(PenLineGreen, 0, 0, voltagesingle * Xorg, -currentsingle * Yorg)
+                        Axis.DrawString("UL2", FontLabel, BrushGreen, PartX * ScaleR, -PartY * ScaleX, FormatFar)
+                        Axis.DrawLine(PenLineGreen, 0, 0, PartX * ScaleR, -PartY * ScaleX)
                     ElseIf vi = 5 And CheckBox_PlotVoltage.Checked = True Then
-                        Axis.DrawString("UL3", FontLabel, BrushGreen, voltagesingle * Xorg, -currentsingle * Yorg, FormatFar)
-                        Axis.DrawLine(PenLineGreen, 0, 0, voltagesingle * Xorg, -currentsingle * Yorg)
+                        Axis.DrawString("UL3", FontLabel, BrushGreen, PartX * ScaleR, -PartY * ScaleX, FormatFar)
+                        Axis.DrawLine(PenLineGreen, 0, 0, PartX * ScaleR, -PartY * ScaleX)
 
                     ElseIf vi = 6 And CheckBox_PlotCurrent.Checked = True Then
-                        Axis.DrawString("IL1", FontLabel, BrushRed, voltagesingle * Xorg, -currentsingle * Yorg, FormatFar)
-                        Axis.DrawLine(PenLineRed, 0, 0, voltagesingle * Xorg, -currentsingle * Yorg)
+                        Axis.DrawString("IL1", FontLabel, BrushRed, PartX * ScaleR, -PartY * ScaleX, FormatFar)
+                        Axis.DrawLine(PenLineRed, 0, 0, PartX * ScaleR, -PartY * ScaleX)
                     ElseIf vi = 7 And CheckBox_PlotCurrent.Checked = True Then
-                        Axis.DrawString("IL2", FontLabel, BrushRed, voltagesingle * Xorg, -currentsingle * Yorg, FormatFar)
-                        Axis.DrawLine(PenLineRed, 0, 0, voltagesingle * Xorg, -currentsingle * Yorg)
+                        Axis.DrawString("IL2", FontLabel, BrushRed, PartX * ScaleR, -PartY * ScaleX, FormatFar)
+                        Axis.DrawLine(PenLineRed, 0, 0, PartX * ScaleR, -PartY * ScaleX)
                     ElseIf vi = 8 And CheckBox_PlotCurrent.Checked = True Then
-                        Axis.DrawString("IL3", FontLabel, BrushRed, voltagesingle * Xorg, -currentsingle * Yorg, FormatFar)
-                        Axis.DrawLine(PenLineRed, 0, 0, voltagesingle * Xorg, -currentsingle * Yorg)
+                        Axis.DrawString("IL3", FontLabel, BrushRed, PartX * ScaleR, -PartY * ScaleX, FormatFar)
+                        Axis.DrawLine(PenLineRed, 0, 0, PartX * ScaleR, -PartY * ScaleX)
                     ElseIf vi = 9 And CheckBox_PlotCurrent.Checked = True Then
-                        Axis.DrawString("IN", FontLabel, BrushRed, voltagesingle * Xorg, -currentsingle * Yorg, FormatFar)
-                        Axis.DrawLine(PenLineRed, 0, 0, voltagesingle * Xorg, -currentsingle * Yorg)
+                        Axis.DrawString("IN", FontLabel, BrushRed, PartX * ScaleR, -PartY * ScaleX, FormatFar)
+                        Axis.DrawLine(PenLineRed, 0, 0, PartX * ScaleR, -PartY * ScaleX)
                     End If
                 Next
             End If
@@ -218,21 +216,21 @@ Partial Public Class RelayCharacteristic
                     ListView_ImpedanceRMS.Items(1).Focused = True
                 End If
                 If digitSeparator = "," Then
-                    voltagestring = Split(ListView_ImpedanceRMS.FocusedItem.SubItems(CInt(PlotLoop)).Text, ",")
+                    Parts = Split(ListView_ImpedanceRMS.FocusedItem.SubItems(CInt(PlotLoop)).Text, ",")
 
-                    FModulus_Impedance = Replace(voltagestring(0), ".", ",")
-                    voltagesingle = FModulus_Impedance.Trim
+                    PartText = Replace(Parts(0), ".", ",")
+                    PartX = PartText.Trim
 
-                    FModulus_Impedance = Replace(voltagestring(1), ".", ",")
-                    currentsingle = FModulus_Impedance.Trim
+                    PartText = Replace(Parts(1), ".", ",")
+                    PartY = PartText.Trim
                 Else
 
-                    voltagestring = Split(ListView_ImpedanceRMS.FocusedItem.SubItems(CInt(PlotLoop)).Text, ",")
-                    voltagesingle = voltagestring(0).Trim
-                    currentsingle = voltagestring(1).Trim
+                    Parts = Split(ListView_ImpedanceRMS.FocusedItem.SubItems(CInt(PlotLoop)).Text, ",")
+                    PartX = Parts(0).Trim
+                    PartY = Parts(1).Trim
                 End If
-                Axis.DrawString(Label_FaultImpedanceLoopRMS.Text, FontLabel, BrushViolet, voltagesingle * Xorg, -currentsingle * Yorg, FormatFar)
-                Axis.DrawLine(PenLineViolet, 0, 0, voltagesingle * Xorg, -currentsingle * Yorg)
+                Axis.DrawString(Label_FaultImpedanceLoopRMS.Text, FontLabel, BrushViolet, PartX * ScaleR, -PartY * ScaleX, FormatFar)
+                Axis.DrawLine(PenLineViolet, 0, 0, PartX * ScaleR, -PartY * ScaleX)
             End If
 
             ' end plot of impedance
@@ -294,7 +292,7 @@ Partial Public Class RelayCharacteristic
 
                             If digitSeparator = "," Then
                                 ' For example, with text "1.5" and SCurrent 10 the point lies 15
-                                ' units up, at y = -15 * Yorg.
+                                ' units up, at y = -15 * ScaleX.
                                 SV = CSng(Replace(ListView_VoltageCurrentSamplesTime.Items(vi).SubItems(CInt(PlotLoop)).Text, ".", ",")) * SCurrent
                                 SC = CSng(Replace(ListView_VoltageCurrentSamplesTime.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ".", ",")) * SCurrent
 
@@ -304,18 +302,18 @@ Partial Public Class RelayCharacteristic
 
                             End If
                             If CInt(PlotLoop) < 4 Then
-                                Axis.DrawLine(PenLineGreen, TimeStart * Xorg, -SV * Yorg, TimeEnd * Xorg, -SC * Yorg)
+                                Axis.DrawLine(PenLineGreen, TimeStart * ScaleR, -SV * ScaleX, TimeEnd * ScaleR, -SC * ScaleX)
                                 If CheckBox_ViewPoints.Checked = True Then
                                     ' The "+" is centred on the sample, and its time is written to
                                     ' the right of and below it.
-                                    Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeStart * Xorg, -SV * Yorg, FormatCenter)
-                                    Axis.DrawString(ListView_VoltageCurrentSamplesTime.Items(vi).Text, Font_Impedance, SolidBrushGreen, TimeStart * Xorg, -SV * Yorg, FormatNear)
+                                    Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeStart * ScaleR, -SV * ScaleX, FormatCenter)
+                                    Axis.DrawString(ListView_VoltageCurrentSamplesTime.Items(vi).Text, Font_Impedance, SolidBrushGreen, TimeStart * ScaleR, -SV * ScaleX, FormatNear)
                                 End If
                             Else
-                                Axis.DrawLine(PenLineRed, TimeStart * Xorg, -SV * Yorg, TimeEnd * Xorg, -SC * Yorg)
+                                Axis.DrawLine(PenLineRed, TimeStart * ScaleR, -SV * ScaleX, TimeEnd * ScaleR, -SC * ScaleX)
                                 If CheckBox_ViewPoints.Checked = True Then
-                                    Axis.DrawString("+", Font_Impedance, SolidBrushRed, TimeStart * Xorg, -SV * Yorg, FormatCenter)
-                                    Axis.DrawString(ListView_VoltageCurrentSamplesTime.Items(vi).Text, Font_Impedance, SolidBrushRed, TimeStart * Xorg, -SV * Yorg, FormatNear)
+                                    Axis.DrawString("+", Font_Impedance, SolidBrushRed, TimeStart * ScaleR, -SV * ScaleX, FormatCenter)
+                                    Axis.DrawString(ListView_VoltageCurrentSamplesTime.Items(vi).Text, Font_Impedance, SolidBrushRed, TimeStart * ScaleR, -SV * ScaleX, FormatNear)
                                 End If
 
                             End If
@@ -351,10 +349,10 @@ Partial Public Class RelayCharacteristic
 
                                     End If
 
-                                    Axis.DrawLine(PenLineRed, TimeStart * Xorg, -SV * Yorg, TimeEnd * Xorg, -SC * Yorg)
+                                    Axis.DrawLine(PenLineRed, TimeStart * ScaleR, -SV * ScaleX, TimeEnd * ScaleR, -SC * ScaleX)
                                     If CheckBox_ViewPoints.Checked = True Then
-                                        Axis.DrawString("+", Font_Impedance, SolidBrushRed, TimeStart * Xorg, -SV * Yorg, FormatCenter)
-                                        Axis.DrawString(ListView_VoltageCurrentSamplesTime.Items(vi).Text, Font_Impedance, SolidBrushRed, TimeStart * Xorg, -SV * Yorg, FormatNear)
+                                        Axis.DrawString("+", Font_Impedance, SolidBrushRed, TimeStart * ScaleR, -SV * ScaleX, FormatCenter)
+                                        Axis.DrawString(ListView_VoltageCurrentSamplesTime.Items(vi).Text, Font_Impedance, SolidBrushRed, TimeStart * ScaleR, -SV * ScaleX, FormatNear)
                                     End If
                                 Else
                                     If digitSeparator = "," Then
@@ -367,10 +365,10 @@ Partial Public Class RelayCharacteristic
 
                                     End If
 
-                                    Axis.DrawLine(PenLineGreen, TimeStart * Xorg, -SV * Yorg, TimeEnd * Xorg, -SC * Yorg)
+                                    Axis.DrawLine(PenLineGreen, TimeStart * ScaleR, -SV * ScaleX, TimeEnd * ScaleR, -SC * ScaleX)
                                     If CheckBox_ViewPoints.Checked = True Then
-                                        Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeStart * Xorg, -SV * Yorg, FormatCenter)
-                                        Axis.DrawString(ListView_VoltageCurrentSamplesTime.Items(vi).Text, Font_Impedance, SolidBrushGreen, TimeStart * Xorg, -SV * Yorg, FormatNear)
+                                        Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeStart * ScaleR, -SV * ScaleX, FormatCenter)
+                                        Axis.DrawString(ListView_VoltageCurrentSamplesTime.Items(vi).Text, Font_Impedance, SolidBrushGreen, TimeStart * ScaleR, -SV * ScaleX, FormatNear)
                                     End If
 
                                 End If
@@ -411,16 +409,16 @@ Partial Public Class RelayCharacteristic
                     If CInt(PlotLoop) < 4 Then
                         ' Dashed lines set the DFT traces apart from the solid sample traces drawn
                         ' in the same colours.
-                        Axis.DrawLine(PenDashedBlue, TimeStart * Xorg, -SV * Yorg, TimeEnd * Xorg, -SC * Yorg)
+                        Axis.DrawLine(PenDashedBlue, TimeStart * ScaleR, -SV * ScaleX, TimeEnd * ScaleR, -SC * ScaleX)
                         If CheckBox_ViewPointsDFT.Checked = True Then
-                            Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeStart * Xorg, -SV * Yorg, FormatCenter)
-                            Axis.DrawString(ListView_VoltageCurrentSamplesDFTTime.Items(vi).Text, Font_Impedance, SolidBrushGreen, TimeStart * Xorg, -SV * Yorg, FormatNear)
+                            Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeStart * ScaleR, -SV * ScaleX, FormatCenter)
+                            Axis.DrawString(ListView_VoltageCurrentSamplesDFTTime.Items(vi).Text, Font_Impedance, SolidBrushGreen, TimeStart * ScaleR, -SV * ScaleX, FormatNear)
                         End If
                     Else
-                        Axis.DrawLine(PenDashedRed, TimeStart * Xorg, -SV * Yorg, TimeEnd * Xorg, -SC * Yorg)
+                        Axis.DrawLine(PenDashedRed, TimeStart * ScaleR, -SV * ScaleX, TimeEnd * ScaleR, -SC * ScaleX)
                         If CheckBox_ViewPointsDFT.Checked = True Then
-                            Axis.DrawString("+", Font_Impedance, SolidBrushRed, TimeStart * Xorg, -SV * Yorg, FormatCenter)
-                            Axis.DrawString(ListView_VoltageCurrentSamplesDFTTime.Items(vi).Text, Font_Impedance, SolidBrushRed, TimeStart * Xorg, -SV * Yorg, FormatNear)
+                            Axis.DrawString("+", Font_Impedance, SolidBrushRed, TimeStart * ScaleR, -SV * ScaleX, FormatCenter)
+                            Axis.DrawString(ListView_VoltageCurrentSamplesDFTTime.Items(vi).Text, Font_Impedance, SolidBrushRed, TimeStart * ScaleR, -SV * ScaleX, FormatNear)
                         End If
 
                     End If
@@ -447,10 +445,10 @@ Partial Public Class RelayCharacteristic
                                 SC = CSng(ListView_VoltageCurrentSamplesDFTTime.Items(vi + 1).SubItems(Pd1).Text) * SampleCurrentFactor
                             End If
 
-                            Axis.DrawLine(PenDashedRed, TimeStart * Xorg, -SV * Yorg, TimeEnd * Xorg, -SC * Yorg)
+                            Axis.DrawLine(PenDashedRed, TimeStart * ScaleR, -SV * ScaleX, TimeEnd * ScaleR, -SC * ScaleX)
                             If CheckBox_ViewPointsDFT.Checked = True Then
-                                Axis.DrawString("+", Font_Impedance, SolidBrushRed, TimeStart * Xorg, -SV * Yorg, FormatCenter)
-                                Axis.DrawString(ListView_VoltageCurrentSamplesDFTTime.Items(vi).Text, Font_Impedance, SolidBrushRed, TimeStart * Xorg, -SV * Yorg, FormatNear)
+                                Axis.DrawString("+", Font_Impedance, SolidBrushRed, TimeStart * ScaleR, -SV * ScaleX, FormatCenter)
+                                Axis.DrawString(ListView_VoltageCurrentSamplesDFTTime.Items(vi).Text, Font_Impedance, SolidBrushRed, TimeStart * ScaleR, -SV * ScaleX, FormatNear)
                             End If
                         Else
                             If digitSeparator = "," Then
@@ -461,10 +459,10 @@ Partial Public Class RelayCharacteristic
                                 SC = CSng(ListView_VoltageCurrentSamplesDFTTime.Items(vi + 1).SubItems(Pd1).Text) * SampleVoltageFactor
                             End If
 
-                            Axis.DrawLine(PenDashedBlue, TimeStart * Xorg, -SV * Yorg, TimeEnd * Xorg, -SC * Yorg)
+                            Axis.DrawLine(PenDashedBlue, TimeStart * ScaleR, -SV * ScaleX, TimeEnd * ScaleR, -SC * ScaleX)
                             If CheckBox_ViewPointsDFT.Checked = True Then
-                                Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeStart * Xorg, -SV * Yorg, FormatCenter)
-                                Axis.DrawString(ListView_VoltageCurrentSamplesDFTTime.Items(vi).Text, Font_Impedance, SolidBrushGreen, TimeStart * Xorg, -SV * Yorg, FormatNear)
+                                Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeStart * ScaleR, -SV * ScaleX, FormatCenter)
+                                Axis.DrawString(ListView_VoltageCurrentSamplesDFTTime.Items(vi).Text, Font_Impedance, SolidBrushGreen, TimeStart * ScaleR, -SV * ScaleX, FormatNear)
                             End If
                         End If
 
@@ -491,25 +489,25 @@ Partial Public Class RelayCharacteristic
                     If ListView_VoltageCurrentDFT.Items(vi).Selected = True And PlotSelectedImpedanceSample = True Or PlotSelectedImpedanceSample = False Then
 
                         If digitSeparator = "," Then
-                            voltagestring = Split(ListView_VoltageCurrentDFT.Items(vi).SubItems(CInt(PlotLoop)).Text, ",")
-                            FModulus_Impedance = Replace(voltagestring(0), ".", ",")
-                            Xstart = CSng(FModulus_Impedance.Trim) * Xorg
-                            FModulus_Impedance = Replace(voltagestring(1), ".", ",")
-                            Ystart = CSng(FModulus_Impedance.Trim) * Yorg
+                            Parts = Split(ListView_VoltageCurrentDFT.Items(vi).SubItems(CInt(PlotLoop)).Text, ",")
+                            PartText = Replace(Parts(0), ".", ",")
+                            Xstart = CSng(PartText.Trim) * ScaleR
+                            PartText = Replace(Parts(1), ".", ",")
+                            Ystart = CSng(PartText.Trim) * ScaleX
 
-                            voltagestring = Split(ListView_VoltageCurrentDFT.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ",")
-                            FModulus_Impedance = Replace(voltagestring(0), ".", ",")
-                            Xend = CSng(FModulus_Impedance.Trim) * Xorg
-                            FModulus_Impedance = Replace(voltagestring(1), ".", ",")
-                            Yend = CSng(FModulus_Impedance.Trim) * Yorg
+                            Parts = Split(ListView_VoltageCurrentDFT.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ",")
+                            PartText = Replace(Parts(0), ".", ",")
+                            Xend = CSng(PartText.Trim) * ScaleR
+                            PartText = Replace(Parts(1), ".", ",")
+                            Yend = CSng(PartText.Trim) * ScaleX
                         Else
-                            voltagestring = Split(ListView_VoltageCurrentDFT.Items(vi).SubItems(CInt(PlotLoop)).Text, ",")
-                            Xstart = CSng(voltagestring(0).Trim) * Xorg
-                            Ystart = CSng(voltagestring(1).Trim) * Yorg
+                            Parts = Split(ListView_VoltageCurrentDFT.Items(vi).SubItems(CInt(PlotLoop)).Text, ",")
+                            Xstart = CSng(Parts(0).Trim) * ScaleR
+                            Ystart = CSng(Parts(1).Trim) * ScaleX
 
-                            voltagestring = Split(ListView_VoltageCurrentDFT.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ",")
-                            Xend = CSng(voltagestring(0).Trim) * Xorg
-                            Yend = CSng(voltagestring(1).Trim) * Yorg
+                            Parts = Split(ListView_VoltageCurrentDFT.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ",")
+                            Xend = CSng(Parts(0).Trim) * ScaleR
+                            Yend = CSng(Parts(1).Trim) * ScaleX
 
                         End If
                         If CInt(PlotLoop) < 4 Then
@@ -536,25 +534,25 @@ Partial Public Class RelayCharacteristic
                     If ListView_ImpedanceDFT.Items(vi).Selected = True And PlotSelectedImpedanceSample = True Or PlotSelectedImpedanceSample = False Then
 
                         If digitSeparator = "," Then
-                            voltagestring = Split(ListView_ImpedanceDFT.Items(vi).SubItems(CInt(PlotLoop)).Text, ",")
-                            FModulus_Impedance = Replace(voltagestring(0), ".", ",")
-                            Xstart = CSng(FModulus_Impedance.Trim) * Xorg
-                            FModulus_Impedance = Replace(voltagestring(1), ".", ",")
-                            Ystart = CSng(FModulus_Impedance.Trim) * Yorg
+                            Parts = Split(ListView_ImpedanceDFT.Items(vi).SubItems(CInt(PlotLoop)).Text, ",")
+                            PartText = Replace(Parts(0), ".", ",")
+                            Xstart = CSng(PartText.Trim) * ScaleR
+                            PartText = Replace(Parts(1), ".", ",")
+                            Ystart = CSng(PartText.Trim) * ScaleX
 
-                            voltagestring = Split(ListView_ImpedanceDFT.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ",")
-                            FModulus_Impedance = Replace(voltagestring(0), ".", ",")
-                            Xend = CSng(FModulus_Impedance.Trim) * Xorg
-                            FModulus_Impedance = Replace(voltagestring(1), ".", ",")
-                            Yend = CSng(FModulus_Impedance.Trim) * Yorg
+                            Parts = Split(ListView_ImpedanceDFT.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ",")
+                            PartText = Replace(Parts(0), ".", ",")
+                            Xend = CSng(PartText.Trim) * ScaleR
+                            PartText = Replace(Parts(1), ".", ",")
+                            Yend = CSng(PartText.Trim) * ScaleX
                         Else
-                            voltagestring = Split(ListView_ImpedanceDFT.Items(vi).SubItems(CInt(PlotLoop)).Text, ",")
-                            Xstart = CSng(voltagestring(0).Trim) * Xorg
-                            Ystart = CSng(voltagestring(1).Trim) * Yorg
+                            Parts = Split(ListView_ImpedanceDFT.Items(vi).SubItems(CInt(PlotLoop)).Text, ",")
+                            Xstart = CSng(Parts(0).Trim) * ScaleR
+                            Ystart = CSng(Parts(1).Trim) * ScaleX
 
-                            voltagestring = Split(ListView_ImpedanceDFT.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ",")
-                            Xend = CSng(voltagestring(0).Trim) * Xorg
-                            Yend = CSng(voltagestring(1).Trim) * Yorg
+                            Parts = Split(ListView_ImpedanceDFT.Items(vi + 1).SubItems(CInt(PlotLoop)).Text, ",")
+                            Xend = CSng(Parts(0).Trim) * ScaleR
+                            Yend = CSng(Parts(1).Trim) * ScaleX
 
                         End If
 
@@ -585,27 +583,27 @@ Partial Public Class RelayCharacteristic
 
                         If digitSeparator = "," Then
                             LStr = ListView_ImpedanceDEB.Items(vi).SubItems(1).Text
-                            FModulus_Impedance = Replace(LStr, ".", ",")
-                            Xstart = CSng(FModulus_Impedance.Trim) * Xorg
+                            PartText = Replace(LStr, ".", ",")
+                            Xstart = CSng(PartText.Trim) * ScaleR
                             LStr1 = ListView_ImpedanceDEB.Items(vi).SubItems(2).Text
-                            FModulus_Impedance = Replace(LStr1, ".", ",")
-                            Ystart = CSng(FModulus_Impedance.Trim) * Yorg
+                            PartText = Replace(LStr1, ".", ",")
+                            Ystart = CSng(PartText.Trim) * ScaleX
 
                             LStr = ListView_ImpedanceDEB.Items(vi + 1).SubItems(1).Text
-                            FModulus_Impedance = Replace(LStr, ".", ",")
-                            Xend = CSng(FModulus_Impedance.Trim) * Xorg
+                            PartText = Replace(LStr, ".", ",")
+                            Xend = CSng(PartText.Trim) * ScaleR
                             LStr1 = ListView_ImpedanceDEB.Items(vi + 1).SubItems(2).Text
-                            FModulus_Impedance = Replace(LStr1, ".", ",")
-                            Yend = CSng(FModulus_Impedance.Trim) * Yorg
+                            PartText = Replace(LStr1, ".", ",")
+                            Yend = CSng(PartText.Trim) * ScaleX
                         Else
 
-                            voltagestring = Split(ListView_ImpedanceDEB.Items(vi).SubItems(PlotLoop_deb).Text, ",")
-                            Xstart = CSng(voltagestring(0).Trim) * Xorg
-                            Ystart = CSng(voltagestring(1).Trim) * Yorg
+                            Parts = Split(ListView_ImpedanceDEB.Items(vi).SubItems(PlotLoop_deb).Text, ",")
+                            Xstart = CSng(Parts(0).Trim) * ScaleR
+                            Ystart = CSng(Parts(1).Trim) * ScaleX
 
-                            voltagestring = Split(ListView_ImpedanceDEB.Items(vi + 1).SubItems(PlotLoop_deb).Text, ",")
-                            Xend = CSng(voltagestring(0).Trim) * Xorg
-                            Yend = CSng(voltagestring(1).Trim) * Yorg
+                            Parts = Split(ListView_ImpedanceDEB.Items(vi + 1).SubItems(PlotLoop_deb).Text, ",")
+                            Xend = CSng(Parts(0).Trim) * ScaleR
+                            Yend = CSng(Parts(1).Trim) * ScaleX
 
                         End If
                         Axis.DrawLine(PenLineGrey, Xstart, -Ystart, Xend, -Yend)
@@ -647,18 +645,18 @@ Partial Public Class RelayCharacteristic
 
                     End If
 
-                    Axis.DrawLine(PenLineGreen, TimeStart * Xorg, -SV * Yorg, TimeEnd * Xorg, -SC * Yorg)
+                    Axis.DrawLine(PenLineGreen, TimeStart * ScaleR, -SV * ScaleX, TimeEnd * ScaleR, -SC * ScaleX)
                     ' Rows 5, 10, 15 and so on get a marker and their value, while rows 0 to 4 get
                     ' none.
                     If vi Mod 5 = 0 And vi >= 5 Then
-                        Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeStart * Xorg, -SV * Yorg, FormatCenter)
-                        Axis.DrawString(ListView_CalculatedFaultLocationDFT.Items(vi).SubItems(1).Text, Font_Impedance, SolidBrushRed, TimeStart * Xorg, -SV * Yorg, FormatNear)
+                        Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeStart * ScaleR, -SV * ScaleX, FormatCenter)
+                        Axis.DrawString(ListView_CalculatedFaultLocationDFT.Items(vi).SubItems(1).Text, Font_Impedance, SolidBrushRed, TimeStart * ScaleR, -SV * ScaleX, FormatNear)
                     End If
                     ' The loop never starts at the last row, so that row's value is written on the
                     ' final pass instead.
                     If vi = ListView_CalculatedFaultLocationDFT.Items.Count - 2 Then
-                        Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeEnd * Xorg, -SC * Yorg, FormatCenter)
-                        Axis.DrawString(ListView_CalculatedFaultLocationDFT.Items(vi + 1).SubItems(1).Text, Font_Impedance, SolidBrushRed, TimeEnd * Xorg, -SC * Yorg, FormatNear)
+                        Axis.DrawString("+", Font_Impedance, SolidBrushGreen, TimeEnd * ScaleR, -SC * ScaleX, FormatCenter)
+                        Axis.DrawString(ListView_CalculatedFaultLocationDFT.Items(vi + 1).SubItems(1).Text, Font_Impedance, SolidBrushRed, TimeEnd * ScaleR, -SC * ScaleX, FormatNear)
                     End If
                 Next
             End If
