@@ -1917,7 +1917,6 @@ Module ZipConvert
         End Try
 
         sourceFile.Close()
-        destinationFile.Close()
 
     End Sub
 
