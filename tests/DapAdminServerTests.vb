@@ -25,12 +25,17 @@ Public Class DapAdminServerTests
         Return replies
     End Function
 
+    ''' <summary>Sends a command after the installer's user Admin has logged in on the same connection.</summary>
+    Friend Shared Function AskLoggedIn(ByVal port As Integer, ByVal command As String) As String
+        Return Converse(port, "/RemoteLoginAdmin=Admin,admin", command)(1)
+    End Function
+
     ''' <summary>Asks `check` until the reply contains `expected` (the program starts or ends meanwhile).</summary>
     Private Shared Function WaitFor(ByVal port As Integer, ByVal check As String, ByVal expected As String) As String
         Dim until = DateTime.Now.AddSeconds(30)
         Dim reply As String
         Do
-            reply = Installation.Ask(port, check)
+            reply = AskLoggedIn(port, check)
             If reply.Contains(expected) OrElse DateTime.Now > until Then Return reply
             Threading.Thread.Sleep(300)
         Loop
@@ -63,10 +68,13 @@ Public Class DapAdminServerTests
     Public Sub StartCheckStopFtpServer()
         Using inst As New Installation()
             inst.Start("DapAdminServer.exe")
-            Assert.Contains("stopped", Installation.Ask(inst.AdminPort, "/RemoteCheckFtpServer="))
-            Assert.Equal("OK", Installation.Ask(inst.AdminPort, "/RemoteStartFtpServer="))
+            ' without a login on the connection, commands are refused
+            Assert.Equal("Access denied", Installation.Ask(inst.AdminPort, "/RemoteStartFtpServer="))
+            Assert.Equal({"PasswordError", "Access denied"}, Converse(inst.AdminPort, "/RemoteLoginAdmin=Admin,wrong", "/RemoteStartFtpServer="))
+            Assert.Contains("stopped", AskLoggedIn(inst.AdminPort, "/RemoteCheckFtpServer="))
+            Assert.Equal("OK", AskLoggedIn(inst.AdminPort, "/RemoteStartFtpServer="))
             Assert.Equal("DAP 640 FTP Server running in Server PC", WaitFor(inst.AdminPort, "/RemoteCheckFtpServer=", "running"))
-            Assert.Equal("OK", Installation.Ask(inst.AdminPort, "/RemoteStopFtpServer="))
+            Assert.Equal("OK", AskLoggedIn(inst.AdminPort, "/RemoteStopFtpServer="))
             Assert.Equal("DAP 640 FTP Server stopped in Server PC", WaitFor(inst.AdminPort, "/RemoteCheckFtpServer=", "stopped"))
         End Using
     End Sub
@@ -75,9 +83,9 @@ Public Class DapAdminServerTests
     Public Sub StartCheckStopLORBEZO()
         Using inst As New Installation()
             inst.Start("DapAdminServer.exe")
-            Assert.Equal("OK", Installation.Ask(inst.AdminPort, "/RemoteStartLORBEZO="))
+            Assert.Equal("OK", AskLoggedIn(inst.AdminPort, "/RemoteStartLORBEZO="))
             Assert.Equal("DAP 640 is running in Server PC", WaitFor(inst.AdminPort, "/RemoteCheckLORBEZO=", "running"))
-            Assert.Equal("OK", Installation.Ask(inst.AdminPort, "/RemoteStopLORBEZO="))
+            Assert.Equal("OK", AskLoggedIn(inst.AdminPort, "/RemoteStopLORBEZO="))
             Assert.Equal("DAP 640 is stopped in Server PC", WaitFor(inst.AdminPort, "/RemoteCheckLORBEZO=", "stopped"))
         End Using
     End Sub

@@ -4,7 +4,7 @@ Public Class StartTests
     Public Sub DapAdminServerAnswersOnItsAdminPort()
         Using inst As New Installation()
             inst.Start("DapAdminServer.exe")
-            Assert.Contains("FTP Server", Installation.Ask(inst.AdminPort, "/RemoteCheckFtpServer="))
+            Assert.Contains("FTP Server", DapAdminServerTests.AskLoggedIn(inst.AdminPort, "/RemoteCheckFtpServer="))
         End Using
     End Sub
 

@@ -98,6 +98,8 @@ Module Module1
         End Try
     End Function
 
+    ' Client threads and the window's thread write the same log files; one writer at a time.
+    <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)>
     Public Function WriteToLogFile(ByVal FileName As String, ByVal PrintMsg As Object, ByVal AddTime As Boolean)
         Dim FileNumber As Short
 
@@ -275,7 +277,7 @@ Module Module1
                 Sleep(100)
                 Dim NetworkStream As NetworkStream = client.GetStream()
                 Request = Nothing
-                bytesRead = NetworkStream.Read(ByteRecven, 0, ByteRecven.Length)
+                bytesRead = NetworkStream.Read(ByteRecven, 0, ByteRecven.Length - 1)
                 While (bytesRead <> 0)
                     Request = System.Text.Encoding.UTF8.GetString(ByteRecven)
                     Array.Clear(ByteRecven, 0, bytesRead)
@@ -305,6 +307,8 @@ Module Module1
                             Message = StationNameLocal & "|" & UserLoginData.PermissionLevel.ToString & "|" & UserLoginData.UserPath
                         End If
                         CreateListViewMessage("User: " + UserLoginData.UserName + " (" + UserLoginData.PermissionLevel.ToString + ")")
+                    ElseIf Login <> "OK" Then
+                        Message = "Access denied"
                     ElseIf InStr(Request, "/RemoteStartLORBEZO=") <> 0 Then
                         newClient = System.Diagnostics.Process.GetProcessesByName("LORBEZO")
                         numberOfInstances = newClient.Length
@@ -363,7 +367,7 @@ Module Module1
                     CreateListViewMessage("Send: " & Message)
                     SendBuff = System.Text.Encoding.UTF8.GetBytes(Message)
                     NetworkStream.Write(SendBuff, 0, SendBuff.Length)
-                    bytesRead = NetworkStream.Read(ByteRecven, 0, ByteRecven.Length)
+                    bytesRead = NetworkStream.Read(ByteRecven, 0, ByteRecven.Length - 1)
                 End While
                 client.Close()
             Catch ex As Exception
