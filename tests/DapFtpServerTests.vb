@@ -75,6 +75,19 @@ Public Class DapFtpServerTests
             Assert.StartsWith("530", Ftp(url, WebRequestMethods.Ftp.PrintWorkingDirectory, "viewer", "wrong").Item1)
             Assert.StartsWith("550", Ftp(url & "x.bin", WebRequestMethods.Ftp.UploadFile, "viewer", "v1", {1, 2, 3}).Item1)
             Assert.False(File.Exists(Path.Combine(inst.InstalledDir, "x.bin")))
+            ' a PASS without its argument fails alone: the session goes on
+            Using client As New TcpClient("127.0.0.1", inst.FtpPort)
+                client.ReceiveTimeout = 30000
+                Dim reader = New StreamReader(client.GetStream())
+                Assert.StartsWith("220", reader.ReadLine())
+                For Each request In {"USER viewer", "PASS", "NOOP"}
+                    Dim bytes = Text.Encoding.ASCII.GetBytes(request & vbCrLf)
+                    client.GetStream().Write(bytes, 0, bytes.Length)
+                    Threading.Thread.Sleep(1000)   ' one command a read; PASS gets no reply
+                Next
+                Assert.StartsWith("331", reader.ReadLine())
+                Assert.Equal("200 OK.", reader.ReadLine())
+            End Using
         End Using
     End Sub
 

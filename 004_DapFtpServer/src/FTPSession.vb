@@ -183,13 +183,7 @@ Public Class FTPSession
             ElseIf command.Equals("pass") Then
                 loginPassword = wholeCmd(1).Trim
 
-                If loginName = "Admin" And loginPassword = "ADMIN_PASSWORD_PLACEHOLDER" Then
-                    Ret = "OK"
-                    UserPath = InstalledDir
-                    PermissionLevel = 20
-                Else
-                    CheckLogin(loginName, loginPassword, Ret, PermissionLevel, UserPath)
-                End If
+                CheckLogin(loginName, loginPassword, Ret, PermissionLevel, UserPath)
 
                 If Ret = "OK" Then
                     SendMessage("230 User " & loginName & " logged in.")
@@ -504,7 +498,7 @@ Public Class FTPSession
 
         Catch ex As Exception
             WriteToLogFile(ErrorLogFile, ex.StackTrace.ToString, True)
-            If ServerMode = "Passive" Then
+            If ServerMode = "Passive" And DataTcpListener IsNot Nothing Then
                 DataTcpListener.Stop()
             End If
         End Try

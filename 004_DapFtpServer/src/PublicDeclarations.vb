@@ -26,6 +26,8 @@ Module PublicDeclarations
     Public LV As ListView = Form1.ListView_Message
     Public NumUpDown As NumericUpDown = Form1.NumericUpDown_MessageLines
 
+    ' Session threads and the window's thread write the same log files; one writer at a time.
+    <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)>
     Public Function WriteToLogFile(ByVal FileName As String, ByVal PrintMsg As String, ByVal AddTime As Boolean)
 
         Dim FileNumber As Short
