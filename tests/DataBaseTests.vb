@@ -39,6 +39,7 @@ Public Class DataBaseTests
         Using inst As New Installation()
             Dim db = Path.Combine(inst.Folder, "Station.mdb")
             Sql(db, "CREATE TABLE Feeders (Name TEXT PRIMARY KEY, Voltage INTEGER, Breaker TEXT, Remark TEXT);" &
+                    "CREATE TABLE Notes (Note TEXT);" &
                     "CREATE TABLE Stations (Id INTEGER PRIMARY KEY, Name TEXT, Place TEXT, Owner TEXT);" &
                     "INSERT INTO Feeders VALUES ('F1', 110, 'Q0', 'north'), ('F2', 20, 'Q1', 'south');")
             OpenManager(inst, "")
@@ -48,7 +49,10 @@ Public Class DataBaseTests
             LorbezoTests.XDo("type --delay 30 " & db)
             LorbezoTests.XDo("key Return")
             Assert.True(Installation.WaitForWindow(db))  ' the file is the source
-            LorbezoTests.ClickIn(Manager, 767, 42)      ' table list: Feeders, Stations
+            LorbezoTests.ClickIn(Manager, 767, 42)      ' table list: Feeders, Notes, Stations
+            LorbezoTests.ClickIn(Manager, 634, 86)      ' Notes, of one column, is shown without an error
+            Assert.False(Installation.WaitForWindow("DAP 640", 5000))
+            LorbezoTests.ClickIn(Manager, 767, 42)
             LorbezoTests.ClickIn(Manager, 634, 66)      ' Feeders
             LorbezoTests.ClickIn(Manager, 221, 92)      ' F1's Remark
             LorbezoTests.ClickIn(Manager, 221, 92)

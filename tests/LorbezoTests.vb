@@ -192,6 +192,23 @@ Public Class LorbezoTests
                 Assert.Equal("REL670", Field(tdata, "Type"))
                 Assert.Equal("1.2", Field(tdata, "RelayVersion"))
                 Assert.Equal("2", Field(tdata, "FtpType"))
+
+                ' added on a station client whose station is dialled up (running mode 3): SLAVE.DAT holds the address
+                Dim stationKey = "HKEY_LOCAL_MACHINE\SOFTWARE\DRAVEVIO\Panorama\Sms\LORBEZO\FtpStation"
+                File.WriteAllText(folder & "/station\Stn.txt", "DialUpConnection=1" & vbCrLf)
+                Microsoft.Win32.Registry.SetValue(stationKey & "Server", "RunningMode", "3")
+                Microsoft.Win32.Registry.SetValue(stationKey & "Client", "StationProjectPath", folder & "/station")
+                Microsoft.Win32.Registry.SetValue(stationKey & "Client", "StationNameRemote", "North")
+                Microsoft.Win32.Registry.SetValue(stationKey & "Client", "StationProjectNameRemote", "Alpha")
+                Decl.GetField("InstalledDir", Flags).SetValue(Nothing, folder & "/installed")
+                Decl.GetField("StationClientFolder", Flags).SetValue(Nothing, "StationClient")
+                Decl.GetField("AddFlag", Flags).SetValue(Nothing, True)
+                Dim forms = App.GetType("LORBEZO.My.MyProject").GetProperty("Forms", Flags).GetValue(Nothing)
+                Dim tree = Ctl(Of TreeView)(forms.GetType().GetProperty("frmMain", Flags).GetValue(forms), "TreeView_Central")
+                tree.SelectedNode = tree.Nodes.Add("Alpha")
+                Assert.Equal("OK", CallForm(form, "SaveTerminalData"))
+                Assert.Equal("127.0.0.1" & vbCrLf, File.ReadAllText(folder & "/installed\StationClient\North\Alpha\REL670_1\M001\SLAVE.DAT"))
+                Microsoft.Win32.Registry.SetValue(stationKey & "Server", "RunningMode", "0")
             End Sub)
         Directory.Delete(folder, True)
     End Sub

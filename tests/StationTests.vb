@@ -93,6 +93,25 @@ Public Class StationTests
                                  Assert.StartsWith("North|10|", CStr(Login()(3)))
                              End Sub)
             Assert.True(Installation.WaitForWindow("LORBEZO - North - Station Server Mode - "))
+
+            ' from Communication Settings with no station node chosen: the server's rename is done, the
+            ' client's folder rename fails, and the user is told
+            Dim errorShown = False
+            Dim user = New Threading.Thread(Sub()
+                                                If Installation.WaitForWindow("Rename Station") Then LorbezoTests.XDo("key Return")   ' Yes
+                                                Threading.Thread.Sleep(2000)
+                                                errorShown = Installation.WaitForWindow("Rename Station", 15000)
+                                                If errorShown Then LorbezoTests.XDo("key Return")
+                                            End Sub)
+            user.Start()
+            LorbezoTests.Sta(Sub()
+                                 Dim comm As New LORBEZO.CommunicationSettings()
+                                 LorbezoTests.Ctl(Of Windows.Forms.TextBox)(comm, "TextBox_StationNameRemoteFTP").Text = "South"
+                                 LorbezoTests.CallForm(comm, "Button_RenameStationNameRemote_Click", comm, EventArgs.Empty)
+                             End Sub)
+            user.Join()
+            Assert.True(errorShown)
+            Assert.True(Installation.WaitForWindow("LORBEZO - South - Station Server Mode - "))
         End Using
     End Sub
 

@@ -112,7 +112,7 @@ Partial Public Class AddTerminalData
                         My.Computer.FileSystem.WriteAllText(strClientTmlPath & "\Choices.dsc", "M002,RECOM REX5XXV1" & vbNewLine, True, EncodingFile)
                         My.Computer.FileSystem.CreateDirectory(strClientTmlPath & "\M001")
                         ' SLAVE.DAT is opened in append mode, so each save adds one more line.
-                        My.Computer.FileSystem.WriteAllText(strClientTmlPath & "\M001\SLAVE.DAT", TerminalData_X.IpAddress & vbNewLine, True, EncodingFile)
+                        My.Computer.FileSystem.WriteAllText(strClientTmlPath & "\M001\SLAVE.DAT", TextBox_IpAddress.Text.Trim & vbNewLine, True, EncodingFile)
                     End If
                 Else
                     ' In Visual Basic an empty string equals Nothing, so this is true only when

@@ -101,8 +101,8 @@ Partial Public Class CommunicationSettings
             ' Closes the form only after a full rename or a refusal.
             Dispose()
         Catch Ex As Exception
-            ' Errors are only logged and nothing is shown to the user.
             WriteToLogFile(ErrorLogFile, Name & ".Button_RenameStationNameRemote_Click: " & Ex.Message, True)
+            MsgBox(Ex.Message, vbExclamation, "Rename Station")
         End Try
 
     End Sub

@@ -234,22 +234,24 @@ Partial Public Class DataBaseODBC
                     MyBase.Width = 1000
                 End If
 
-                'UserNames
-                '----------------
-                DataGridView1.Columns(0).HeaderText = "User"
-                '----------------
-                'Password
-                '----------------
-                DataGridView1.Columns(1).HeaderText = "Password"
-                '----------------
-                'Permission
-                '----------------
-                DataGridView1.Columns(2).HeaderText = "Permission"
-                '----------------
-                'Path
-                '----------------
-                DataGridView1.Columns(3).HeaderText = "Path"
-                '----------------
+                If SelectedTable = "UserInfo" Then
+                    'UserNames
+                    '----------------
+                    DataGridView1.Columns(0).HeaderText = "User"
+                    '----------------
+                    'Password
+                    '----------------
+                    DataGridView1.Columns(1).HeaderText = "Password"
+                    '----------------
+                    'Permission
+                    '----------------
+                    DataGridView1.Columns(2).HeaderText = "Permission"
+                    '----------------
+                    'Path
+                    '----------------
+                    DataGridView1.Columns(3).HeaderText = "Path"
+                    '----------------
+                End If
 
                 OdbcConnection.Close()
             End Using

@@ -251,10 +251,9 @@ GlobalExit:
             ArgumentArrayValues(15) = TextBox_PhaseX0.Text
             ArgumentArrayValues(18) = TextBox_PhaseRFFwPE.Text
             ArgumentArrayValues(19) = TextBox_PhaseRFFwPP.Text
-            ' The write order into slots 34–36 is RLdFw, RLdRv, ArgLd.
-            ArgumentArrayValues(34) = TextBox_LoadRLdFw.Text
-            ArgumentArrayValues(35) = TextBox_LoadRLdRv.Text
-            ArgumentArrayValues(36) = TextBox_LoadArgLd.Text
+            ArgumentArrayValues(34) = TextBox_LoadArgLd.Text
+            ArgumentArrayValues(35) = TextBox_LoadRLdFw.Text
+            ArgumentArrayValues(36) = TextBox_LoadRLdRv.Text
             ' Slots 37–46 are taken from the Z…_R / Z…_X fields, not from the R1A…X0M fields
             ' filled in FillTextBoxes.
             ArgumentArrayValues(37) = TextBox_Z1A_R.Text

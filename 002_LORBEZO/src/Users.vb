@@ -440,7 +440,7 @@ Public Class Users
                 Dim newRow As DataRow = UserDataSet.Tables(0).NewRow()
                 With newRow
                     .Item(0) = "DefaultUser"
-                    .Item(1) = "DefaultUser1"
+                    .Item(1) = Guid.NewGuid().ToString()
                     .Item(2) = 1
                     .Item(3) = NewDefaultPath
                 End With
