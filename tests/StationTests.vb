@@ -97,11 +97,15 @@ Public Class StationTests
             ' from Communication Settings with no station node chosen: the server's rename is done, the
             ' client's folder rename fails, and the user is told
             Dim errorShown = False
+            Dim answer = Sub()
+                             LorbezoTests.ClickIn("Rename Station", 5, 5)     ' the box takes the keys
+                             LorbezoTests.XDo("key Return")
+                         End Sub
             Dim user = New Threading.Thread(Sub()
-                                                If Installation.WaitForWindow("Rename Station") Then LorbezoTests.XDo("key Return")   ' Yes
+                                                If Installation.WaitForWindow("Rename Station") Then answer()   ' Yes
                                                 Threading.Thread.Sleep(2000)
                                                 errorShown = Installation.WaitForWindow("Rename Station", 15000)
-                                                If errorShown Then LorbezoTests.XDo("key Return")
+                                                If errorShown Then answer()
                                             End Sub)
             user.Start()
             LorbezoTests.Sta(Sub()
