@@ -15,7 +15,7 @@ Public Class RelayCharacteristicTests
     Private Shared ReadOnly Data As String = Path.Combine(Installation.Root, "tests", "data", "relaychar")
 
     ''' <summary>A default instance of the program (My.Forms), made on the calling thread.</summary>
-    Private Shared Function DefaultForm(ByVal name As String) As Form
+    Friend Shared Function DefaultForm(ByVal name As String) As Form
         Dim forms = App.GetType("LORBEZO.My.MyProject").GetProperty("Forms", Flags).GetValue(Nothing)
         Return CType(forms.GetType().GetProperty(name, Flags).GetValue(forms), Form)
     End Function
